@@ -1,0 +1,49 @@
+Partial Class LANNEREN
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents gbSelect As System.Windows.Forms.GroupBox
+    Friend WithEvents GJ1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents 新增单证 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents 新增记录 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents 删除记录 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents 保存 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents RiQi As Freedom.FKDateTimePicker
+    Friend WithEvents lblBeiyong3 As Freedom.FKLable
+    Friend WithEvents BeiYong3 As Freedom.FKTextBox
+    Friend WithEvents lblBeiYong2 As Freedom.FKLable
+    Friend WithEvents BeiYong2 As Freedom.FKTextBox
+    Friend WithEvents lblBeiyong1 As Freedom.FKLable
+    Friend WithEvents Beiyong1 As Freedom.FKTextBox
+    Friend WithEvents CangKu As Freedom.FKComboBox
+    Friend WithEvents lblCangku As Freedom.FKLable
+    Friend WithEvents lblName As Freedom.FKLable
+    Friend WithEvents JingShouRen As Freedom.FKComboBox
+    Friend WithEvents lblJinE As Freedom.FKLable
+    Friend WithEvents lblDate As Freedom.FKLable
+    Friend WithEvents lblJingShouRem As Freedom.FKLable
+    Friend WithEvents lblDanJia As Freedom.FKLable
+    Friend WithEvents JinE As Freedom.FKTextBox
+    Friend WithEvents BianHao As Freedom.FKTextBox
+    Friend WithEvents lblShuLiang As Freedom.FKLable
+    Friend WithEvents lblBianHao As Freedom.FKLable
+    Friend WithEvents DanJia As Freedom.FKTextBox
+    Friend WithEvents ShuLiang As Freedom.FKTextBox
+    Friend WithEvents Zhaiyao As Freedom.FKTextBox
+    Friend WithEvents DanWei As Freedom.FKLable
+    Friend WithEvents lblZhaiYao As Freedom.FKLable
+    Friend WithEvents BeiYong4 As Freedom.FKComboBox
+    Friend WithEvents BeiYong5 As Freedom.FKDateTimePicker
+    Friend WithEvents lblBeiYong5 As Freedom.FKLable
+    Friend WithEvents lblBeiYong4 As Freedom.FKLable
+    Friend WithEvents tsc As System.Windows.Forms.ToolStripContainer
+    Friend WithEvents GJ2 As System.Windows.Forms.ToolStrip
+    Friend WithEvents 首单 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents 上单 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents 下单 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents 尾单 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GJ3 As System.Windows.Forms.ToolStrip
+    Friend WithEvents 显示 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents 修改记录 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents DaiFangKeMu As Freedom.FKTextBox
+    Friend WithEvents DaiFangZhuKeMu As Freedom.FKTextBox
+End Class

@@ -1,0 +1,57 @@
+Partial Class LANNEREN
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents JieFangKeMu As Freedom.FKTextBox
+    Friend WithEvents JieFangZhuKemu As Freedom.FKTextBox
+    Friend WithEvents lblMXkemu1 As Freedom.FKLable
+    Friend WithEvents lblZhukemu1 As Freedom.FKLable
+    Friend WithEvents lblMXkemu2 As Freedom.FKLable
+    Friend WithEvents lblZhuKemu2 As Freedom.FKLable
+    Friend WithEvents PingZhengHao As Freedom.FKTextBox
+    Friend WithEvents PingZhengZi As Freedom.FKComboBox
+    Friend WithEvents lblPzHao As Freedom.FKLable
+    Friend WithEvents dgvPZ As System.Windows.Forms.DataGridView
+    Friend WithEvents lblKuCun As System.Windows.Forms.Label
+    Friend WithEvents lblGongZi As System.Windows.Forms.Label
+    Friend WithEvents lblPZ As System.Windows.Forms.Label
+    Friend WithEvents ssZhuangtai As System.Windows.Forms.StatusStrip
+    Friend WithEvents tlp As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents dgvGongZi As System.Windows.Forms.DataGridView
+    Friend WithEvents dgvKuCun As System.Windows.Forms.DataGridView
+    Friend WithEvents GJ4 As System.Windows.Forms.ToolStrip
+    Friend WithEvents 显示凭证 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cbFPZHao As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents cbFBianHao As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripDropDownButton1 As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents 打印库存单证 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 打印工资单证 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 打印凭证 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pbDelete As System.Windows.Forms.PictureBox
+    Friend WithEvents zbmc As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents ToolStripStatusLabel3 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents JFYE As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tlpStatus As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents StatusStrip2 As System.Windows.Forms.StatusStrip
+    Friend WithEvents DFYE As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents cmsJFYE As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents JYE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents JFSL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdDFYE As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents DYE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DFSL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 预览 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents 打印 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 工具栏显示文字 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblBeiyong15 As Freedom.FKLable
+    Friend WithEvents BeiYong15 As Freedom.FKTextBox
+    Friend WithEvents lblBeiyong14 As Freedom.FKLable
+    Friend WithEvents BeiYong14 As Freedom.FKTextBox
+    Friend WithEvents lblBeiyong13 As Freedom.FKLable
+    Friend WithEvents BeiYong13 As Freedom.FKTextBox
+    Friend WithEvents lblBeiyong12 As Freedom.FKLable
+    Friend WithEvents BeiYong12 As Freedom.FKTextBox
+    Friend WithEvents lblBeiyong11 As Freedom.FKLable
+    Friend WithEvents BeiYong11 As Freedom.FKTextBox
+End Class

@@ -1,0 +1,49 @@
+Partial Class LANNEREN
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblBeiyong10 As Freedom.FKLable
+    Friend WithEvents BeiYong10 As Freedom.FKTextBox
+    Friend WithEvents lblBeiyong9 As Freedom.FKLable
+    Friend WithEvents BeiYong9 As Freedom.FKTextBox
+    Friend WithEvents lblBeiyong8 As Freedom.FKLable
+    Friend WithEvents BeiYong8 As Freedom.FKTextBox
+    Friend WithEvents lblBeiyong7 As Freedom.FKLable
+    Friend WithEvents BeiYong7 As Freedom.FKTextBox
+    Friend WithEvents lblBeiyong6 As Freedom.FKLable
+    Friend WithEvents BeiYong6 As Freedom.FKTextBox
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents CangKuID As System.Windows.Forms.ComboBox
+    Friend WithEvents 复制摘要 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents StatusStrip3 As System.Windows.Forms.StatusStrip
+    Friend WithEvents tssZhuangtai As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 不包括外存库 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 不包括废品库 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 第一工序 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents 第二工序 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents 第三工序 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents 第四工序 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lblBeiyong30 As Freedom.FKLable
+    Friend WithEvents lblBeiyong25 As Freedom.FKLable
+    Friend WithEvents lblBeiyong20 As Freedom.FKLable
+    Friend WithEvents Beiyong30 As Freedom.FKTextBox
+    Friend WithEvents Beiyong25 As Freedom.FKTextBox
+    Friend WithEvents Beiyong20 As Freedom.FKTextBox
+    Friend WithEvents lblBeiyong29 As Freedom.FKLable
+    Friend WithEvents lblBeiyong24 As Freedom.FKLable
+    Friend WithEvents Beiyong29 As Freedom.FKTextBox
+    Friend WithEvents Beiyong24 As Freedom.FKTextBox
+    Friend WithEvents lblBeiyong19 As Freedom.FKLable
+    Friend WithEvents lblBeiyong28 As Freedom.FKLable
+    Friend WithEvents Beiyong19 As Freedom.FKTextBox
+    Friend WithEvents lblBeiyong23 As Freedom.FKLable
+    Friend WithEvents Beiyong28 As Freedom.FKTextBox
+    Friend WithEvents lblBeiyong18 As Freedom.FKLable
+    Friend WithEvents Beiyong23 As Freedom.FKTextBox
+    Friend WithEvents lblBeiyong27 As Freedom.FKLable
+    Friend WithEvents Beiyong18 As Freedom.FKTextBox
+    Friend WithEvents lblBeiyong22 As Freedom.FKLable
+    Friend WithEvents Beiyong27 As Freedom.FKTextBox
+    Friend WithEvents lblBeiyong17 As Freedom.FKLable
+End Class

@@ -1,0 +1,60 @@
+Partial Class TelriLioMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Fkgns1 As FKGNS.myGNS
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents 系统设置 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 功能管理 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 证帐输出 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 期末处理 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 年度处理 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 重新登录 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 凭证类型设置 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 常用摘要定义 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 退出系统 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 新建功能 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 修改功能 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 导入功能 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 导出功能 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 功能设计帮助 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 总帐 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 总帐余额表 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 明细帐 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 日记帐 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 库存帐 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 库存余额表 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 库存明细帐 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 库存日记帐 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 库存报表 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 工资帐 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 工资余额表 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 工资明细帐 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 工资日记帐 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 综合查询 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 单证审核 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 期间记账 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 期末结帐 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 帐套打印 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 帮助 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 简介 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 使用流程 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 功能设计 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 注册 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 关于 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 功能树管理 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tslZHT As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tslYH As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tslZHQ As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents 高级功能 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 功能树 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 导入 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 库存结账 As System.Windows.Forms.ToolStripMenuItem
+
+End Class

@@ -1,0 +1,55 @@
+Partial Class TelriLioMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 帐库对账 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 生成转账凭证 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 工资结账 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 备份数据 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 恢复数据 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 用户管理 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 仓库定义 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 初始余额装入 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 科目余额装入 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 库存余额装入 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 企业资料设置 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 特殊用户设置 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 科目代码设置 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 初始工余额装入资 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 往来帐 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 往来余额表 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 往来明细账 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 往来日记账 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 往来报表 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 委外帐 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 委外余额表 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 委外明细账 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 委外日记账 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 报表树管理 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FKBBS As FKBBSGL.myBBS
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents 外存型号余额 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 初始委外余额装入 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 定制开发 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 四工序机工工资 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents msZDY As System.Windows.Forms.MenuStrip
+    Friend WithEvents tlpMainControl As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents 打造主界面 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlpDi As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents 管理员工具 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 其他功能 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 系统管理 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SQL语句工具 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 往来客户对账 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 期末审核 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 显示功能树 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 条形码保存 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 凭证处理 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 插入凭证 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 凭证整理 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 列表式凭证查询 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 三工序机工工资 As System.Windows.Forms.ToolStripMenuItem
+End Class
