@@ -98,6 +98,11 @@ Public Class FKCKDZ
         End If
         If myD01.Tables(0).Rows(0)("PZ") = True Then
             bXSHS = False
+            If myD01.Tables(0).Rows(0)("PZSQL").ToString = "" Then
+                dgvPZ.Tag = "*"
+            Else
+                dgvPZ.Tag = myD01.Tables(0).Rows(0)("PZSQL")
+            End If
             Select Case myD01.Tables(0).Rows(0)("PZSCFS")
                 Case 1
                     Dim JieCunFangVal As String
@@ -226,6 +231,10 @@ Continue1:
         End If
 Line0:
         myD02 = dbraw.Reader("select isnull(审核,'') from JiBenCaoZuo where BianHao='" & Bianhao.Replace("'", "''") & "' and 删除='false' and 审核<>''")
+        If myD02.Tables(0).Rows.Count > 0 Then
+            tssState.Text = "已审"
+            tssSHR.Text = myD02.Tables(0).Rows(0)(0).ToString
+        End If
 
     End Function
 
