@@ -30,7 +30,7 @@ Partial Public Class FreedomCore
         Return HDID
     End Function
 
-    Private Sub FreedomCore_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FreedomCore_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = myselfG.FKIcon
 
         ' sObjName must name a child of gbSelect before any handler runs, because every property

@@ -42,9 +42,11 @@ Namespace dradara
         '''<remarks/>
         Public Sub New()
             MyBase.New
-            ' The endpoint comes from the application-scoped web service URL setting, so it can be
-            ' changed in the config file. The assignment runs through the shadowed setter below.
-            Me.Url = Global.TelriLio.My.MySettings.Default.TelriLio_dradara_Service
+            ' The endpoint comes from the program's application-scoped setting TelriLio_dradara_Service,
+            ' so it can be changed in the config file. This one copy of the proxy is built into Freedom,
+            ' below TelriLio, so it reads that setting's section itself. The assignment runs through the
+            ' shadowed setter below.
+            Me.Url = CType(Global.System.Configuration.ConfigurationManager.GetSection("applicationSettings/TelriLio.My.MySettings"), Global.System.Configuration.ClientSettingsSection).Settings.Get("TelriLio_dradara_Service").Value.ValueXml.InnerText
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
                 Me.UseDefaultCredentials = true
                 ' The shadowed UseDefaultCredentials setter on the line above has just set the
