@@ -13,7 +13,7 @@ Public Class ImportOut
     ''' </summary>
     Public Sub New()
         '打开Excel
-        eApptype = Type.GetTypeFromProgID("Excel.Application")
+        eApptype = CreateObject("Excel.Application").GetType
         eApp = Activator.CreateInstance(eApptype)
 
     End Sub

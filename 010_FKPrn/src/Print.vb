@@ -15,7 +15,7 @@ Public Class Print
     Dim GongNengID As Integer
     Dim DanZhengType As Integer
     Dim SortCollumn As String
-    Dim eApptype As Type = Type.GetTypeFromProgID("Excel.Application")
+    Dim eApptype As Type = CreateObject("Excel.Application").GetType
     ''' <summary>
     ''' Excel is started as soon as a Print object is created, not when printing begins. closeExcel
     ''' ends it.
@@ -172,6 +172,10 @@ Public Class Print
     End Sub
     Public Sub printOUT()
         FillData(True)
+    End Sub
+    ''' <summary>Prints, as printOUT does: the callers print under this name.</summary>
+    Public Sub Print()
+        printOUT()
     End Sub
     ''' <summary>
     ''' Each pass copies row iIndex and inserts the copy at iIndex, pushing the rows below down.

@@ -799,7 +799,7 @@ Public Class VALRADORPrint
     End Sub
 
     Dim sSaveFile As String = ""
-    Dim eApptype As Type = Type.GetTypeFromProgID("Excel.Application")
+    Dim eApptype As Type = CreateObject("Excel.Application").GetType
     ''' <summary>
     ''' Excel is started late-bound from its ProgID when the form is created. openExcel starts it
     ''' again after closeExcel has set eApp to Nothing.

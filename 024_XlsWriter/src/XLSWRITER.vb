@@ -13,7 +13,7 @@ Public Class XLSWRITER
 
 
     Public Sub New()
-        eApptype = Type.GetTypeFromProgID("Excel.Application")
+        eApptype = CreateObject("Excel.Application").GetType
         eApp = Activator.CreateInstance(eApptype)
 
     End Sub
