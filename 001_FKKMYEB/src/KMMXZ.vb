@@ -11,6 +11,8 @@ Imports FKXSLie
 Imports WELVIREN
 
 Public Class KMMXZ
+    ''' <summary>A condition added to the accounts offered, e.g. " and HSLBWL='true'" for the 往来 ledgers.</summary>
+    Protected Friend sKMTJ As String = ""
     Dim iCNian As Integer
     Dim iCYue As Integer
     Dim iCYue2 As Integer
@@ -45,6 +47,7 @@ Public Class KMMXZ
     Private Sub setCase()
 
         Dim maform As New MXTJ()
+        maform.sKMTJ = sKMTJ
         If maform.ShowDialog() = Windows.Forms.DialogResult.OK Then
             bXSSLLie = maform.myXSSL.Checked
             FillDG(maform.myKMDM.Text, maform.myNian.Value, maform.myYue.Value, maform.myYue2.Value, maform.myWJZ.Checked, bXSSLLie)
@@ -149,9 +152,14 @@ Public Class KMMXZ
                      & "from KMYE  where NIAN=" & iNian & " and KMDM='" & sKMDMSql & "'"
 
                 Else
-                    sSQLc = "select isNull( ncjfsl , 0 ) as 借方数量, case when  isNull( ncjfsl , 0 )=0 then 0 else ncjfye /ncjfsl end  AS 借方单价, isNull( ncjfye, 0 ) as 借方金额, " _
-                    & "isNull( ncdfsl, 0 ) as 贷方数量, case when  isNull( ncdfsl, 0 )=0 then 0 else isNull( ncdfye, 0 )/isNull( ncdfsl, 0 ) end  AS 贷方单价, isNull( ncdfye, 0 ) as 贷方金额 " _
-                    & "from KMYE  where NIAN=" & iNian & " and KMDM='" & sKMDMSql & "'"
+                    ' After January the opening adds the months before the start month, which iniKMYEB keeps in KMYE.
+                    Dim sQC() As String = {"isNull( ncjfsl , 0 )", "isNull( ncjfye, 0 )", "isNull( ncdfsl, 0 )", "isNull( ncdfye, 0 )"}
+                    For m As Integer = 1 To j - 1
+                        sQC(0) &= "+isNull( jfsl" & m & ", 0 )" : sQC(1) &= "+isNull( jfje" & m & ", 0 )"
+                        sQC(2) &= "+isNull( dfsl" & m & ", 0 )" : sQC(3) &= "+isNull( dfje" & m & ", 0 )"
+                    Next
+                    sSQLc = "select " & sQC(0) & " as 借方数量, 0 AS 借方单价, " & sQC(1) & " as 借方金额, " & sQC(2) & " as 贷方数量, 0 AS 贷方单价, " & sQC(3) & " as 贷方金额 " _
+                        & "from KMYE  where NIAN=" & iNian & " and KMDM='" & sKMDMSql & "'"
                 End If
 
                 Try
@@ -512,10 +520,10 @@ Public Class KMMXZ
         ' Users with level 4 or above see every enabled account. Other users see only codes up to
         ' '1121', compared as strings.
         If dtYongHuJiBie.Tables(0).Rows(0).Item(0) >= 4 Then
-            dstC = myasar.Reader("select KMDM + '   ' + KMMC from KMDM where  sfjy='n' and Nian=" _
+            dstC = myasar.Reader("select KMDM + '   ' + KMMC from KMDM where  sfjy='n'" & sKMTJ & " and Nian=" _
                     & iCNian & " order by KMDM")
         Else
-            dstC = myasar.Reader("select KMDM + '   ' + KMMC from KMDM where  sfjy='n' and kmdm <='1121' and Nian=" _
+            dstC = myasar.Reader("select KMDM + '   ' + KMMC from KMDM where  sfjy='n'" & sKMTJ & " and kmdm <='1121' and Nian=" _
                     & iCNian & " order by KMDM")
         End If
         For i As Integer = 0 To dstC.Tables(0).Rows.Count - 1
@@ -537,6 +545,7 @@ Public Class KMMXZ
 
     Private Sub 日记帐_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 日记帐.Click
         Dim kmrjz As New KMRJZ(True)
+        kmrjz.sKMTJ = sKMTJ
         ' Uses the account and range last passed to FillDG.
         kmrjz.FillDG(sKMDMMX, iCNian, iCYue, iCYue2, True, False, False)
         kmrjz.ShowDialog()
@@ -574,7 +583,7 @@ Public Class KMMXZ
         Else
             sFlt = " sfjy='n' and kmdm <='1121' "
         End If
-        Dim sFrm As New FKXKM(sFlt, False, True)
+        Dim sFrm As New FKXKM(sFlt & sKMTJ, False, True)
         sFrm.sKey = tscKMDM.Text
         sFrm.ShowDialog()
         tscKMDM.Text = sFrm.myKM.sKMDM & "   " & sFrm.myKM.sKMMC

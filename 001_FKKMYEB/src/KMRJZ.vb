@@ -1,6 +1,8 @@
 Imports FKG
 
 Public Class KMRJZ
+    ''' <summary>A condition added to the accounts offered, e.g. " and HSLBWL='true'" for the 往来 ledgers.</summary>
+    Protected Friend sKMTJ As String = ""
     Private iCNian As Integer
     Private iCYue As Integer
     Private iCYue2 As Integer
@@ -32,6 +34,7 @@ Public Class KMRJZ
     End Sub
     Private Sub setCase()
         Dim TS As New RJTJ
+        TS.sKMTJ = sKMTJ
         If TS.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Me.bXSSLLie = TS.myXSSL.Checked
             ' FillDG must run before FilltscKM, which reads the iCNian value that FillDG sets.
@@ -128,8 +131,14 @@ Public Class KMRJZ
                 If JFSH = 1 Then
                     sCMD = "select isNull( ncjfsl , 0 ) as 借方数量, case when  isNull( ncjfsl , 0 )=0 then 0 else ncjfye /ncjfsl end  AS 借方单价, isNull( ncjfye, 0 ) as 借方金额, isNull( ncdfsl, 0 ) as 贷方数量, case when  isNull( ncdfsl, 0 )=0 then 0 else isNull( ncdfye, 0 )/isNull( ncdfsl, 0 ) end  AS 贷方单价, isNull( ncdfye, 0 ) as 贷方金额 from KMYE  where NIAN=" & iNian & " and KMDM='" & sKMDMSQL & "'"
                 Else
-
-                    sCMD = "select isNull( ncjfsl , 0 ) as 借方数量, case when  isNull( ncjfsl , 0 )=0 then 0 else ncjfye /ncjfsl end  AS 借方单价, isNull( ncjfye, 0 ) as 借方金额, isNull( ncdfsl, 0 ) as 贷方数量, case when  isNull( ncdfsl, 0 )=0 then 0 else isNull( ncdfye, 0 )/isNull( ncdfsl, 0 ) end  AS 贷方单价, isNull( ncdfye, 0 ) as 贷方金额 from KMYE  where NIAN=" & iNian & " and KMDM='" & sKMDMSQL & "'"
+                    ' After January the opening adds the months before the start month, which iniKMYEB keeps in KMYE.
+                    Dim sQC() As String = {"isNull( ncjfsl , 0 )", "isNull( ncjfye, 0 )", "isNull( ncdfsl, 0 )", "isNull( ncdfye, 0 )"}
+                    For m As Integer = 1 To JFSH - 1
+                        sQC(0) &= "+isNull( jfsl" & m & ", 0 )" : sQC(1) &= "+isNull( jfje" & m & ", 0 )"
+                        sQC(2) &= "+isNull( dfsl" & m & ", 0 )" : sQC(3) &= "+isNull( dfje" & m & ", 0 )"
+                    Next
+                    sCMD = "select " & sQC(0) & " as 借方数量, 0 AS 借方单价, " & sQC(1) & " as 借方金额, " & sQC(2) & " as 贷方数量, 0 AS 贷方单价, " & sQC(3) & " as 贷方金额 " _
+                        & "from KMYE  where NIAN=" & iNian & " and KMDM='" & sKMDMSQL & "'"
                 End If
 
                 Try
@@ -482,9 +491,9 @@ Public Class KMRJZ
         ' passes but '11210101' and '2001' do not. getKMDM applies the same rule, so both lists
         ' should stay in step.
         If myRW.Reader("select YongHuJiBie from YongHu where YongHuID=" & myselfG.YongHuID).Tables(0).Rows(0).Item(0) >= 4 Then
-            ds = myRW.Reader("select KMDM + '   ' + KMMC from KMDM where  sfjy='n' and Nian=" & iCNian & " order by KMDM")
+            ds = myRW.Reader("select KMDM + '   ' + KMMC from KMDM where  sfjy='n'" & sKMTJ & " and Nian=" & iCNian & " order by KMDM")
         Else
-            ds = myRW.Reader("select KMDM + '   ' + KMMC from KMDM where  sfjy='n' and kmdm <='1121' and Nian=" & iCNian & " order by KMDM")
+            ds = myRW.Reader("select KMDM + '   ' + KMMC from KMDM where  sfjy='n'" & sKMTJ & " and kmdm <='1121' and Nian=" & iCNian & " order by KMDM")
         End If
         Dim i As Integer
         For i = 0 To ds.Tables(0).Rows.Count - 1
@@ -506,6 +515,7 @@ Public Class KMRJZ
     End Sub
     Private Sub 明细账_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 明细账.Click
         Dim rj As New KMMXZ(True)
+        rj.sKMTJ = sKMTJ
         ' sKMDMRJ follows the last load, including combo switches.
         Call rj.FillDG(Me.sKMDMRJ, iCNian, iCYue, iCYue2)
         rj.ShowDialog()
@@ -542,7 +552,7 @@ Public Class KMRJZ
         Else
             sTempSQL = " sfjy='n' and kmdm <='1121' "
         End If
-        Dim KM As New WELVIREN.FKXKM(sTempSQL, False, True)
+        Dim KM As New WELVIREN.FKXKM(sTempSQL & sKMTJ, False, True)
         KM.sKey = tscKMDM.Text
         KM.ShowDialog()
         tscKMDM.Text = KM.myKM.sKMDM & "   " & KM.myKM.sKMMC

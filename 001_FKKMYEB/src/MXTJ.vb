@@ -1,4 +1,6 @@
 Public Class MXTJ
+    ''' <summary>A condition added to the accounts offered, e.g. " and HSLBWL='true'" for the 往来 ledgers.</summary>
+    Friend sKMTJ As String = ""
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         ' The start month must not fall before the books' start date. With a start of March 2010,
@@ -67,7 +69,7 @@ Public Class MXTJ
             End If
 
         End If
-        Dim sKMQM As String = FKF.FKF.getKMQM(" KMDM.SFJY='n' and KMDM='" & Replace(myKMDM.Text, "'", "''") & "'", False)
+        Dim sKMQM As String = FKF.FKF.getKMQM(" KMDM.SFJY='n' and KMDM='" & Replace(myKMDM.Text, "'", "''") & "'" & sKMTJ, False)
 
         ' An unknown or disabled code opens the lookup instead of being refused.
         If sKMQM = "" Then
@@ -90,11 +92,11 @@ Public Class MXTJ
         Dim myl As WELVIREN.FKXKM
         Dim myReader As New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasR)
         If myReader.Reader("select YongHuJiBie from YongHu where YongHuID=" & FKG.myselfG.YongHuID).Tables(0).Rows(0).Item(0) >= 4 Then
-            myl = New WELVIREN.FKXKM(" sfjy='n'", False, True)
+            myl = New WELVIREN.FKXKM(" sfjy='n'" & sKMTJ, False, True)
             myl.sKey = myKMDM.Text
             myl.ShowDialog()
         Else
-            myl = New WELVIREN.FKXKM(" sfjy='n' and KMDM<='1121'", False, True)
+            myl = New WELVIREN.FKXKM(" sfjy='n' and KMDM<='1121'" & sKMTJ, False, True)
             myl.sKey = myKMDM.Text
             myl.ShowDialog()
         End If

@@ -2,6 +2,8 @@ Imports System.ComponentModel
 Imports FKG
 
 Public Class RJTJ
+    ''' <summary>A condition added to the accounts offered, e.g. " and HSLBWL='true'" for the 往来 ledgers.</summary>
+    Friend sKMTJ As String = ""
     ''' <summary>
     ''' Set only after an account comes from the picker, so the next Validating skips its lookup;
     ''' any key release in the code box clears it.
@@ -86,7 +88,7 @@ Public Class RJTJ
                 End If
             End If
 
-            Dim sKMQM As String = FKF.FKF.getKMQM(" sfjy='n' and KMDM='" & myKMDM.Text.Replace("'", "''") & "'", False)
+            Dim sKMQM As String = FKF.FKF.getKMQM(" sfjy='n' and KMDM='" & myKMDM.Text.Replace("'", "''") & "'" & sKMTJ, False)
             ' An unknown code, or one excluded by the filter, opens the picker instead.
             If sKMQM = "" Then
                 Call getKMDM()
@@ -119,11 +121,11 @@ Public Class RJTJ
 
         If myReader2.Reader("select YongHuJiBie from YongHu " & _
                                         "where YongHuID=" & myselfG.YongHuID).Tables(0).Rows(0)(0) >= 4 Then
-            myKMDMChange = New WELVIREN.FKXKM(" sfjy='n'", False, True)
+            myKMDMChange = New WELVIREN.FKXKM(" sfjy='n'" & sKMTJ, False, True)
             myKMDMChange.sKey = myKMDM.Text
             myKMDMChange.ShowDialog()
         Else
-            myKMDMChange = New WELVIREN.FKXKM(" sfjy='n' and KMDM<='1121'", False, True)
+            myKMDMChange = New WELVIREN.FKXKM(" sfjy='n' and KMDM<='1121'" & sKMTJ, False, True)
             myKMDMChange.sKey = myKMDM.Text
             myKMDMChange.ShowDialog()
         End If

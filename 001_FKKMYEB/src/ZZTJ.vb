@@ -4,6 +4,8 @@ Imports FKF.FKF
 Imports WELVIREN
 
 Public Class ZZTJ
+    ''' <summary>A condition added to the accounts offered, e.g. " and HSLBWL='true'" for the 往来 ledgers.</summary>
+    Friend sKMTJ As String = ""
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         ' Refuses a start earlier than the opening month. With books opened 2015-07: 2015-06 is
@@ -33,7 +35,7 @@ Public Class ZZTJ
         Dim mdbR As New MDBReadWrite.MDBReadWrite(asasR)
         ' Ordered by code so the first row is the lowest account code and the last row the
         ' highest.
-        myKMMRow = mdbR.Reader("select KMDM from KMDM where sfjy='n' and nian=" & NianFen & " order by KMDM")
+        myKMMRow = mdbR.Reader("select KMDM from KMDM where sfjy='n'" & sKMTJ & " and nian=" & NianFen & " order by KMDM")
         ' An empty account list makes Rows(0) throw, which is caught here, so the range boxes stay
         ' blank.
         Try
@@ -106,11 +108,11 @@ Public Class ZZTJ
         Dim myform As FKXKM
         Dim mdbR As New MDBReadWrite.MDBReadWrite(asasR)
         If mdbR.Reader("select YongHuJiBie from YongHu where YongHuID=" & YongHuID).Tables(0).Rows(0).Item(0) >= 4 Then
-            myform = New FKXKM(" sfjy='n'", False, True)
+            myform = New FKXKM(" sfjy='n'" & sKMTJ, False, True)
             myform.sKey = CType(sender, TextBox).Text
             myform.ShowDialog()
         Else
-            myform = New FKXKM(" sfjy='n' and KMDM<='1121'", False, True)
+            myform = New FKXKM(" sfjy='n' and KMDM<='1121'" & sKMTJ, False, True)
             myform.sKey = CType(sender, TextBox).Text
             myform.ShowDialog()
         End If

@@ -373,7 +373,7 @@ Partial Public Class TelriLioMain
     End Sub
 
     Public Sub 科目余额装入_Click(ByVal sender As Object, ByVal e As EventArgs) Handles 科目余额装入.Click
-        Dim myiniKMYEB As New FKWLYEB.iniKMYEB
+        Dim myiniKMYEB As New FKKMYEB.iniKMYEB
         myiniKMYEB.ShowDialog()
     End Sub
 
