@@ -105,9 +105,29 @@ Public Class Workbook
     End Function
 
     Friend Sub WriteTo(ByVal sPath As String)
+        File.WriteAllBytes(sPath, Bytes())
+    End Sub
+
+    Friend Function Bytes() As Byte()
         Using ms As New MemoryStream()
             Book.Write(ms)
-            File.WriteAllBytes(sPath, ms.ToArray())
+            Return ms.ToArray()
+        End Using
+    End Function
+
+    ''' <summary>The devices (printer, preview, screen): the workbook is written to
+    ''' &lt;program folder&gt;\sFolder\sName_&lt;n&gt; with the first free n.</summary>
+    Friend Shared Sub ToDevice(ByVal sFolder As String, ByVal sName As String, ByVal wb As IWorkbook)
+        Dim sDir As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, sFolder)
+        Directory.CreateDirectory(sDir)
+        Dim sExt As String = If(TypeOf wb Is HSSFWorkbook, ".xls", ".xlsx")
+        Dim n As Integer = 1
+        While File.Exists(Path.Combine(sDir, sName & "_" & n & sExt))
+            n += 1
+        End While
+        Using ms As New MemoryStream()
+            wb.Write(ms)
+            File.WriteAllBytes(Path.Combine(sDir, sName & "_" & n & sExt), ms.ToArray())
         End Using
     End Sub
 

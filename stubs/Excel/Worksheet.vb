@@ -95,27 +95,12 @@ Public Class Worksheet
     End Sub
 
     Private Sub ToDevice(ByVal sFolder As String)
-        Dim sDir As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, sFolder)
-        Directory.CreateDirectory(sDir)
-        Dim bytes As Byte()
-        Using ms As New MemoryStream()
-            Book.Book.Write(ms)
-            bytes = ms.ToArray()
-        End Using
-        Dim page As IWorkbook = WorkbookFactory.Create(New MemoryStream(bytes))
+        Dim page As IWorkbook = WorkbookFactory.Create(New MemoryStream(Book.Bytes()))
         Dim iKeep As Integer = Index
         For i As Integer = page.NumberOfSheets - 1 To 0 Step -1
             If i <> iKeep Then page.RemoveSheetAt(i)
         Next
-        Dim sBase As String = Path.Combine(sDir, Path.GetFileNameWithoutExtension(Book.Name) & "_" & Sheet.SheetName & "_")
-        Dim n As Integer = 1
-        While File.Exists(sBase & n & Book.Extension())
-            n += 1
-        End While
-        Using ms As New MemoryStream()
-            page.Write(ms)
-            File.WriteAllBytes(sBase & n & Book.Extension(), ms.ToArray())
-        End Using
+        Workbook.ToDevice(sFolder, Path.GetFileNameWithoutExtension(Book.Name) & "_" & Sheet.SheetName, page)
     End Sub
 End Class
 
