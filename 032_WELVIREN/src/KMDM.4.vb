@@ -194,7 +194,7 @@ Partial Public Class KMDM
         InitializeComponent()
         ' 在 InitializeComponent() 调用之后添加任何初始化。
         sXSCase = sCase
-        Dim swb As New WELVIREN.dradara.Service
+        Dim swb As New Freedom.dradara.Service
         Dim Result As String = swb.HelloWorld(getToken(MCO(CPUID, HID)))
         If Result = "" Then
             Try
