@@ -102,3 +102,105 @@ Public Class SharedLibTests
     End Sub
 
 End Class
+
+''' <summary>The shared libraries on the database: the account helpers (FKF) and the report conditions (FKBBCS).</summary>
+Public Class SharedLibDbTests
+
+    Private Shared Sub LogIn2031()
+        DbTest.LogIn(New Date(2031, 3, 15))
+        FKG.myselfG.sKMJS = "4222"
+        FKG.myselfG.iNianFenWeiShu = 4
+        FKG.myselfG.iBianHaoWeiShu = 4
+    End Sub
+
+    <Fact>
+    Public Sub AccountsAreFoundInTheChartOfTheCurrentYear()
+        LogIn2031()
+        DbTest.Exec("delete from KMDM where KMDM like '1002%' and Nian>=2030")
+        DbTest.Exec("insert into KMDM (KMDM,Nian,KMMC,KMQM) values ('1002',2031,'银行存款','银行存款'),('100201',2031,'工行','银行存款_工行'),('100202',2030,'农行','银行存款_农行')")
+        Dim sQM As String = FKF.FKF.getKMQM(" KMDM='100201'", True)
+        Assert.Equal("100201   银行存款_工行", sQM)
+        Assert.Equal("100201", FKF.FKF.getKMDMfromQM(sQM, " "))
+        Assert.Equal("银行存款_工行", FKF.FKF.getKMQM(" KMDM='100201'", False))
+        Assert.Equal("100201   工行", FKF.FKF.getKMMC(" KMDM='100201'", True))
+        Assert.Equal("", FKF.FKF.getKMQM(" KMDM='100202'", True))
+        Assert.True(FKF.FKF.isMJKM("100201"))
+        Assert.False(FKF.FKF.isMJKM("1002"))
+        Assert.False(FKF.FKF.isMJKM("100202"))
+        Assert.Equal("1002", FKF.FKF.getSJKM("100201"))
+        Assert.Equal("", FKF.FKF.getSJKM("1002"))
+        Assert.True(FKF.FKF.YanZhengKMDM("100201"))
+        Assert.False(FKF.FKF.YanZhengKMDM("10020"))
+        Assert.False(FKF.FKF.YanZhengKMDM("10a201"))
+    End Sub
+
+    <Fact>
+    Public Sub NextDocumentNumberFollowsTheLiveDocumentsOfThePeriod()
+        LogIn2031()
+        DbTest.Exec("delete from JiBenCaoZuo where Nian=2031")
+        For Each o As Object() In {New Object() {"CK2031030007", False}, New Object() {"CK2031030009", True}, New Object() {"CK2031040011", False}, New Object() {"XS2031030020", False}}
+            DbTest.Exec("insert into JiBenCaoZuo (A_GNSID,Nian,Yue,BianHao,删除) values (1,2031,3,?,?)", o(0), o(1))
+        Next
+        Assert.Equal("CK2031030008", FKF.FKF.AutoBianHao("CK"))
+        Assert.Equal("RK2031030001", FKF.FKF.AutoBianHao("RK"))
+    End Sub
+
+    Private Shared Sub Stock()
+        DbTest.Exec("delete from KuCun where 年份=2031")
+        For Each o As Object() In {New Object() {"1403", New Date(2031, 3, 5), 5}, New Object() {"1403", New Date(2031, 4, 2), 7}, New Object() {"1405", New Date(2031, 3, 10), 9}}
+            DbTest.Exec("insert into KuCun (年份,月份,编号,日期,科目,借方数量) values (2031,?,'T1',?,?,?)", CDate(o(1)).Month, o(1), o(0), o(2))
+        Next
+    End Sub
+
+    Private Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal sName As String) As T
+        Return CType(f.Controls.Find(sName, True)(0), T)
+    End Function
+
+    <Fact>
+    Public Sub ReportConditionsAreKeptAndFilterTheRun()
+        UI.Reset()
+        LogIn2031()
+        Stock()
+        DbTest.Exec("delete from ZDYBB where ConText='测试明细报表'")
+        DbTest.Exec("insert into ZDYBB (ConText,ParentID,isBaoBiao,isMingXi,Biao,Lie,MRTiaoJian,LieSetup) values ('测试明细报表',1,true,true,'库存表','科目DM,借方数量',' 借方数量 大于 0 ','-1,科目,,,-1,数量,,')")
+        Using f As New FKBBCS.FKBBCS("测试明细报表", "库存表")
+            f.Show()
+            Ctl(Of DataGridView)(f, "dgvTJ").Rows.Add("科目DM", "等于", "1403")
+            Ctl(Of Button)(f, "btnSave").PerformClick()
+            Assert.Contains("筛选条件已保存！", UI.Messages)
+        End Using
+        Assert.Equal("科目DM" & vbTab & "等于" & vbTab & "1403", DbTest.Rows("select YHKJTJ from ZDYBB where ConText='测试明细报表'").Rows(0)(0))
+        Using f As New FKBBCS.FKBBCS("测试明细报表", "库存表")
+            f.Show()
+            Ctl(Of Button)(f, "btnRun").PerformClick()
+            Dim dgv As DataGridView = Ctl(Of DataGridView)(f, "dgv")
+            Assert.Equal(1, dgv.Rows.Count)
+            Assert.Equal("1403", dgv.Rows(0).Cells(0).Value.ToString)
+            Assert.Equal(5D, CDec(dgv.Rows(0).Cells(1).Value))
+            Assert.Equal("数量", dgv.Columns(1).HeaderText)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub QueryReportTakesTheRangeAtItsMarks()
+        ' a report saved by 功能查询: a whole query, quotes stored as ", FK_… marks for the range and the year
+        UI.Reset()
+        LogIn2031()
+        Stock()
+        DbTest.Exec("delete from ZDYBB where ConText='测试期初报表'")
+        DbTest.Exec("insert into ZDYBB (ConText,ParentID,isBaoBiao,isMingXi,Biao,Lie,MRTiaoJian) values ('测试期初报表',1,true,false,'库存表',?,'')",
+                    "select '1' as isMJKM,科目DM,sum(借方数量) as 期初数量 from 库存表 where 年份=FK_QCQM_YHDYKMDMNFCASE and 科目DM<>""1401"" FK_QCQM_QC_YHDYCASE group by 科目DM order by 科目DM")
+        Using f As New FKBBCS.FKBBCS("测试期初报表", "库存表")
+            f.Show()
+            Ctl(Of DateTimePicker)(f, "dtpMin").Value = New Date(2031, 4, 1)
+            Ctl(Of DateTimePicker)(f, "dtpMax").Value = New Date(2031, 4, 30)
+            Ctl(Of DataGridView)(f, "dgvTJ").Rows.Add("借方数量", "小于", "8")
+            Ctl(Of Button)(f, "btnRun").PerformClick()
+            Dim dgv As DataGridView = Ctl(Of DataGridView)(f, "dgv")
+            Assert.Equal(1, dgv.Rows.Count)
+            Assert.Equal("科目DM", dgv.Columns(0).Name)
+            Assert.Equal(5D, CDec(dgv.Rows(0).Cells(1).Value))
+        End Using
+    End Sub
+
+End Class
