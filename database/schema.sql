@@ -953,3 +953,90 @@ CREATE VIEW "库存余额表" AS
     SELECT kmdm AS "科目代码", nian AS "年份", cangkuid AS "仓库编号",
            ncjfsl AS "年初借方数量", ncdfsl AS "年初贷方数量", ncjfye AS "年初借方余额", ncdfye AS "年初贷方余额"
       FROM kcye;
+
+-- ---- stored procedures of the stock and outsourcing ledgers ------------------------------------
+
+-- 库存余额表 (ELNOTIX.KCYE): the leaf stock accounts (KMDM.HSLBKC, SFMJ) of the range in year iNian,
+-- for month iYue: the opening (KCYE's year opening plus the movements before the month), the month's
+-- receipts and issues, the balance, and the year's receipts and issues so far. sCangku and sCangkuID
+-- are the caller's warehouse conditions, written on 库存表.仓库 and on KCYE.CangKuID.
+CREATE OR REPLACE FUNCTION KCYEB(iNian integer, iYue integer, sMinKM text, sMaxKM text, sCangku text, sCangkuID text)
+RETURNS TABLE (科目代码 text, 科目名称 text, "isMJKM" text, 单位 text,
+  期初数量 numeric, 期初金额 numeric, 入库数量 numeric, 入库金额 numeric, 出库数量 numeric, 出库金额 numeric,
+  结余数量 numeric, 结余金额 numeric, 累计入库数量 numeric, 累计入库金额 numeric, 累计出库数量 numeric, 累计出库金额 numeric)
+LANGUAGE plpgsql AS $f$
+BEGIN
+  RETURN QUERY EXECUTE format($q$
+    SELECT k.kmdm::text, k.kmmc::text, 'true'::text, k.sldw::text,
+      y.sl + m.qsl, y.je + m.qje, m.rsl, m.rje, m.csl, m.cje,
+      y.sl + m.qsl + m.rsl - m.csl, y.je + m.qje + m.rje - m.cje, m.lrsl, m.lrje, m.lcsl, m.lcje
+    FROM kmdm k,
+      LATERAL (SELECT coalesce(sum(ncjfsl - ncdfsl), 0) AS sl, coalesce(sum(ncjfye - ncdfye), 0) AS je
+               FROM kcye WHERE kcye.kmdm = k.kmdm AND kcye.nian = $1 %s) y,
+      LATERAL (SELECT
+          coalesce(sum(CASE WHEN 月份 < $2 THEN 借方数量 - 贷方数量 END), 0) AS qsl,
+          coalesce(sum(CASE WHEN 月份 < $2 THEN 借方金额 - 贷方金额 END), 0) AS qje,
+          coalesce(sum(CASE WHEN 月份 = $2 THEN 借方数量 END), 0) AS rsl,
+          coalesce(sum(CASE WHEN 月份 = $2 THEN 借方金额 END), 0) AS rje,
+          coalesce(sum(CASE WHEN 月份 = $2 THEN 贷方数量 END), 0) AS csl,
+          coalesce(sum(CASE WHEN 月份 = $2 THEN 贷方金额 END), 0) AS cje,
+          coalesce(sum(借方数量), 0) AS lrsl, coalesce(sum(借方金额), 0) AS lrje,
+          coalesce(sum(贷方数量), 0) AS lcsl, coalesce(sum(贷方金额), 0) AS lcje
+        FROM 库存表 WHERE 科目DM = k.kmdm AND 年份 = $1 AND 月份 <= $2 %s) m
+    WHERE k.nian = $1 AND k.hslbkc = 'true' AND k.sfmj = 'true'
+      AND k.kmdm >= $3 AND (k.kmdm <= $4 OR k.kmdm LIKE $4 || '%%')
+    ORDER BY k.kmdm$q$, sCangkuID, sCangku)
+  USING iNian, iYue, sMinKM, sMaxKM;
+END
+$f$;
+
+-- The same for the parent accounts of the range (isMJKM 'false'): the sums of their leaf accounts.
+CREATE OR REPLACE FUNCTION KCYEB_FMJ(iNian integer, iYue integer, sMinKM text, sMaxKM text, sCangku text, sCangkuID text)
+RETURNS TABLE (科目代码 text, 科目名称 text, "isMJKM" text, 单位 text,
+  期初数量 numeric, 期初金额 numeric, 入库数量 numeric, 入库金额 numeric, 出库数量 numeric, 出库金额 numeric,
+  结余数量 numeric, 结余金额 numeric, 累计入库数量 numeric, 累计入库金额 numeric, 累计出库数量 numeric, 累计出库金额 numeric)
+LANGUAGE sql AS $f$
+  SELECT p.kmdm::text, p.kmmc::text, 'false', p.sldw::text,
+    sum(l.期初数量), sum(l.期初金额), sum(l.入库数量), sum(l.入库金额), sum(l.出库数量), sum(l.出库金额),
+    sum(l.结余数量), sum(l.结余金额), sum(l.累计入库数量), sum(l.累计入库金额), sum(l.累计出库数量), sum(l.累计出库金额)
+  FROM kmdm p JOIN KCYEB($1, $2, $3, $4, $5, $6) l ON l.科目代码 LIKE p.kmdm || '%'
+  WHERE p.nian = $1 AND p.hslbkc = 'true' AND p.sfmj = 'false'
+    AND p.kmdm >= $3 AND (p.kmdm <= $4 OR p.kmdm LIKE $4 || '%')
+  GROUP BY p.kmdm, p.kmmc, p.sldw
+  ORDER BY p.kmdm
+$f$;
+
+-- 外存型号余额 (FKWWYEB.WWXHYE): the leaf stock accounts (models) of the range held by the
+-- outsourcing partners whose codes match sWWKHDM (a LIKE pattern), in year iNian and month iYue:
+-- WeiWaiYE's year opening plus the partners' GongZi movements on the model (对应科目) before the
+-- month, the month's and the year's movements, and the closing balance; a balance stands on the
+-- debit side when positive and on the credit side when negative.
+CREATE OR REPLACE FUNCTION WWXHYEB(iNian integer, iYue integer, sMinKM text, sMaxKM text, sWWKHDM text)
+RETURNS TABLE (科目代码 text, 科目名称 text,
+  借方期初数量 numeric, 借方期初余额 numeric, 贷方期初数量 numeric, 贷方期初余额 numeric,
+  借方发生数量 numeric, 借方发生金额 numeric, 贷方发生数量 numeric, 贷方发生金额 numeric,
+  借方累计数量 numeric, 借方累计金额 numeric, 贷方累计数量 numeric, 贷方累计金额 numeric,
+  借方期末数量 numeric, 借方期末余额 numeric, 贷方期末数量 numeric, 贷方期末余额 numeric)
+LANGUAGE sql AS $f$
+  SELECT k.kmdm::text, k.kmmc::text,
+    greatest(y.sl + g.qsl, 0), greatest(y.je + g.qje, 0), greatest(-y.sl - g.qsl, 0), greatest(-y.je - g.qje, 0),
+    g.jsl, g.jje, g.dsl, g.dje, g.ljsl, g.ljje, g.ldsl, g.ldje,
+    greatest(y.sl + g.qsl + g.jsl - g.dsl, 0), greatest(y.je + g.qje + g.jje - g.dje, 0),
+    greatest(g.dsl - g.jsl - y.sl - g.qsl, 0), greatest(g.dje - g.jje - y.je - g.qje, 0)
+  FROM kmdm k,
+    LATERAL (SELECT coalesce(sum(ncjfsl - ncdfsl), 0) AS sl, coalesce(sum(ncjfye - ncdfye), 0) AS je
+             FROM weiwaiye w WHERE w.kmdm = k.kmdm AND w.nian = iNian AND w.wwkhdm LIKE sWWKHDM) y,
+    LATERAL (SELECT
+        coalesce(sum(CASE WHEN 月份 < iYue THEN 借方数量 - 贷方数量 END), 0) AS qsl,
+        coalesce(sum(CASE WHEN 月份 < iYue THEN 借方金额 - 贷方金额 END), 0) AS qje,
+        coalesce(sum(CASE WHEN 月份 = iYue THEN 借方数量 END), 0) AS jsl,
+        coalesce(sum(CASE WHEN 月份 = iYue THEN 借方金额 END), 0) AS jje,
+        coalesce(sum(CASE WHEN 月份 = iYue THEN 贷方数量 END), 0) AS dsl,
+        coalesce(sum(CASE WHEN 月份 = iYue THEN 贷方金额 END), 0) AS dje,
+        coalesce(sum(借方数量), 0) AS ljsl, coalesce(sum(借方金额), 0) AS ljje,
+        coalesce(sum(贷方数量), 0) AS ldsl, coalesce(sum(贷方金额), 0) AS ldje
+      FROM gongzi WHERE 对应科目 = k.kmdm AND 科目 LIKE sWWKHDM AND 年份 = iNian AND 月份 <= iYue) g
+  WHERE k.nian = iNian AND k.hslbkc = 'true' AND k.sfmj = 'true'
+    AND k.kmdm >= sMinKM AND (k.kmdm <= sMaxKM OR k.kmdm LIKE sMaxKM || '%')
+  ORDER BY k.kmdm
+$f$;
