@@ -1040,3 +1040,37 @@ LANGUAGE sql AS $f$
     AND k.kmdm >= sMinKM AND (k.kmdm <= sMaxKM OR k.kmdm LIKE sMaxKM || '%')
   ORDER BY k.kmdm
 $f$;
+
+-- ---- stored procedure of 往来客户对账 ------------------------------------------------------------
+
+-- 往来客户对账 (WLKHDZH.FKWLKHDZH): the partner KHDM's vouchers dated sMinDate to sMaxDate, as five
+-- results: 0 销售 (its debits on documents that moved stock, 库存表), 1 收款 (its credits on the
+-- others), 2 采购 (its credits on documents that moved stock), 3 付款 (its debits on the others),
+-- 4 the balance: the last reconciled balance ShangCiYuE (receivable positive) plus the debits less
+-- the credits.
+CREATE OR REPLACE FUNCTION KHZZ_JINXIAOMINGXI(KHDM varchar, sMinDate timestamp, sMaxDate timestamp, ShangCiYuE numeric)
+RETURNS SETOF refcursor LANGUAGE plpgsql AS $f$
+DECLARE c0 refcursor; c1 refcursor; c2 refcursor; c3 refcursor; c4 refcursor;
+BEGIN
+  OPEN c0 FOR SELECT p.日期, p.编号, p.摘要, p.借方数量 AS 数量, p.借方金额 AS 金额 FROM pz p
+    WHERE p.科目 = KHDM AND p.日期 >= sMinDate AND p.日期 <= sMaxDate AND p.借方金额 <> 0
+      AND EXISTS (SELECT 1 FROM kucun k WHERE k.编号 = p.编号) ORDER BY p.日期, p.编号;
+  RETURN NEXT c0;
+  OPEN c1 FOR SELECT p.日期, p.编号, p.摘要, p.贷方金额 AS 金额 FROM pz p
+    WHERE p.科目 = KHDM AND p.日期 >= sMinDate AND p.日期 <= sMaxDate AND p.贷方金额 <> 0
+      AND NOT EXISTS (SELECT 1 FROM kucun k WHERE k.编号 = p.编号) ORDER BY p.日期, p.编号;
+  RETURN NEXT c1;
+  OPEN c2 FOR SELECT p.日期, p.编号, p.摘要, p.贷方数量 AS 数量, p.贷方金额 AS 金额 FROM pz p
+    WHERE p.科目 = KHDM AND p.日期 >= sMinDate AND p.日期 <= sMaxDate AND p.贷方金额 <> 0
+      AND EXISTS (SELECT 1 FROM kucun k WHERE k.编号 = p.编号) ORDER BY p.日期, p.编号;
+  RETURN NEXT c2;
+  OPEN c3 FOR SELECT p.日期, p.编号, p.摘要, p.借方金额 AS 金额 FROM pz p
+    WHERE p.科目 = KHDM AND p.日期 >= sMinDate AND p.日期 <= sMaxDate AND p.借方金额 <> 0
+      AND NOT EXISTS (SELECT 1 FROM kucun k WHERE k.编号 = p.编号) ORDER BY p.日期, p.编号;
+  RETURN NEXT c3;
+  OPEN c4 FOR SELECT ShangCiYuE AS 上次对账余额, coalesce(sum(p.借方金额), 0) AS 借方金额, coalesce(sum(p.贷方金额), 0) AS 贷方金额,
+      ShangCiYuE + coalesce(sum(p.借方金额 - p.贷方金额), 0) AS 当前应收 FROM pz p
+    WHERE p.科目 = KHDM AND p.日期 >= sMinDate AND p.日期 <= sMaxDate;
+  RETURN NEXT c4;
+END
+$f$;
