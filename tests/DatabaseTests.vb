@@ -180,7 +180,8 @@ Public Class DatabaseTests
         Assert.Equal(3D, CDec(r("金额")))
         Assert.Equal(2, Db().Reader("select KMDM from KMDM where Nian=" & NIAN & " and SFMJ=1 and HSLBWL='true'").Tables(0).Rows.Count)
         Assert.Equal(1, Db().Reader("select KMDM from KMDM where Nian=" & NIAN & " and SFMJ=0 and kmdm <= 1122 and kmdm > 1121").Tables(0).Rows.Count)
-        Assert.True(Db().Write("update KMDM set SFJY=1 where Nian=" & NIAN & " and KMDM='1001'"))
+        Assert.True(Db().Write("update KMDM set HSLBKC=1 where Nian=" & NIAN & "and KMDM='1001'"))
+        Assert.Equal(True, DbTest.Rows("select HSLBKC from KMDM where Nian=" & NIAN & " and KMDM='1001'").Rows(0)(0))
         ' wldzhjl.vb:28: stamps cleared by a datediff in seconds on a text column holding a date.
         Assert.True(Db().Write("update PZ set 对账时间='' where DATEDIFF(second,对账时间,'" & New Date(NIAN, 5, 20, 10, 0, 0) & "')=0"))
         Assert.Equal("", Db().Reader("select 对账时间 from PZ where 年份=" & NIAN & " and 月份=5").Tables(0).Rows(0)(0))

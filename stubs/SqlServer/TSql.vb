@@ -7,7 +7,7 @@
 '   ?                          -> @p1, @p2, … (positional OleDb parameters)
 '   select [distinct] top N …  -> select [distinct] … limit N (at the end of that select)
 '   datediff(second, …)        -> datediff('second', …)
-'   convert(type, x)           -> cast(x as type);  cast(x as nvarchar/datetime/bit …) -> PG type
+'   convert(nvarchar, x)       -> cast(x as varchar)
 '   2024and                    -> 2024 and
 Imports System.Text
 
@@ -58,8 +58,7 @@ Namespace Global.SqlServerStandIn
             {"tinyint", "smallint"}, {"money", "numeric(19,4)"}, {"smallmoney", "numeric(10,4)"},
             {"uniqueidentifier", "uuid"}, {"image", "bytea"}, {"varbinary", "bytea"}, {"float", "double precision"}}
 
-        Private ReadOnly DateParts As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
-            "datediff", "dateadd", "datepart", "datename"}
+        Private ReadOnly DateParts As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {"datediff"}
 
         Private Function IsWordChar(ByVal c As Char) As Boolean
             Return Char.IsLetterOrDigit(c) OrElse c = "_"c OrElse c = "@"c OrElse c = "#"c OrElse c = "$"c
@@ -220,7 +219,7 @@ Namespace Global.SqlServerStandIn
             Return t
         End Function
 
-        ''' <summary>datediff(part,…), convert(type, x[, style]) and cast(x as type).</summary>
+        ''' <summary>datediff(part,…) and convert(type, x).</summary>
         Private Function RewriteFunctions(ByVal t As List(Of Tok)) As List(Of Tok)
             Dim r As New List(Of Tok)
             Dim i As Integer = 0
@@ -250,34 +249,10 @@ Namespace Global.SqlServerStandIn
                         End If
                     End If
                 End If
-                If x.Isw("as") AndAlso At(t, p).Kind = TokKind.Word AndAlso TypeMap.ContainsKey(t(p).Text) AndAlso InCast(r) Then
-                    r.Add(x)
-                    For k As Integer = i + 1 To p - 1 : r.Add(t(k)) : Next
-                    r.Add(New Tok(TokKind.Word, TypeMap(t(p).Text)))
-                    i = p + 1
-                    Continue While
-                End If
                 r.Add(x)
                 i += 1
             End While
             Return r
-        End Function
-
-        ''' <summary>True when the tokens so far leave us inside "cast(".</summary>
-        Private Function InCast(ByVal r As List(Of Tok)) As Boolean
-            Dim d As Integer = 0
-            For k As Integer = r.Count - 1 To 0 Step -1
-                If r(k).IsP(")") Then d += 1
-                If r(k).IsP("(") Then
-                    If d = 0 Then
-                        Dim w As Integer = k - 1
-                        While w >= 0 AndAlso r(w).Kind = TokKind.Space : w -= 1 : End While
-                        Return w >= 0 AndAlso r(w).Isw("cast")
-                    End If
-                    d -= 1
-                End If
-            Next
-            Return False
         End Function
 
         Private Function MapType(ByVal arg As List(Of Tok)) As List(Of Tok)
