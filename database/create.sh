@@ -15,7 +15,9 @@ as_pg() {
 }
 
 if ! pg_lsclusters -h 2>/dev/null | awk '$1=="15" && $2=="main" {print $4}' | grep -q online; then
-  if [ "$(id -u)" = 0 ]; then pg_ctlcluster 15 main start; else as_pg pg_ctlcluster 15 main start; fi
+  # The server must not keep the descriptors of the caller (flock's /tmp/build.lock stays held).
+  if [ "$(id -u)" = 0 ]; then pg_ctlcluster 15 main start 3>&- 4>&- 5>&- 6>&- 7>&- 8>&- 9>&-
+  else as_pg pg_ctlcluster 15 main start 3>&- 4>&- 5>&- 6>&- 7>&- 8>&- 9>&-; fi
 fi
 for i in $(seq 1 50); do as_pg pg_isready -q -h /var/run/postgresql && break; sleep 0.2; done
 
