@@ -6,7 +6,6 @@ Imports System.Web.Services
 Imports System.Data.OleDb
 Imports System.Management
 Imports Freedom.SC
-Imports MDBReadWrite.mdbOpen
 
 
 Partial Public Class FKGN
@@ -29,11 +28,11 @@ Partial Public Class FKGN
         Dim sIDSql As String = Replace(iJiBenCaoZuoID, "'", "''")
 
         dsKC = New DataSet
-        oleCommand.CommandText = "select * from kucun where A_JBID ='" & sIDSql & "'"
-        oleDataAdapter.Fill(dsKC)
+        mdbOpen.oleCommand.CommandText = "select * from kucun where A_JBID ='" & sIDSql & "'"
+        mdbOpen.oleDataAdapter.Fill(dsKC)
         dsJiBen = New DataSet
-        oleCommand.CommandText = "select * from Jibencaozuo where A_ID ='" & sIDSql & "'"
-        oleDataAdapter.Fill(dsJiBen)
+        mdbOpen.oleCommand.CommandText = "select * from Jibencaozuo where A_ID ='" & sIDSql & "'"
+        mdbOpen.oleDataAdapter.Fill(dsJiBen)
         Dim irs1 As Integer
         ' An empty cell in a mapping row means the field is not linked. A default is written
         ' instead (blank, 0, or the current time for the date).
@@ -283,13 +282,13 @@ Partial Public Class FKGN
             Else
                 sUpdateSQL = "Update KuCun set " & sWhereFilterString & " where  " & sJBCaoZXZStr & " and " & sTemp
             End If
-            oleCommand.CommandText = sUpdateSQL
+            mdbOpen.oleCommand.CommandText = sUpdateSQL
             Try
                 ' irs is advanced before the call, so a failed statement still counts its slot.
                 ' The function then stops anyway.
                 If bNotUpdate = False Then
                     irs = irs + 1
-                    oleCommand.ExecuteNonQuery()
+                    mdbOpen.oleCommand.ExecuteNonQuery()
                 End If
             Catch ex As Exception
                 ' Leaving here returns False. Statements already run stay applied, since no

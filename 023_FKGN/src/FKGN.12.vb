@@ -1,5 +1,4 @@
 Imports System.Data.OleDb
-Imports MDBReadWrite.mdbOpen
 Imports System.Drawing.Printing 'The printing namespace
 Imports System.Math
 Imports Microsoft.Win32
@@ -29,11 +28,11 @@ Partial Public Class FKGN
         Dim tPZrs As DataRow
         Dim tIndex As Integer = 0
         dsPZList = New DataSet
-        oleCommand.CommandText = "select * from PZ where A_JBID ='" & iJiBenCaoZuoID & "'"
-        oleDataAdapter.Fill(dsPZList)
+        mdbOpen.oleCommand.CommandText = "select * from PZ where A_JBID ='" & iJiBenCaoZuoID & "'"
+        mdbOpen.oleDataAdapter.Fill(dsPZList)
         dsJiBenCaoZuoItem = New DataSet
-        oleCommand.CommandText = "select * from Jibencaozuo where A_ID ='" & iJiBenCaoZuoID & "'"
-        oleDataAdapter.Fill(dsJiBenCaoZuoItem)
+        mdbOpen.oleCommand.CommandText = "select * from Jibencaozuo where A_ID ='" & iJiBenCaoZuoID & "'"
+        mdbOpen.oleDataAdapter.Fill(dsJiBenCaoZuoItem)
         For iPZ_j = 0 To dsPZ.Tables(0).Rows.Count - 1
             tPZrs = dsPZ.Tables(0).Rows(iPZ_j)
             If tPZrs("日期") = "" Then
@@ -229,11 +228,11 @@ Partial Public Class FKGN
             Else
                 aSQL = "Update PZ set " & aSQL & " where  " & bSQL & " and " & tTiaojianS
             End If
-            oleCommand.CommandText = aSQL
+            mdbOpen.oleCommand.CommandText = aSQL
             Try
                 If tIsNULL Then Continue For
                 tIndex = tIndex + 1
-                oleCommand.ExecuteNonQuery()
+                mdbOpen.oleCommand.ExecuteNonQuery()
             Catch ex As Exception
                 Return False
             End Try

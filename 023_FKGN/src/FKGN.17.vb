@@ -10,8 +10,6 @@ Imports MDBReadWrite
 Partial Public Class FKGN
     Inherits System.Windows.Forms.Form
 
-    Public Delegate Sub ValitedEventHandler(ByVal sender As Object, ByVal e As System.EventArgs)
-
     ''' <summary>
     ''' Formula text is "name,arg1,arg2,...". Any exception gives 0. The return type is Object, so
     ''' callers get a Double or whatever the procedure returned.

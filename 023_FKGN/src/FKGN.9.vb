@@ -4,7 +4,6 @@ Imports FKF.FKF
 Imports WELVIREN.WELVIREN
 Imports FKPrn
 Imports System.Data.OleDb
-Imports System.Windows.Forms.ComboBox
 Imports System.Data
 Partial Public Class FKGN
     Inherits System.Windows.Forms.Form
