@@ -209,9 +209,9 @@ Partial Public Class LANNEREN
                 Case "V_FKIF"
                     Return V_FKIF(YunSuanText)
                 Case "V_FKGSHS"
-                    Return FKHanShu(YunSuanText)
+                    Return FKGN.FKGN.FKHanShu(gbSelect, YunSuanText)
                 Case "V_PRICE"
-                    Return getPrice(YunSuanText)
+                    Return FKGN.FKGN.getPrice(gbSelect, YunSuanText)
                 Case "V_SubString"
                     Return V_SubString(YunSuanText)
                 Case "V_QZS"
@@ -219,7 +219,7 @@ Partial Public Class LANNEREN
                 Case "V_SSWR"
                     Return V_SSWR(YunSuanText)
                 Case "V_YETS"
-                    Return V_YETS(YunSuanText)
+                    Return FKGN.FKGN.V_YETS(gbSelect, YunSuanText)
                 Case "V_LianJie"
                     Return V_LianJie(YunSuanText)
                 Case "V_Sum"

@@ -82,7 +82,7 @@ Partial Public Class LANNEREN
     ''' <summary>
     ''' RaiseEvent with no subscribers does nothing, so raising Valited needs no null check.
     ''' </summary>
-    Public Event Valited As ValitedEventHandler
+    Public Event Valited As FKGN.FKGN.ValitedEventHandler
     ''' <summary>
     ''' This is a separate instance from mdb, built from asasW rather than asasR, and it is also
     ''' created before the controls exist.
