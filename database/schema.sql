@@ -177,7 +177,10 @@ CREATE TABLE "zdycmd" (
     "CMDID" integer,
     "Name" varchar(255),
     "Enable" boolean DEFAULT true,
-    "RunMode" integer
+    "RunMode" varchar(50) DEFAULT '',
+    -- What the command does, run by RunCommand: a statement with $1 GNSID, $2 BIANHAO, $3 USERID,
+    -- $4 sJBID.
+    "CommandText" text DEFAULT ''
 );
 
 CREATE TABLE "JiBenCaoZuo" (
@@ -1072,5 +1075,26 @@ BEGIN
       ShangCiYuE + coalesce(sum(p.借方金额 - p.贷方金额), 0) AS 当前应收 FROM pz p
     WHERE p.科目 = KHDM AND p.日期 >= sMinDate AND p.日期 <= sMaxDate;
   RETURN NEXT c4;
+END
+$f$;
+
+-- ---- the commands of a function (FKGN: buttons tsbCmd1-5, and the run after each save) ---------
+
+-- RunCommand: runs command sCMDID of function GNSID for user USERID on document BIANHAO, that is the
+-- statement zdycmd.CommandText of its enabled rows, with $1 GNSID, $2 BIANHAO, $3 USERID and
+-- $4 sJBID (the A_ID of the entry just saved, '' when none). sCMDID 0 is the run after a save: the
+-- function's commands with RunMode 'Auto'.
+CREATE OR REPLACE FUNCTION RunCommand(GNSID integer, BIANHAO text, USERID integer, sJBID text, sCMDID integer)
+RETURNS void LANGUAGE plpgsql AS $f$
+DECLARE c record;
+BEGIN
+  FOR c IN SELECT z.commandtext FROM zdycmd z
+    WHERE z.gnsid = RunCommand.GNSID AND z.enable AND coalesce(z.commandtext, '') <> ''
+      AND CASE WHEN RunCommand.sCMDID = 0 THEN z.runmode = 'Auto'
+               ELSE z.cmdid = RunCommand.sCMDID AND z.userid = RunCommand.USERID END
+    ORDER BY z.cmdid
+  LOOP
+    EXECUTE c.commandtext USING RunCommand.GNSID, RunCommand.BIANHAO, RunCommand.USERID, RunCommand.sJBID;
+  END LOOP;
 END
 $f$;
