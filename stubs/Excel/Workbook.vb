@@ -22,11 +22,6 @@ Public Class Workbooks
         Return book
     End Function
 
-    Public Function Add(ByVal Template As Object) As Workbook
-        If Given(Template) Then Return Open(Template, , True)
-        Return Add()
-    End Function
-
     ''' <summary>Reads the file (.xls or .xlsx) into memory; the file itself stays closed.</summary>
     Public Function Open(ByVal Filename As Object, Optional ByVal UpdateLinks As Object = Nothing, Optional ByVal [ReadOnly] As Object = Nothing) As Workbook
         Dim sPath As String = Path.GetFullPath(CStr(Filename))
