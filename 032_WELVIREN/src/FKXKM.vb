@@ -341,8 +341,10 @@ Public Class FKXKM
                 ' to ZT5 comes up once per five ticks.
                 iT = (iT + 1) Mod 5 + 1
                 If dsPic.Tables(0).Rows(0).Item("ZT" & iT.ToString).ToString <> "" Then
+                    ' The stored paths use ""; GDI+ under Mono opens a path as given, so they
+                    ' become the system's separator (no change on Windows).
                     pbSelect.Image = _
-                       System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\ProductPic\" & dsPic.Tables(0).Rows(0).Item("ZT" & iT.ToString).ToString)
+                       System.Drawing.Image.FromFile((My.Application.Info.DirectoryPath & "\ProductPic\" & dsPic.Tables(0).Rows(0).Item("ZT" & iT.ToString).ToString).Replace("\", IO.Path.DirectorySeparatorChar))
                     pbSelect.Show()
                 Else
                     ' An empty ZTn column falls back to ZT1; iT is then reset to 0 so the next
@@ -350,7 +352,7 @@ Public Class FKXKM
                     iT = 1
                     If dsPic.Tables(0).Rows(0).Item("ZT" & iT.ToString).ToString <> "" Then
                         pbSelect.Image = _
-                           System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\ProductPic\" & dsPic.Tables(0).Rows(0).Item("ZT" & iT.ToString).ToString)
+                           System.Drawing.Image.FromFile((My.Application.Info.DirectoryPath & "\ProductPic\" & dsPic.Tables(0).Rows(0).Item("ZT" & iT.ToString).ToString).Replace("\", IO.Path.DirectorySeparatorChar))
                         pbSelect.Show()
                     End If
 

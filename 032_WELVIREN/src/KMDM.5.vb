@@ -229,30 +229,32 @@ Partial Public Class KMDM
                     Try
                         ' ZT1 to ZT5 hold paths relative to the ProductPic folder, and an empty
                         ' value means no picture in that slot.
+                        ' The "\" in them become the system's separator, as GDI+ under Mono
+                        ' opens a path as given (no change on Windows).
                         If kj.Tables(0).Rows(0)("ZT1").ToString = "" Then
                             PictureBox1.Image = Nothing
                         Else
 
-                            PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\ProductPic\" & kj.Tables(0).Rows(0)("ZT1").ToString)
+                            PictureBox1.Image = Image.FromFile((My.Application.Info.DirectoryPath & "\ProductPic\" & kj.Tables(0).Rows(0)("ZT1").ToString).Replace("\", IO.Path.DirectorySeparatorChar))
                         End If
 
                         If kj.Tables(0).Rows(0)("ZT2").ToString <> "" Then
-                            PictureBox2.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\ProductPic\" & kj.Tables(0).Rows(0)("ZT2").ToString)
+                            PictureBox2.Image = Image.FromFile((My.Application.Info.DirectoryPath & "\ProductPic\" & kj.Tables(0).Rows(0)("ZT2").ToString).Replace("\", IO.Path.DirectorySeparatorChar))
                         Else
                             PictureBox2.Image = Nothing
                         End If
                         If kj.Tables(0).Rows(0)("ZT3").ToString <> "" Then
-                            PictureBox3.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\ProductPic\" & kj.Tables(0).Rows(0)("ZT3").ToString)
+                            PictureBox3.Image = Image.FromFile((My.Application.Info.DirectoryPath & "\ProductPic\" & kj.Tables(0).Rows(0)("ZT3").ToString).Replace("\", IO.Path.DirectorySeparatorChar))
                         Else
                             PictureBox3.Image = Nothing
                         End If
                         If kj.Tables(0).Rows(0)("ZT4").ToString <> "" Then
-                            PictureBox4.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\ProductPic\" & kj.Tables(0).Rows(0)("ZT4").ToString)
+                            PictureBox4.Image = Image.FromFile((My.Application.Info.DirectoryPath & "\ProductPic\" & kj.Tables(0).Rows(0)("ZT4").ToString).Replace("\", IO.Path.DirectorySeparatorChar))
                         Else
                             PictureBox4.Image = Nothing
                         End If
                         If kj.Tables(0).Rows(0)("ZT5").ToString <> "" Then
-                            PictureBox5.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\ProductPic\" & kj.Tables(0).Rows(0)("ZT5").ToString)
+                            PictureBox5.Image = Image.FromFile((My.Application.Info.DirectoryPath & "\ProductPic\" & kj.Tables(0).Rows(0)("ZT5").ToString).Replace("\", IO.Path.DirectorySeparatorChar))
                         Else
                             PictureBox5.Image = Nothing
                         End If

@@ -39,11 +39,11 @@ Partial Public Class KMDM
         RadioButton6.Checked = (r.Cells(7).Value & "" = "6")
         RadioButton7.Checked = (r.Cells(7).Value & "" = "7")
         txtDanWei.Text = r.Cells(5).Value & ""
-        cbJinYong.Checked = (r.Cells(8).Value & "" = "y")
-        CBkc.Checked = (LCase(r.Cells(9).Value & "") = "true")
-        CBgz.Checked = (LCase(r.Cells(10).Value & "") = "true")
-        CBwl.Checked = (LCase(r.Cells(11).Value & "") = "true")
-        CBww.Checked = (LCase(r.Cells(12).Value & "") = "true")
+        cbJinYong.Checked = (r.Cells(8).Value & "" = "True")
+        CBkc.Checked = (r.Cells(9).Value & "" = "True")
+        CBgz.Checked = (r.Cells(10).Value & "" = "True")
+        CBwl.Checked = (r.Cells(11).Value & "" = "True")
+        CBww.Checked = (r.Cells(12).Value & "" = "True")
         txtKMBM.Text = r.Cells(13).Value & ""
         txtFZSXKMDM.Text = txtKMDM.Text
         txtFZSXKMMC.Text = txtKMMC.Text

@@ -39,7 +39,7 @@ Public Module myselfG
         Public sZJF As String
         Public iKMLB As Integer
         Public iZYGS As Integer
-        Public bSFJY As String      ' KMDM.SFJY: "y" disabled, "n" in use
+        Public bSFJY As Boolean
         Public sSLDW As String
     End Structure
 
