@@ -86,15 +86,15 @@ Public Class KCMXZ
             If bBKWCK Then
                 rsCK = oleMDBrw.Reader("select ID from CangKuInfo where shuoming='外存库' ")
                 For iCNian2 = 0 To rsCK.Tables(0).Rows.Count - 1
-                    sCKSql += " and 仓库<>" + rsCK.Tables(0).Rows(iCNian2).Item(0)
-                    sCKSql2 += " and Cangkuid<>" + rsCK.Tables(0).Rows(iCNian2).Item(0)
+                    sCKSql &= " and 仓库<>" & rsCK.Tables(0).Rows(iCNian2).Item(0)
+                    sCKSql2 &= " and Cangkuid<>" & rsCK.Tables(0).Rows(iCNian2).Item(0)
                 Next
             End If
             If bBKFPK Then
                 rsCK = oleMDBrw.Reader("select ID from CangKuInfo where shuoming='废品库' ")
                 For iCNian2 = 0 To rsCK.Tables(0).Rows.Count - 1
-                    sCKSql += " and 仓库<>" + rsCK.Tables(0).Rows(iCNian2).Item(0)
-                    sCKSql2 += " and Cangkuid<>" + rsCK.Tables(0).Rows(iCNian2).Item(0)
+                    sCKSql &= " and 仓库<>" & rsCK.Tables(0).Rows(iCNian2).Item(0)
+                    sCKSql2 &= " and Cangkuid<>" & rsCK.Tables(0).Rows(iCNian2).Item(0)
                 Next
             End If
         Else

@@ -93,7 +93,9 @@ Private Sub fillDG(ByVal iNian As Integer, ByVal iYue As Integer, ByVal sMinKM A
         Next
         ds.Tables(0).Rows(ds.Tables(0).Rows.Count - 1)(jj) = liS
     Next
-    ' Column 1 must be 科目名称, or the level filter below would hide this totals row.
+    ' Column 1 must be 科目名称, or the level filter below would hide this totals row; the code
+    ' reads 合计 as well, so that the sort by 科目代码 keeps the row after the accounts.
+    ds.Tables(0).Rows(ds.Tables(0).Rows.Count - 1)(0) = "合计"
     ds.Tables(0).Rows(ds.Tables(0).Rows.Count - 1)(1) = "合计"
     ds.Tables(0).Rows(ds.Tables(0).Rows.Count - 1)(2) = " "
     ' The isMJKM column can only be dropped after the summing, because the filter above reads it.

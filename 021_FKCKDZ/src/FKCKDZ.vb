@@ -322,7 +322,7 @@ Line0:
     Private Sub SetHJColor(ByVal obj As DataGridView)
         If obj.RowCount = 0 Then Exit Sub
         ' The last row is the totals row whenever JiSuanHeJiZhi added one.
-        obj.Rows(obj.Rows.GetLastRow(DataGridViewElementStates.None)).DefaultCellStyle.BackColor = myselfG.HJColor(Color.LightGray, False)
+        obj.Rows(obj.RowCount - 1).DefaultCellStyle.BackColor = myselfG.HJColor(Color.LightGray, False)
 
     End Sub
 
