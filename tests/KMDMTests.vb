@@ -204,6 +204,26 @@ Public Class KMDMTests
     End Sub
 
     <Fact>
+    Public Sub PickerOffersNewAccountOnlyToALevel2UserWithTheRight()
+        DbTest.Exec("delete from YongHu where YongHuName='科目测试'")
+        DbTest.Exec("insert into YongHu (YongHuName,YongHuMiMa,YongHuJiBie) values ('科目测试','',3)")
+        FKG.myselfG.YongHuID = CInt(Rows("select YongHuID from YongHu where YongHuName='科目测试'").Rows(0)(0))
+        Dim offered = Function()
+                          Using f As New WELVIREN.FKXKM(" sfjy='n'", False)
+                              f.Show()
+                              Return P(Of Button)(f, "btnNew").Enabled
+                          End Using
+                      End Function
+        Assert.False(offered())
+        DbTest.Exec("insert into YongHuCDQX (YongHuID,CDQuanXian) values (?,'科目代码设置')", FKG.myselfG.YongHuID)
+        Assert.True(offered())
+        DbTest.Exec("update YongHu set YongHuJiBie=1 where YongHuID=?", FKG.myselfG.YongHuID)
+        Assert.False(offered())
+        DbTest.Exec("delete from YongHuCDQX where YongHuID=?", FKG.myselfG.YongHuID)
+        DbTest.Exec("delete from YongHu where YongHuID=?", FKG.myselfG.YongHuID)
+    End Sub
+
+    <Fact>
     Public Sub PickerPicksTheRowChosenWithTheKeyboardOrADoubleClick()
         Using f As New WELVIREN.FKXKM(" sfjy='n'", False)
             f.Show()
