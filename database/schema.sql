@@ -199,10 +199,11 @@ CREATE TABLE "JiBenCaoZuo" (
     "JieFangKeMu" varchar(50) DEFAULT '',
     "DaiFangZhuKeMu" varchar(50) DEFAULT '',
     "DaiFangKeMu" varchar(50) DEFAULT '',
-    "ShuLiang" numeric(18,4) DEFAULT 0,
+    -- The entry form's fields as typed (text, '' when empty); the ledgers hold the numbers.
+    "ShuLiang" varchar(50) DEFAULT '',
     "DanWei" varchar(50) DEFAULT '',
-    "DanJia" numeric(18,4) DEFAULT 0,
-    "JinE" numeric(18,2) DEFAULT 0,
+    "DanJia" varchar(50) DEFAULT '',
+    "JinE" varchar(50) DEFAULT '',
     "BeiYong1" varchar(255) DEFAULT '',
     "BeiYong2" varchar(255) DEFAULT '',
     "BeiYong3" varchar(255) DEFAULT '',
@@ -295,7 +296,8 @@ CREATE TABLE "KuCun" (
     "修改时间" timestamp,
     "修改人" varchar(50),
     "A_GNSID" integer,
-    "A_JBID" uuid
+    -- the A_ID of the JiBenCaoZuo entry as the program writes it: {…}
+    "A_JBID" varchar(50)
 );
 
 CREATE TABLE "GongZi" (
@@ -346,7 +348,8 @@ CREATE TABLE "GongZi" (
     "修改时间" timestamp,
     "修改人" varchar(50),
     "A_GNSID" integer,
-    "A_JBID" uuid
+    -- the A_ID of the JiBenCaoZuo entry as the program writes it: {…}
+    "A_JBID" varchar(50)
 );
 
 CREATE TABLE "PZ" (
@@ -398,7 +401,8 @@ CREATE TABLE "PZ" (
     "修改时间" timestamp,
     "修改人" varchar(50),
     "A_GNSID" integer,
-    "A_JBID" uuid,
+    -- the A_ID of the JiBenCaoZuo entry as the program writes it: {…}
+    "A_JBID" varchar(50),
     "对账时间" varchar(50) DEFAULT ''
 );
 

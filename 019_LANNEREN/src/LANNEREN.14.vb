@@ -87,7 +87,8 @@ Partial Public Class LANNEREN
             Exit Sub
         End If
         ' Entering the last row loads nothing.
-        If CType(sender, DataGridView).CurrentRow.Index = CType(sender, DataGridView).Rows.GetLastRow(DataGridViewElementStates.None) Then Exit Sub
+        ' (Visible rather than None: under Mono, GetLastRow(None) finds no row.)
+        If CType(sender, DataGridView).CurrentRow.Index = CType(sender, DataGridView).Rows.GetLastRow(DataGridViewElementStates.Visible) Then Exit Sub
         If iJiBenID = CType(sender, DataGridView).CurrentRow.Cells(0).Value Then
         Else
             iJiBenID = CType(sender, DataGridView).CurrentRow.Cells(0).Value

@@ -497,7 +497,8 @@ Partial Public Class LANNEREN
     End Sub
     Private Sub SetHJColor(ByVal obj As DataGridView)
         If obj.RowCount = 0 Then Exit Sub
-        obj.Rows(obj.Rows.GetLastRow(DataGridViewElementStates.None)).DefaultCellStyle.BackColor = FKG.myselfG.HJColor(Color.LightGray, False)
+        ' (Visible rather than None: under Mono, GetLastRow(None) finds no row.)
+        obj.Rows(obj.Rows.GetLastRow(DataGridViewElementStates.Visible)).DefaultCellStyle.BackColor = FKG.myselfG.HJColor(Color.LightGray, False)
 
     End Sub
     ''' <summary>

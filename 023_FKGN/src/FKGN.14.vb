@@ -493,7 +493,8 @@ Partial Public Class FKGN
             Exit Sub
         End If
         ' Entering the row equal to GetLastRow loads nothing.
-        If CType(sender, DataGridView).CurrentRow.Index = CType(sender, DataGridView).Rows.GetLastRow(DataGridViewElementStates.None) Then
+        ' (Visible rather than None: under Mono, GetLastRow(None) finds no row.)
+        If CType(sender, DataGridView).CurrentRow.Index = CType(sender, DataGridView).Rows.GetLastRow(DataGridViewElementStates.Visible) Then
             Exit Sub
         End If
         ' This flag is False while the controls are filled and is set back to True at the end.

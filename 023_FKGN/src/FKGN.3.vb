@@ -462,7 +462,8 @@ Partial Public Class FKGN
         If obj.RowCount = 0 Then Exit Sub
         ' The last grid row is the totals row added in JiSuanHeJiZhi, or the last data row when
         ' there were no rows to total.
-        obj.Rows(obj.Rows.GetLastRow(DataGridViewElementStates.None)).DefaultCellStyle.BackColor = myselfG.HJColor(Color.LightGray, False)
+        ' (Visible rather than None: under Mono, GetLastRow(None) finds no row.)
+        obj.Rows(obj.Rows.GetLastRow(DataGridViewElementStates.Visible)).DefaultCellStyle.BackColor = myselfG.HJColor(Color.LightGray, False)
     End Sub
 
     ''' <summary>
