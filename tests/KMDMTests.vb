@@ -190,6 +190,15 @@ Public Class KMDMTests
             Assert.Equal("1002", f.myKM.sKMDM)
             P(Of Button)(f, "btnOK").PerformClick()
             Assert.True(f.Visible)
+            ' 查找下一个 goes down the matches and, when told to, starts again from the top
+            Dim found As New List(Of String)
+            UI.Answer(DialogResult.Yes)
+            For i As Integer = 1 To 3
+                P(Of Button)(f, "btnFindNext").PerformClick()
+                found.Add(f.myKM.sKMDM)
+            Next
+            Assert.Equal({"100201", "100202", "1002"}, found)
+            Assert.Equal({"已搜索到最后，是否重新从头开始搜素？"}, UI.Messages)
             txtKey.Text = "jsy"
             Assert.Equal("100202", f.myKM.sKMDM)
             Assert.Equal("银行存款_建设银行", P(Of TextBox)(f, "txtKMQM").Text)
