@@ -141,10 +141,14 @@ Public Class KMDMTests
     End Sub
 
     <Fact>
-    Public Sub EditedAccountIsSaved()
+    Public Sub AccountFoundByNameIsEditedAndSaved()
         Using f = OpenKMDM()
-            Pick(P(Of DataGridView)(f, "dgKM"), "100201")
-            Assert.Equal("工商银行", P(Of TextBox)(f, "txtKMMC").Text)
+            ' 快速检索: the names are offered as the user types; 检索 goes to the account
+            Dim cbSearch = P(Of ComboBox)(f, "cbSearch")
+            Assert.Equal(5, cbSearch.AutoCompleteCustomSource.Count)
+            cbSearch.Text = "工商银行"
+            P(Of Button)(f, "btnSearch").PerformClick()
+            Assert.Equal("100201", P(Of TextBox)(f, "txtKMDM").Text)
             Assert.True(P(Of CheckBox)(f, "CBkc").Checked)
             P(Of TextBox)(f, "txtKMMC").Text = "工行"
             P(Of CheckBox)(f, "CBwl").Checked = True
