@@ -1,4 +1,6 @@
 Public Class iniGZYEB
+    ''' <summary>The balances and the accounts: the wage ones here, the outsourcing ones in FKWWYEB.iniWWYEB.</summary>
+    Protected Friend sYEB As String = "gzye", sKMTJ As String = "HSLBGZ='true'"
 
     Private Sub iniKMYEB_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = FKG.myselfG.FKIcon
@@ -23,7 +25,7 @@ Public Class iniGZYEB
         Dim yue As Integer = FKG.myselfG.dQiYongRiQi.Month
         '查所有末级科目
         If yue = 0 Then
-            S1 = "select kmdm.kmdm as 科目代码,kmdm.kmmc as 科目名称,isNull( gzye.ncjfsl , 0 ) as 年初借方数量,isNull( gzye.ncjfye , 0 ) as 年初借方余额,isNull( gzye.ncdfsl , 0 ) as 年初贷方数量,isNull( gzye.ncdfye , 0 ) as 年初贷方余额 from kmdm left join gzye on kmdm.kmdm=gzye.kmdm and kmdm.nian=gzye.nian where kmdm.sfmj='true' and HSLBGZ='true' and kmdm.nian=" & nian & " order by kmdm.kmdm"
+            S1 = "select kmdm.kmdm as 科目代码,kmdm.kmmc as 科目名称,isNull( gzye.ncjfsl , 0 ) as 年初借方数量,isNull( gzye.ncjfye , 0 ) as 年初借方余额,isNull( gzye.ncdfsl , 0 ) as 年初贷方数量,isNull( gzye.ncdfye , 0 ) as 年初贷方余额 from kmdm left join " & sYEB & " gzye on kmdm.kmdm=gzye.kmdm and kmdm.nian=gzye.nian where kmdm.sfmj='true' and " & sKMTJ & " and kmdm.nian=" & nian & " order by kmdm.kmdm"
         Else
             For i = 1 To 11
                 If S1 = "" Then
@@ -38,7 +40,7 @@ Public Class iniGZYEB
                               "isNull( gzye.dfje" & i & " , 0 ) as [" & i & "月贷方发生金额]"
                 End If
             Next
-            S1 = "select kmdm.kmdm as 科目代码,kmdm.kmmc as 科目名称,isNull( gzye.ncjfsl , 0 ) as 年初借方数量,isNull( gzye.ncjfye , 0 ) as 年初借方余额,isNull( gzye.ncdfsl , 0 ) as 年初贷方数量,isNull( gzye.ncdfye , 0 ) as 年初贷方余额, " & S1 & " from kmdm left join gzye on kmdm.kmdm=gzye.kmdm and kmdm.nian=gzye.nian where kmdm.sfmj='true' and HSLBGZ='true' and kmdm.nian=" & nian & " order by kmdm.kmdm"
+            S1 = "select kmdm.kmdm as 科目代码,kmdm.kmmc as 科目名称,isNull( gzye.ncjfsl , 0 ) as 年初借方数量,isNull( gzye.ncjfye , 0 ) as 年初借方余额,isNull( gzye.ncdfsl , 0 ) as 年初贷方数量,isNull( gzye.ncdfye , 0 ) as 年初贷方余额, " & S1 & " from kmdm left join " & sYEB & " gzye on kmdm.kmdm=gzye.kmdm and kmdm.nian=gzye.nian where kmdm.sfmj='true' and " & sKMTJ & " and kmdm.nian=" & nian & " order by kmdm.kmdm"
         End If
 
         ds = ma1.Reader(S1)
@@ -92,9 +94,9 @@ Public Class iniGZYEB
         MDW.oleCommand.CommandText = S
         MDW.oleDataAdapter.Fill(ds)
         If ds.Tables(0).Rows(0).Item(0) = 0 Then
-            S = "delete from gzye where nian=" & nian & _
+            S = "delete from " & sYEB & " where nian=" & nian & _
                 "  and kmdm in (select kmdm from KMDM where kmdm.Nian=" & nian & _
-                "   and HSLBGZ='true')"
+                "   and " & sKMTJ & ")"
 
             MDW.oleCommand.CommandText = S
             MDW.oleCommand.ExecuteNonQuery()
@@ -104,7 +106,7 @@ Public Class iniGZYEB
                 sfld = sfld & ",jfsl" & i & ",jfje" & i & ",dfsl" & i & ",dfje" & i
             Next
             For i = 0 To dgKMYE.Rows.Count - 2
-                S = "insert into gzye (kmdm,nian,ncjfsl,ncjfye,ncdfsl,ncdfye" & sfld & _
+                S = "insert into " & sYEB & " (kmdm,nian,ncjfsl,ncjfye,ncdfsl,ncdfye" & sfld & _
                     ") values ('" & dgKMYE.Rows(i).Cells(0).Value & "'," & nian & "," & dgKMYE.Rows(i).Cells(2).Value & "," & dgKMYE.Rows(i).Cells(3).Value & "," & dgKMYE.Rows(i).Cells(4).Value & "," & dgKMYE.Rows(i).Cells(5).Value & "," & dgKMYE.Rows(i).Cells(6).Value & "," & dgKMYE.Rows(i).Cells(7).Value & "," & dgKMYE.Rows(i).Cells(8).Value & "," & dgKMYE.Rows(i).Cells(9).Value & "," & dgKMYE.Rows(i).Cells(10).Value & "," & dgKMYE.Rows(i).Cells(11).Value & "," & dgKMYE.Rows(i).Cells(12).Value & "," & dgKMYE.Rows(i).Cells(13).Value & "," & dgKMYE.Rows(i).Cells(14).Value & "," & dgKMYE.Rows(i).Cells(15).Value & "," & dgKMYE.Rows(i).Cells(16).Value & "," & dgKMYE.Rows(i).Cells(17).Value & "," & dgKMYE.Rows(i).Cells(18).Value & "," & dgKMYE.Rows(i).Cells(19).Value & "," & dgKMYE.Rows(i).Cells(20).Value & "," & dgKMYE.Rows(i).Cells(21).Value & "," & dgKMYE.Rows(i).Cells(22).Value & "," & dgKMYE.Rows(i).Cells(23).Value & "," & dgKMYE.Rows(i).Cells(24).Value & "," & dgKMYE.Rows(i).Cells(25).Value & "," & dgKMYE.Rows(i).Cells(26).Value & "," & dgKMYE.Rows(i).Cells(27).Value & "," & dgKMYE.Rows(i).Cells(28).Value & "," & dgKMYE.Rows(i).Cells(29).Value & "," & dgKMYE.Rows(i).Cells(30).Value & "," & dgKMYE.Rows(i).Cells(31).Value & "," & dgKMYE.Rows(i).Cells(32).Value & "," & dgKMYE.Rows(i).Cells(33).Value & "," & dgKMYE.Rows(i).Cells(34).Value & "," & dgKMYE.Rows(i).Cells(35).Value & "," & dgKMYE.Rows(i).Cells(36).Value & "," & dgKMYE.Rows(i).Cells(37).Value & "," & dgKMYE.Rows(i).Cells(38).Value & "," & dgKMYE.Rows(i).Cells(39).Value & "," & dgKMYE.Rows(i).Cells(40).Value & "," & dgKMYE.Rows(i).Cells(41).Value & "," & dgKMYE.Rows(i).Cells(42).Value & "," & dgKMYE.Rows(i).Cells(43).Value & "," & dgKMYE.Rows(i).Cells(44).Value & "," & dgKMYE.Rows(i).Cells(45).Value & "," & dgKMYE.Rows(i).Cells(46).Value & "," & dgKMYE.Rows(i).Cells(47).Value & "," & dgKMYE.Rows(i).Cells(48).Value & "," & dgKMYE.Rows(i).Cells(49).Value & ")"
 
                 MDW.oleCommand.CommandText = S
@@ -118,14 +120,14 @@ Public Class iniGZYEB
             Dim dsyfx As DataSet
             Dim sKmdm As String
             dsyfx = New DataSet
-            S = "select KMDM,YEFX from KMDM where SFMJ='0' and hslbgz='true' and nian=" & FKG.myselfG.NianFen
+            S = "select KMDM,YEFX from KMDM where SFMJ='0' and " & sKMTJ & " and nian=" & FKG.myselfG.NianFen
             MDW.oleCommand.CommandText = S
             MDW.oleDataAdapter.SelectCommand = MDW.oleCommand
             MDW.oleDataAdapter.Fill(dsyfx)
             For i = 0 To dsyfx.Tables(0).Rows.Count - 1
                 sKmdm = dsyfx.Tables(0).Rows(i).Item(0).ToString
-                S = "insert into gzye (kmdm,nian,ncjfsl,ncjfye,ncdfsl,ncdfye" & sfld & _
-                   ")  select '" & sKmdm & "'," & nian & ",case when  sum(ncjfye)-sum(ncdfye)>0 then sum(ncjfsl)-sum(ncdfsl) else 0 end ,case when  sum(ncjfye)-sum(ncdfye)>0 then sum(ncjfye)-sum(ncdfye) else 0 end ,case when  sum(ncjfye)-sum(ncdfye)<0 then sum(ncdfsl)-sum(ncjfsl) else 0 end ,case when  sum(ncjfye)-sum(ncdfye)<0 then sum(ncdfye)-sum(ncjfye) else 0 end " & sfldHZ & " from gzye where  gzye.nian=" & nian & " and gzye.KMDM like '" & sKmdm & "%'"
+                S = "insert into " & sYEB & " (kmdm,nian,ncjfsl,ncjfye,ncdfsl,ncdfye" & sfld & _
+                   ")  select '" & sKmdm & "'," & nian & ",case when  sum(ncjfye)-sum(ncdfye)>0 then sum(ncjfsl)-sum(ncdfsl) else 0 end ,case when  sum(ncjfye)-sum(ncdfye)>0 then sum(ncjfye)-sum(ncdfye) else 0 end ,case when  sum(ncjfye)-sum(ncdfye)<0 then sum(ncdfsl)-sum(ncjfsl) else 0 end ,case when  sum(ncjfye)-sum(ncdfye)<0 then sum(ncdfye)-sum(ncjfye) else 0 end " & sfldHZ & " from " & sYEB & " gzye where  gzye.nian=" & nian & " and gzye.KMDM like '" & sKmdm & "%'"
                 MDW.oleCommand.CommandText = S
                 MDW.oleCommand.ExecuteNonQuery()
             Next

@@ -5,6 +5,9 @@ Public Class KCMXZ
     ''' </summary>
     Dim bKM As Boolean
     Dim bLoad As Boolean = False
+    ''' <summary>The ledger's movements, balances and accounts: the stock ones here; the wage and outsourcing
+    ''' ledgers (MIBETRO, FKWWYEB) set theirs.</summary>
+    Protected Friend sMXB As String = "库存表", sYEB As String = "KCYE", sKMTJ As String = "HSLBKC='true'"
 
     Private Sub KMMXZ_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         If bKM Then
@@ -22,6 +25,7 @@ Public Class KCMXZ
     ''' </summary>
     Private Sub setCase()
         Dim MXTJdlg As New MXTJ
+        MXTJdlg.sKMTJ = sKMTJ
         If MXTJdlg.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             ' cbCangKuID.Text is converted to the Integer warehouse ID; 0 selects all warehouses.
             FillDG(MXTJdlg.myKMDM.Text, MXTJdlg.myNian.Value, MXTJdlg.myYue.Value, MXTJdlg.myYue2.Value, MXTJdlg.cbCangKuID.Text, , , , MXTJdlg.myWCK.Checked, MXTJdlg.myFPK.Checked)
@@ -143,7 +147,7 @@ Public Class KCMXZ
                  & " case when  SUM(贷方数量)=0 then 0 else SUM(贷方金额)/SUM(贷方数量) end  AS 贷方单价," _
                  & "SUM(贷方金额) as 贷方金额," _
                  & "'' as [借/贷],1.11 as 结余数量,1.11 as 结余单价,1.11 as 结余金额 " _
-                 & "FROM 库存表 where 年份=" + iNian.ToString + " and 科目DM like '" + sKMDMSql + "%' and 月份=" + iNian3.ToString + sCKSql + " group by 月份,日期,编号,摘要"
+                 & "FROM " & sMXB & " where 年份=" + iNian.ToString + " and 科目DM like '" + sKMDMSql + "%' and 月份=" + iNian3.ToString + sCKSql + " group by 月份,日期,编号,摘要"
             Try
                 oleMDBrw.oleCommand.CommandText = sSql
                 oleMDBrw.oleDataAdapter.Fill(rsYUE)
@@ -165,7 +169,7 @@ Public Class KCMXZ
                           & "isNull( sum(ncdfsl), 0 ) as 贷方数量, " _
                           & "case when  isNull( sum(ncdfsl), 0 )=0 then 0 else isNull( sum(ncdfye), 0 )/isNull( sum(ncdfsl), 0 ) end  AS 贷方单价, " _
                           & "isNull( sum(ncdfye), 0 ) as 贷方金额" _
-                          & " from KCYE  where NIAN=" & iNian.ToString & " and KMDM='" & sKMDMSql & "'" & sCKSql2
+                          & " from " & sYEB & "  where NIAN=" & iNian.ToString & " and KMDM='" & sKMDMSql & "'" & sCKSql2
                 Else
                     sSql = "select isNull( sum(ncjfsl) , 0 ) as 借方数量, " _
                           & "case when  isNull( sum(ncjfsl) , 0 )=0 then 0 else sum(ncjfye) /sum(ncjfsl) end  AS 借方单价, " _
@@ -173,7 +177,7 @@ Public Class KCMXZ
                           & "isNull( sum(ncdfsl), 0 ) as 贷方数量, " _
                           & "case when  isNull( sum(ncdfsl), 0 )=0 then 0 else isNull( sum(ncdfye), 0 )/isNull( sum(ncdfsl), 0 ) end  AS 贷方单价, " _
                           & "isNull( sum(ncdfye), 0 ) as 贷方金额" _
-                          & " from KCYE  where NIAN=" & iNian.ToString & " and KMDM='" & sKMDMSql & "'" & sCKSql2
+                          & " from " & sYEB & "  where NIAN=" & iNian.ToString & " and KMDM='" & sKMDMSql & "'" & sCKSql2
                 End If
 
                 Try
@@ -235,7 +239,7 @@ Public Class KCMXZ
             End If
 
             '-----------算本月合计---------
-            sSql = "SELECT isNull( sum(借方数量) , 0 ) ,isNull( sum(借方金额) , 0 ) , isNull( sum(贷方数量) , 0 ) ,isNull( sum(贷方金额) , 0 ) FROM 库存表 where 年份=" + iNian.ToString + " and 科目DM like '" + sKMDMSql + "%' and 月份=" + iNian3.ToString + sCKSql
+            sSql = "SELECT isNull( sum(借方数量) , 0 ) ,isNull( sum(借方金额) , 0 ) , isNull( sum(贷方数量) , 0 ) ,isNull( sum(贷方金额) , 0 ) FROM " & sMXB & " where 年份=" + iNian.ToString + " and 科目DM like '" + sKMDMSql + "%' and 月份=" + iNian3.ToString + sCKSql
             ' A new DataSet keeps this Fill from appending to the table that holds the opening
             ' balance result.
             rsHJ.Clear()
@@ -527,7 +531,7 @@ Public Class KCMXZ
         Dim rsKMDM As DataSet
         Dim iI As Integer
         Dim oleMDBrw As New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasR)
-        rsKMDM = oleMDBrw.Reader("select KMDM + '   ' + KMMC from KMDM where HSLBKC='true' AND Nian=" + iCNian.ToString + " order by KMDM")
+        rsKMDM = oleMDBrw.Reader("select KMDM + '   ' + KMMC from KMDM where " & sKMTJ & " AND Nian=" + iCNian.ToString + " order by KMDM")
         For iI = 0 To rsKMDM.Tables(0).Rows.Count - 1
             tscKMDM.Items.Add(rsKMDM.Tables(0).Rows(iI).Item(0).ToString)
         Next
@@ -546,6 +550,7 @@ Public Class KCMXZ
 
     Private Sub 日记帐_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 日记帐.Click
         Dim myKCRJZ As New KCRJZ(True)
+        myKCRJZ.sMXB = sMXB : myKCRJZ.sYEB = sYEB : myKCRJZ.sKMTJ = sKMTJ
         ' The journal uses the account and warehouse of the last FillDG call, including an account
         ' picked in the box.
         myKCRJZ.FillDG(sKMDMRJ, iCNian, iCYue, iCYue2, iCangKuRJ, True, True, sCangKuRJ, bWCK, bFPK, False)
@@ -575,7 +580,7 @@ Public Class KCMXZ
     End Sub
     Dim bValided As Boolean = False
     Private Sub getKMDM()
-        Dim myFKXKM As New WELVIREN.FKXKM("HSLBKC='true'", False, True)
+        Dim myFKXKM As New WELVIREN.FKXKM(sKMTJ, False, True)
         myFKXKM.sKey = tscKMDM.Text
         myFKXKM.ShowDialog()
         tscKMDM.Text = myFKXKM.myKM.sKMDM + "   " + myFKXKM.myKM.sKMMC

@@ -10,6 +10,9 @@ Public Class KCRJZ
     Dim iCNian As Integer, iCYue As Integer, iCYue2 As Integer, iCCangKuID As Integer
     Dim bKM As Boolean
     Dim bLoad As Boolean = False
+    ''' <summary>The ledger's movements, balances and accounts: the stock ones here; the wage and outsourcing
+    ''' ledgers (MIBETRO, FKWWYEB) set theirs.</summary>
+    Protected Friend sMXB As String = "库存表", sYEB As String = "KCYE", sKMTJ As String = "HSLBKC='true'"
     Dim HJRowIndex(25) As Integer, iHJ As Integer = 0
     Dim sKMDMMX As String, iCangKuMX As Integer, sCangKuMX As String
     Dim bWCK As Boolean = True, bFPK As Boolean = True
@@ -36,6 +39,7 @@ Public Class KCRJZ
 
     Private Sub setCase()
         Dim SetupCase As New RJTJ
+        SetupCase.sKMTJ = sKMTJ
         If SetupCase.ShowDialog = Windows.Forms.DialogResult.OK Then
             FillDG(SetupCase.myKMDM.Text.ToString, CInt(SetupCase.myNian.Value), CInt(SetupCase.myYue.Value), CInt(SetupCase.myYue2.Value), CInt(SetupCase.cbCangKuID.Text), True, True, SetupCase.cbCangKu.Text, SetupCase.myWCK.Checked, SetupCase.myFPK.Checked)
             FilltscKM()
@@ -123,7 +127,7 @@ Public Class KCRJZ
             & "对应科目全名,借方数量, case when  借方数量=0 then 0 else 借方金额/借方数量 end  AS 借方单价, 借方金额, " _
             & "贷方数量,  case when  贷方数量=0 then 0 else 贷方金额/贷方数量 end  AS 贷方单价," _
             & "贷方金额,'' as [借/贷],1.11 as 结余数量,1.11 as 结余单价,1.11 as 结余金额 " _
-            & "FROM 库存表 where  年份=" & iNian.ToString & " and 科目DM like '" & sKMDMSql & "%' and 月份=" & iMonth.ToString & sDefaultCKSQL & " order by 日期"
+            & "FROM " & sMXB & " where  年份=" & iNian.ToString & " and 科目DM like '" & sKMDMSql & "%' and 月份=" & iMonth.ToString & sDefaultCKSQL & " order by 日期"
             Try
                 oleOutTS.oleCommand.CommandText = sSql
                 oleOutTS.oleDataAdapter.Fill(oleOutDS)
@@ -136,9 +140,9 @@ Public Class KCRJZ
             '-------------------------查月初余额
             If iMonth = iBX Then
                 If iMonth = 1 Then
-                    sSql = "select isNull( sum(ncjfsl) , 0 ) as 借方数量, case when  isNull( sum(ncjfsl) , 0 )=0 then 0 else sum(ncjfye) /sum(ncjfsl) end  AS 借方单价, isNull( sum(ncjfye), 0 ) as 借方金额, isNull( sum(ncdfsl), 0 ) as 贷方数量, case when  isNull( sum(ncdfsl), 0 )=0 then 0 else isNull( sum(ncdfye), 0 )/isNull( sum(ncdfsl), 0 ) end  AS 贷方单价, isNull( sum(ncdfye), 0 ) as 贷方金额 from KCYE  where NIAN=" & iNian & " and KMDM='" & sKMDMSql & "'" & sDefaultCKSQLKC
+                    sSql = "select isNull( sum(ncjfsl) , 0 ) as 借方数量, case when  isNull( sum(ncjfsl) , 0 )=0 then 0 else sum(ncjfye) /sum(ncjfsl) end  AS 借方单价, isNull( sum(ncjfye), 0 ) as 借方金额, isNull( sum(ncdfsl), 0 ) as 贷方数量, case when  isNull( sum(ncdfsl), 0 )=0 then 0 else isNull( sum(ncdfye), 0 )/isNull( sum(ncdfsl), 0 ) end  AS 贷方单价, isNull( sum(ncdfye), 0 ) as 贷方金额 from " & sYEB & "  where NIAN=" & iNian & " and KMDM='" & sKMDMSql & "'" & sDefaultCKSQLKC
                 Else
-                    sSql = "select isNull( sum(ncjfsl) , 0 ) as 借方数量, case when  isNull( sum(ncjfsl) , 0 )=0 then 0 else sum(ncjfye) /sum(ncjfsl) end  AS 借方单价, isNull( sum(ncjfye), 0 ) as 借方金额, isNull( sum(ncdfsl), 0 ) as 贷方数量, case when  isNull( sum(ncdfsl), 0 )=0 then 0 else isNull( sum(ncdfye), 0 )/isNull( sum(ncdfsl), 0 ) end  AS 贷方单价, isNull( sum(ncdfye), 0 ) as 贷方金额 from KCYE  where NIAN=" & iNian & " and KMDM='" & sKMDMSql & "'" & sDefaultCKSQLKC
+                    sSql = "select isNull( sum(ncjfsl) , 0 ) as 借方数量, case when  isNull( sum(ncjfsl) , 0 )=0 then 0 else sum(ncjfye) /sum(ncjfsl) end  AS 借方单价, isNull( sum(ncjfye), 0 ) as 借方金额, isNull( sum(ncdfsl), 0 ) as 贷方数量, case when  isNull( sum(ncdfsl), 0 )=0 then 0 else isNull( sum(ncdfye), 0 )/isNull( sum(ncdfsl), 0 ) end  AS 贷方单价, isNull( sum(ncdfye), 0 ) as 贷方金额 from " & sYEB & "  where NIAN=" & iNian & " and KMDM='" & sKMDMSql & "'" & sDefaultCKSQLKC
                 End If
 
                 Try
@@ -211,7 +215,7 @@ Public Class KCRJZ
             End If  '---------------------------------------查月合计
             sSql = "SELECT isNull( sum(借方数量) , 0 ) ,isNull( sum(借方金额) , 0 ) , " _
             & "isNull( sum(贷方数量) , 0 ) ,isNull( sum(贷方金额) , 0 ) " _
-            & "FROM 库存表 where 年份=" & iNian.ToString & " and 科目DM like '" & sKMDMSql & "%' and 月份=" & iMonth.ToString & sDefaultCKSQL
+            & "FROM " & sMXB & " where 年份=" & iNian.ToString & " and 科目DM like '" & sKMDMSql & "%' and 月份=" & iMonth.ToString & sDefaultCKSQL
             ' ds is replaced with a fresh DataSet so the totals query does not land next to the
             ' opening balance table.
             ds.Clear()
@@ -509,7 +513,7 @@ Public Class KCRJZ
         Dim oleTSKM As New MDBReadWrite.MDBReadWrite(asasR)
         ' Items are built as code, three spaces, name, which is the same format getKMDM writes
         ' back into the box.
-        Dim oleTSDS As DataSet = oleTSKM.Reader("select KMDM + '   ' + KMMC from KMDM where HSLBKC='true' AND Nian=" & iCNian & " order by KMDM")
+        Dim oleTSDS As DataSet = oleTSKM.Reader("select KMDM + '   ' + KMMC from KMDM where " & sKMTJ & " AND Nian=" & iCNian & " order by KMDM")
         Dim iI As Integer
         For iI = 0 To oleTSDS.Tables(0).Rows.Count - 1
             tscKMDM.Items.Add(oleTSDS.Tables(0).Rows(iI).Item(0).ToString)
@@ -532,6 +536,7 @@ Public Class KCRJZ
 
     Private Sub 明细账_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 明细账.Click
         Dim kmmxzz As New KCMXZ(True)
+        kmmxzz.sMXB = sMXB : kmmxzz.sYEB = sYEB : kmmxzz.sKMTJ = sKMTJ
         kmmxzz.FillDG(sKMDMMX, iCNian, iCYue, iCYue2, iCangKuMX, True, True, sCangKuMX, bWCK, bFPK)
         kmmxzz.ShowDialog()
     End Sub
@@ -562,7 +567,7 @@ Public Class KCRJZ
     End Sub
 
     Private Sub getKMDM()
-        Dim GetKM As New WELVIREN.FKXKM("HSLBKC='true'", False, True)
+        Dim GetKM As New WELVIREN.FKXKM(sKMTJ, False, True)
         GetKM.sKey = tscKMDM.Text
         GetKM.ShowDialog()
         tscKMDM.Text = GetKM.myKM.sKMDM & "   " & GetKM.myKM.sKMMC

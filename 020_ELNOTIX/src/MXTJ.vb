@@ -4,6 +4,8 @@ Imports System.ComponentModel
 Imports WELVIREN
 Imports FKF.FKF
 Public Class MXTJ
+    ''' <summary>The accounts offered; the ledgers kept without warehouses (wages, outsourcing) set theirs.</summary>
+    Friend sKMTJ As String = "HSLBKC='true'"
     Dim bValided As Boolean
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
@@ -49,6 +51,8 @@ Public Class MXTJ
         Me.myYue2.Value = YueFen
         Me.ActiveControl = Me.myKMDM
         FillCangKu()
+        ' Ledgers kept without warehouses (wages, outsourcing) take every line, none left out.
+        If sKMTJ <> "HSLBKC='true'" Then cbCangKu.Enabled = False : myWCK.Checked = False : myFPK.Checked = False
 
 
 
@@ -72,7 +76,7 @@ Public Class MXTJ
         If Me.myKMDM.Text = "" Then Return
 
         ' Quotes are doubled so the code stays inside the filter literal.
-        Dim s As String = getKMQM(" KMDM='" & Replace(myKMDM.Text, "'", "''") & "' and HSLBKC='true' ", False)
+        Dim s As String = getKMQM(" KMDM='" & Replace(myKMDM.Text, "'", "''") & "' and " & sKMTJ, False)
         If s = "" Then
             getKMDM()
         Else
@@ -83,7 +87,7 @@ Public Class MXTJ
     End Sub
 
     Private Sub getKMDM()
-        Dim mydlg As New FKXKM("HSLBKC='true'", False, True)
+        Dim mydlg As New FKXKM(sKMTJ, False, True)
         mydlg.ShowDialog()
         Me.myKMDM.Text = mydlg.myKM.sKMDM
         Me.myKMQM.Text = mydlg.myKM.sKMQM

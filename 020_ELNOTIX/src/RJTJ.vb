@@ -5,6 +5,8 @@ Imports FKF.FKF
 Imports WELVIREN.FKXKM
 Imports WELVIREN.FKXKM.KMLB
 Public Class RJTJ
+    ''' <summary>The accounts offered; the ledgers kept without warehouses (wages, outsourcing) set theirs.</summary>
+    Friend sKMTJ As String = "HSLBKC='true'"
     ''' <summary>
     ''' Set once the picker has chosen an account, so Validating skips a second lookup.
     ''' </summary>
@@ -51,6 +53,8 @@ Public Class RJTJ
         myYue2.Value = YueFen
         Me.ActiveControl = myKMDM
         FillCangKu()
+        ' Ledgers kept without warehouses (wages, outsourcing) take every line, none left out.
+        If sKMTJ <> "HSLBKC='true'" Then cbCangKu.Enabled = False : myWCK.Checked = False : myFPK.Checked = False
     End Sub
 
 
@@ -75,7 +79,7 @@ Public Class RJTJ
             Exit Sub
         End If
         ' Quotes are doubled to keep the typed code inside the SQL literal.
-        Dim sQM As String = getKMQM(" KMDM='" & myKMDM.Text.Replace("'", "''") & "' and HSLBKC='true'", False)
+        Dim sQM As String = getKMQM(" KMDM='" & myKMDM.Text.Replace("'", "''") & "' and " & sKMTJ, False)
         If sQM = "" Then
             getKMDM()
         Else
@@ -83,7 +87,7 @@ Public Class RJTJ
         End If
     End Sub
     Private Sub getKMDM()
-        Dim myFKXKM As New WELVIREN.FKXKM("HSLBKC='true'", False, True)
+        Dim myFKXKM As New WELVIREN.FKXKM(sKMTJ, False, True)
         myFKXKM.sKey = myKMDM.Text
         myFKXKM.ShowDialog()
         myKMDM.Text = myFKXKM.myKM.sKMDM

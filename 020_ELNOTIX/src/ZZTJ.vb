@@ -1,6 +1,8 @@
 Imports System.ComponentModel
 
 Public Class ZZTJ
+    ''' <summary>The accounts offered; the ledgers kept without warehouses (wages, outsourcing) set theirs.</summary>
+    Friend sKMTJ As String = "HSLBKC='true'"
 
     Private bValided As Boolean
 
@@ -36,7 +38,7 @@ Public Class ZZTJ
         myYue.Value = FKG.myselfG.YueFen
 
         Dim oRead As New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasR)
-        Dim myDS As DataSet = oRead.Reader("select KMDM from KMDM where HSLBKC='true' AND nian=" & FKG.myselfG.NianFen & " order by KMDM")
+        Dim myDS As DataSet = oRead.Reader("select KMDM from KMDM where " & sKMTJ & " AND nian=" & FKG.myselfG.NianFen & " order by KMDM")
         Try
             ' Sorted query, so the first and last codes give the full default range; an empty
             ' result throws here and leaves both boxes blank.
@@ -47,6 +49,8 @@ Public Class ZZTJ
         End Try
         '
         FillCangKu()
+        ' Ledgers kept without warehouses (wages, outsourcing) take every line, none left out.
+        If sKMTJ <> "HSLBKC='true'" Then cbCangKu.Enabled = False : myWCK.Checked = False : myFPK.Checked = False
 
     End Sub
 
@@ -106,7 +110,7 @@ Public Class ZZTJ
 
     Private Sub getKMDM(ByVal sender As Object)
         '选择科目
-        Dim fb As New WELVIREN.FKXKM("HSLBKC='true'", False, True)
+        Dim fb As New WELVIREN.FKXKM(sKMTJ, False, True)
         fb.ShowDialog()
         ' Marks the chooser result as checked so Validating skips it; any key press clears the
         ' mark.
