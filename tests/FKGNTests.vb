@@ -80,10 +80,34 @@ Public Class FKGNTests
         Next
     End Sub
 
+    ''' <summary>A line saved earlier, as 保存 leaves it: its entry, its stock line (行数 iHang of the
+    ''' document) and its two voucher lines of voucher 记 iPZH. Returns the entry's {A_ID}.</summary>
+    Private Function Saved(ByVal sBH As String, ByVal iHang As Integer, ByVal iPZH As Integer, ByVal dSL As Decimal) As String
+        Dim sID As String = "{" & Guid.NewGuid.ToString & "}"
+        Dim d As New Date(NIAN, 5, 10)
+        Dim sCK As String = DbTest.Rows("select ID from CangKuInfo where Name='主仓库'").Rows(0)(0).ToString
+        DbTest.Exec("insert into JiBenCaoZuo (A_ID,A_GNSID,Nian,Yue,BianHao,PingZhengZi,PingZhengHao,RiQi,ZhaiYao,JieFangZhuKemu,JieFangKeMu,DaiFangKeMu,ShuLiang,DanJia,JinE,CangKu,删除,建立人) " &
+                    "values (?,?,?,5,?,'记',?,?,'购入钢材','1403','1403001','2202001',?,'20',?,?,false,'admin')", sID, iGN, NIAN, sBH, iPZH, d, dSL.ToString, (dSL * 20).ToString, sCK)
+        DbTest.Exec("insert into KuCun (年份,月份,行数,编号,日期,摘要,科目,对应科目,借方数量,借方单价,借方金额,仓库,显示,A_GNSID,A_JBID) values (?,5,?,?,?,'购入钢材','1403001','2202001',?,20,?,?,true,?,?)",
+                    NIAN, iHang, sBH, d, dSL, dSL * 20, sCK, iGN, sID)
+        Dim sPZ As String = "记   " & iPZH.ToString.PadLeft(4)
+        DbTest.Exec("insert into PZ (年份,月份,行数,凭证号,编号,日期,摘要,科目,借方金额,显示,A_GNSID,A_JBID) values (?,5,?,?,?,?,'购入钢材','1403001',?,true,?,?)", NIAN, 2 * iHang - 1, sPZ, sBH, d, dSL * 20, iGN, sID)
+        DbTest.Exec("insert into PZ (年份,月份,行数,凭证号,编号,日期,摘要,科目,贷方金额,显示,A_GNSID,A_JBID) values (?,5,?,?,?,?,'购入钢材','2202001',?,true,?,?)", NIAN, 2 * iHang, sPZ, sBH, d, dSL * 20, iGN, sID)
+        Return sID
+    End Function
+
+    Private Function BH(ByVal i As Integer) As String
+        Return "RK" & NIAN & "05" & i.ToString.PadLeft(FKG.myselfG.iBianHaoWeiShu, "0"c)
+    End Function
+
+    Private Shared Sub Click(ByVal f As Form, ByVal sButton As String)
+        P(Of ToolStripItem)(f, sButton).PerformClick()
+    End Sub
+
     <Fact>
     Public Sub SavedLinePostsTheDocumentItsStockLineAndItsVoucher()
         Dim f As FKGN.FKGN = Open()
-        Dim sBH As String = "RK" & NIAN & "05" & "1".PadLeft(FKG.myselfG.iBianHaoWeiShu, "0"c)
+        Dim sBH As String = BH(1)
         Assert.Equal(sBH, P(Of Control)(f, "BianHao").Text)
         Enter(f, "Zhaiyao", "购入钢材", "JieFangKeMu", "1403001", "DaiFangKeMu", "2202001", "ShuLiang", "5", "DanJia", "20", "Beiyong1", "批号A")
         Assert.Equal("100", P(Of Control)(f, "JinE").Text)
@@ -103,6 +127,134 @@ Public Class FKGNTests
         Dim dg As DataGridView = P(Of DataGridView)(f, "dgvKuCun")
         Assert.Equal(2, dg.RowCount)
         Assert.Equal("合计：", dg.Rows(1).Cells("摘要").Value.ToString)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub NextLineJoinsTheDocumentAndANewDocumentTakesTheNextNumbers()
+        Dim f As FKGN.FKGN = Open()
+        Enter(f, "Zhaiyao", "购入钢材", "JieFangKeMu", "1403001", "DaiFangKeMu", "2202001", "ShuLiang", "5", "DanJia", "20")
+        Click(f, "保存")
+        Threading.Thread.Sleep(1100)
+        Click(f, "新增记录")
+        Assert.Equal(BH(1), P(Of Control)(f, "BianHao").Text)
+        Enter(f, "Zhaiyao", "购入钢材", "JieFangKeMu", "1403001", "DaiFangKeMu", "2202001", "ShuLiang", "2", "DanJia", "30")
+        Click(f, "保存")
+        Dim kc As DataTable = DbTest.Rows("select 编号,行数,借方金额 from KuCun where 年份=" & NIAN & " order by 行数")
+        Assert.Equal({BH(1), BH(1)}, {kc.Rows(0)(0), kc.Rows(1)(0)})
+        Assert.Equal({1, 2}, {CInt(kc.Rows(0)(1)), CInt(kc.Rows(1)(1))})
+        Assert.Equal(60D, CDec(kc.Rows(1)(2)))
+        Assert.Equal(4, DbTest.Rows("select * from PZ where 年份=" & NIAN & " and 凭证号='记      1'").Rows.Count)
+        Assert.Equal(3, P(Of DataGridView)(f, "dgvKuCun").RowCount)
+        Click(f, "新增单证")
+        Assert.Equal({BH(2), "2"}, {P(Of Control)(f, "BianHao").Text, P(Of Control)(f, "PingZhengHao").Text})
+        Assert.Equal(0, P(Of DataGridView)(f, "dgvKuCun").RowCount)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub EditedLineRewritesItsEntryStockLineAndVoucher()
+        Dim sID As String = Saved(BH(1), 1, 1, 5)
+        Dim f As FKGN.FKGN = Open()
+        Click(f, "首单")
+        Assert.Equal({BH(1), "1403001   钢材", "5"}, {P(Of Control)(f, "BianHao").Text, P(Of Control)(f, "JieFangKeMu").Text, P(Of Control)(f, "ShuLiang").Text})
+        Click(f, "修改记录")
+        Enter(f, "ShuLiang", "6", "Zhaiyao", "改单")
+        Click(f, "保存")
+        Dim jb As DataRow = DbTest.Rows("select * from JiBenCaoZuo where A_ID='" & sID & "'").Rows(0)
+        Assert.Equal({"6", "120", "改单", "admin"}, {jb("ShuLiang"), jb("JinE"), jb("ZhaiYao"), jb("修改人")})
+        Dim kc As DataRow = DbTest.Rows("select * from KuCun where A_JBID='" & sID & "'").Rows(0)
+        Assert.Equal({6D, 120D}, {CDec(kc("借方数量")), CDec(kc("借方金额"))})
+        Assert.Equal("改单", kc("摘要"))
+        Dim pz As DataTable = DbTest.Rows("select 借方金额,贷方金额 from PZ where A_JBID='" & sID & "' order by 行数")
+        Assert.Equal({120D, 120D}, {CDec(pz.Rows(0)(0)), CDec(pz.Rows(1)(1))})
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DeletedLineLeavesTheLedgersAndMarksItsEntry()
+        Saved(BH(1), 1, 1, 5)
+        Dim sID As String = Saved(BH(1), 2, 1, 3)
+        Dim f As FKGN.FKGN = Open()
+        Click(f, "首单")
+        Dim dg As DataGridView = P(Of DataGridView)(f, "dgvKuCun")
+        dg.CurrentCell = dg.Rows(1).Cells(1)
+        UI.Answer(DialogResult.Yes)
+        Click(f, "删除记录")
+        Assert.Contains("请确认删除选定记录!", UI.Messages)
+        Assert.Equal(0, DbTest.Rows("select * from KuCun where A_JBID='" & sID & "'").Rows.Count + DbTest.Rows("select * from PZ where A_JBID='" & sID & "'").Rows.Count)
+        Dim jb As DataRow = DbTest.Rows("select 删除,删除人,功能名称 from JiBenCaoZuo where A_ID='" & sID & "'").Rows(0)
+        Assert.Equal({True, "admin", "材料入库"}, {jb(0), jb(1), jb(2)})
+        Assert.Equal(2, dg.RowCount)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub BrowsingStepsThroughTheMonthsDocuments()
+        Saved(BH(1), 1, 1, 5)
+        Saved(BH(2), 1, 2, 7)
+        Dim f As FKGN.FKGN = Open()
+        Dim txtBH As Control = P(Of Control)(f, "BianHao")
+        Assert.Equal(BH(3), txtBH.Text)
+        Click(f, "首单")
+        Assert.Equal({BH(1), "5"}, {txtBH.Text, P(Of Control)(f, "ShuLiang").Text})
+        Click(f, "下单")
+        Assert.Equal({BH(2), "7"}, {txtBH.Text, P(Of Control)(f, "ShuLiang").Text})
+        Assert.False(P(Of ToolStripItem)(f, "下单").Enabled)
+        Click(f, "上单")
+        Assert.Equal(BH(1), txtBH.Text)
+        Click(f, "尾单")
+        Assert.Equal(BH(2), txtBH.Text)
+        ' 显示: the month's documents listed when the box is entered
+        Dim cb As ToolStripComboBox = P(Of ToolStripComboBox)(f, "cbFBianHao")
+        cb.Focus()
+        UI.Pump()
+        Assert.Equal(2, cb.Items.Count)
+        cb.SelectedIndex = 0
+        Click(f, "显示")
+        Assert.Equal(BH(1), txtBH.Text)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub VoucherNumberFindsItsDocument()
+        Saved(BH(1), 1, 1, 5)
+        Saved(BH(2), 1, 2, 7)
+        Dim f As FKGN.FKGN = Open()
+        Dim cb As ToolStripComboBox = P(Of ToolStripComboBox)(f, "cbFPZHao")
+        cb.Focus()
+        UI.Pump()
+        Assert.Equal(2, cb.Items.Count)
+        cb.SelectedIndex = cb.ComboBox.FindStringExact("记    2")
+        Click(f, "显示凭证")
+        Assert.Equal({BH(2), "7"}, {P(Of Control)(f, "BianHao").Text, P(Of Control)(f, "ShuLiang").Text})
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub BindingFillsAFieldFromTheAccountAndItsFormulasFollow()
+        DbTest.Exec("insert into KMFZSX (科目代码,辅助属性名称,辅助属性值,Nian) values ('1403001','规格','Φ20',?)", NIAN)
+        DbTest.Exec("update GongNeng set Zhi='-1',BangDing='V_FZSX(JieFangKeMu,规格)' where KJID='Beiyong1' and GNSID=?", iGN)
+        DbTest.Exec("insert into GongNeng (KJID,GNSID,Nian,Zhi,QiYong,GeShi,X,Y,W,H,ZhiDu,TabIndex,ZiTi,YanSe,BiTian,BangDing,SuoDing) " &
+                    "values ('BeiYong2',?,?,'V_LianJie(Beiyong1,Zhaiyao)',true,'公式',300,80,90,21,true,14,'','-16777216',false,'',false)", iGN, NIAN)
+        Dim f As FKGN.FKGN = Open()
+        Enter(f, "Zhaiyao", "钢", "JieFangKeMu", "1403001")
+        Assert.Equal({"1403001   钢材", "Φ20", "Φ20钢"}, {P(Of Control)(f, "JieFangKeMu").Text, P(Of Control)(f, "Beiyong1").Text, P(Of Control)(f, "BeiYong2").Text})
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub BalanceHintShowsTheAmountThenTheStockOfTheAccount()
+        DbTest.Exec("insert into KMYE (KMDM,Nian,NCJFYE) values ('1403001',?,1000)", NIAN)
+        DbTest.Exec("insert into KCYE (KMDM,Nian,CangKuID,NCJFSL) values ('1403001',?,1,10)", NIAN)
+        Saved(BH(1), 1, 1, 5)
+        Dim f As FKGN.FKGN = Open()
+        Enter(f, "JieFangKeMu", "1403001")
+        Assert.Equal("1403001余额为:借方 1100.00", P(Of ToolStripItem)(f, "JFYE").Text)
+        Click(f, "包括所有仓库")
+        Assert.Equal("1403001结余数为:借方 15.00", P(Of ToolStripItem)(f, "JFYE").Text)
+        Assert.Equal("2", DbTest.Rows("select JFYETS from GongNengShu where ID=" & iGN).Rows(0)(0))
+        Assert.True(P(Of ToolStripMenuItem)(f, "JFSL").Checked)
         f.Close()
     End Sub
 

@@ -95,7 +95,7 @@ Partial Public Class FKGN
         Dim ds As DataSet
         ' The four-space separator here is what 显示凭证_Click splits on. PingZhengHao>0 leaves
         ' unnumbered records out of the list.
-        ds = mdb.ReaderOpen("select DISTINCT   pingzhengzi & ""    "" & pingzhenghao  from jibencaozuo where A_GNSID=" + Me.iGongnengID.ToString + " and nian=" + myselfG.NianFen.ToString + " and   Yue=" + myselfG.YueFen.ToString + " and PingZhengHao>0 and 删除='false'")
+        ds = mdb.ReaderOpen("select DISTINCT   pingzhengzi + '    ' + cast(pingzhenghao as varchar)  from jibencaozuo where A_GNSID=" + Me.iGongnengID.ToString + " and nian=" + myselfG.NianFen.ToString + " and   Yue=" + myselfG.YueFen.ToString + " and PingZhengHao>0 and 删除='false'")
         Me.cbFPZHao.ComboBox.DataSource = ds.Tables(0)
         Me.cbFPZHao.ComboBox.ValueMember = ds.Tables(0).Columns(0).ColumnName
         Me.cbFPZHao.ComboBox.DisplayMember = ds.Tables(0).Columns(0).ColumnName
