@@ -4,8 +4,9 @@ Imports Xunit
 ''' <summary>
 ''' The stock ledgers (020_ELNOTIX) as the menu opens them, through their condition dialogs: 库存余额表
 ''' KCYE, 库存明细帐 KCMXZ, 库存日记帐 KCRJZ with the document viewer FKCKDZ, and 库存余额装入
-''' iniKCYEB. Year 2012, 主仓库: 1403001 钢材 (under 1403 原材料) opens with 10 吨 for 1000, receives
-''' 4 for 400 in February (document sRK) and issues 3 for 300 in March (sCK, reviewed by admin).
+''' iniKCYEB, and 库存报表 FKGNCX saved as a custom report. Year 2012, 主仓库: 1403001 钢材 (under 1403 原材料) opens with 10 吨 for 1000, receives
+''' 4 for 400 in February (document sRK) and issues 3 for 300 in March (sCK, reviewed by admin),
+''' both through the function 钢材收发.
 ''' </summary>
 Public Class StockLedgerTests
 
@@ -28,7 +29,7 @@ Public Class StockLedgerTests
             DbTest.Exec("insert into KMDM (KMDM,KMMC,KMQM,SLDW,Nian,HSLBKC,SFMJ) values (?,?,?,?,?,true,?)", a(0), a(1), a(1), a(3), NIAN, a(2) = "1")
         Next
         DbTest.Exec("insert into KCYE (KMDM,Nian,CangKuID,NCJFSL,NCJFYE) values ('1403001',?,?,10,1000)", NIAN, CK())
-        DbTest.Exec("insert into GongNengShu (Nian,ConText,isGongNeng,KuCun,KuCunSQL,KuCunHeJi) values (?,'材料出入库',true,true,'摘要,科目DM,借方数量,贷方数量,贷方金额','31222')", NIAN)
+        DbTest.Exec("insert into GongNengShu (Nian,ConText,isGongNeng,KuCun,KuCunSQL,KuCunHeJi) values (?,'钢材收发',true,true,'摘要,科目DM,借方数量,贷方数量,贷方金额','31222')", NIAN)
         Dim iGN As Integer = DbTest.Rows("select ID from GongNengShu where Nian=" & NIAN).Rows(0)(0)
         Dim sNF As String = If(FKG.myselfG.iNianFenWeiShu = 4, NIAN.ToString, (NIAN Mod 100).ToString("00"))
         sRK = "RK" & sNF & "02" & "1".PadLeft(FKG.myselfG.iBianHaoWeiShu, "0"c)
@@ -129,6 +130,36 @@ Public Class StockLedgerTests
         Assert.Contains("库存余额初始化成功！", UI.Messages)
         Dim t As DataTable = DbTest.Rows("select KMDM,NCJFSL,NCJFYE from KCYE where Nian=" & NIAN & " and CangKuID=" & CK() & " order by KMDM")
         Assert.Equal({"1403|15|1250", "1403001|10|1000", "1403002|5|250"}, t.Rows.Cast(Of DataRow).Select(Function(x) x(0) & "|" & CDec(x(1)).ToString("0.##") & "|" & CDec(x(2)).ToString("0.##")))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub StockReportTotalsAFunctionPerAccountAndIsSavedAsACustomReport()
+        DbTest.Exec("insert into GN_KuCun (GNSID) select ID from GongNengShu where Nian=?", NIAN)
+        DbTest.Exec("delete from ZDYBB where ConText='钢材收发报表'")
+        Dim f As New FKGNCX.FKGNCX
+        f.Show()
+        P(Of ListBox)(f, "lbGongNeng").SelectedItem = "钢材收发"
+        P(Of Button)(f, "btnAddSelected").PerformClick()
+        P(Of DateTimePicker)(f, "myMaxDate").Value = New Date(NIAN, 3, 31)
+        P(Of Button)(f, "btnOK").PerformClick()
+        ' March (from the first of the current month on): the issue, not the February receipt
+        Dim r As DataGridViewRow = Row(P(Of DataGridView)(f, "dgv"), 0, "1403001")
+        Assert.Equal({0D, 3D, 300D}, {Num(r, "钢材收发借方数量"), Num(r, "钢材收发贷方数量"), Num(r, "钢材收发贷方金额")})
+        UI.OnShow(Of FKZHCX.FKMXBName)(Sub(d)
+                                           P(Of TextBox)(d, "txtMXBiao").Text = "钢材收发报表"
+                                           P(Of Button)(d, "OK_Button").PerformClick()
+                                       End Sub)
+        Dim sBB As String = ""
+        UI.OnShow(Of FKBBCS.FKBBCS)(Sub(b)
+                                        sBB = b.Text
+                                        b.Close()
+                                    End Sub)
+        P(Of Button)(f, "btnSave").PerformClick()
+        Dim t As DataTable = DbTest.Rows("select Biao, Lie from ZDYBB where ConText='钢材收发报表'")
+        Assert.Equal("库存表", t.Rows(0)(0))
+        Assert.Contains("FK_YHDYCASE", t.Rows(0)(1).ToString)
+        Assert.NotEqual("", sBB)
         f.Close()
     End Sub
 
