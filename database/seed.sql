@@ -20,6 +20,8 @@ INSERT INTO fkzq (ny, ksrq, zzrq, kcjz, gzjz, jizhang, jiezhang)
                            interval '1 month') AS m;
 
 INSERT INTO yonghu (yonghuname, yonghumima, yonghujibie) VALUES ('admin', pwdencrypt('888888'), 4);
+-- YongHuID 5 is kept for the special user (Login, 特殊用户设置); other users are numbered after it.
+SELECT setval(pg_get_serial_sequence('yonghu', 'yonghuid'), 5);
 
 -- The menus of the main window: top menus (ismain) and their items, by the names of the main
 -- window's menu items; '分割线' is a separator.

@@ -16,8 +16,9 @@ Public Class FKBBCS
     Private Const sCCGC As String = "存储过程"
     Private Shared ReadOnly sYunSuan() As String = {"等于", "不等于", "大于", "不大于", "小于", "不小于", "开始于", "不开始于", "包括", "不包括"}
 
-    Private ReadOnly sBBName As String
-    Private ReadOnly sBiao As String
+    ''' <summary>The report and its table; the report window (TORNETIA) sets them before Load.</summary>
+    Protected sBBName As String
+    Protected sBiao As String
     Private drBB As DataRow
     Private ReadOnly dLieType As New Dictionary(Of String, Type)(StringComparer.OrdinalIgnoreCase)
 
@@ -28,7 +29,7 @@ Public Class FKBBCS
     Private WithEvents btnSave As New Button
     Private WithEvents btnRun As New Button
     Private WithEvents btnClose As New Button
-    Private dgv As New DataGridView
+    Protected dgv As New DataGridView
 
     ''' <param name="sBaoBiao">the report (ZDYBB.ConText)</param>
     ''' <param name="sTable">the table whose columns the conditions name, or "存储过程"</param>
@@ -132,7 +133,7 @@ Public Class FKBBCS
         End If
     End Sub
 
-    Private Sub btnRun_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRun.Click
+    Protected Sub btnRun_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRun.Click
         dgvTJ.EndEdit()
         Dim dt As DataTable
         If WenBen(drBB("Biao")) = sCCGC Then
