@@ -1,3 +1,4 @@
+Imports System.IO
 Imports System.Reflection
 Imports Xunit
 
@@ -255,6 +256,131 @@ Public Class FKGNTests
         Assert.Equal("1403001结余数为:借方 15.00", P(Of ToolStripItem)(f, "JFYE").Text)
         Assert.Equal("2", DbTest.Rows("select JFYETS from GongNengShu where ID=" & iGN).Rows(0)(0))
         Assert.True(P(Of ToolStripMenuItem)(f, "JFSL").Checked)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub PreviewAndPrintFillTheStockDocumentTemplate()
+        ' the function's template: body from row 3, column 1, five rows a page
+        Dim wb As New NPOI.HSSF.UserModel.HSSFWorkbook
+        Dim r0 As NPOI.SS.UserModel.IRow = wb.CreateSheet("入库单").CreateRow(0)
+        For i As Integer = 0 To 3
+            r0.CreateCell(i).SetCellValue({3, 1, 5, 5}(i))
+        Next
+        Directory.CreateDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates"))
+        Using fs As FileStream = File.Create(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates", "入库单_FKGNT.xls"))
+            wb.Write(fs)
+        End Using
+        DbTest.Exec("update GongNengShu set KuCunPath='入库单_FKGNT.xls',KuCunPrint='摘要,借方数量' where ID=?", iGN)
+        Saved(BH(1), 1, 1, 5)
+        Dim f As FKGN.FKGN = Open()
+        Click(f, "首单")
+        For Each dev As String() In {New String() {"预览", Path.Combine("Print", "Preview")}, New String() {"打印", "Print"}}
+            Dim sDir As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, dev(1))
+            Directory.CreateDirectory(sDir)
+            Dim before As String() = Directory.GetFiles(sDir, "入库单_FKGNT*")
+            Click(f, dev(0))
+            Dim made As String() = {}
+            For i As Integer = 1 To 200
+                made = Directory.GetFiles(sDir, "入库单_FKGNT*").Except(before).ToArray()
+                If made.Length > 0 Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            Threading.Thread.Sleep(300)
+            Assert.Single(made)
+            Using fs As FileStream = File.OpenRead(made(0))
+                Dim row As NPOI.SS.UserModel.IRow = New NPOI.HSSF.UserModel.HSSFWorkbook(fs).GetSheetAt(0).GetRow(2)
+                Assert.Equal({"购入钢材", "5"}, {row.GetCell(0).ToString, row.GetCell(1).ToString})
+            End Using
+        Next
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SpecialOpensTheSubFunctionSetInFKConfig()
+        DbTest.Exec("insert into GongNengShu (Nian,ConText,isGongNeng,KuCun,PZSCFS,DJZhangShu) values (?,'退料',true,true,0,0)", NIAN)
+        Dim iSub As Integer = DbTest.Rows("select ID from GongNengShu where ConText='退料' and Nian=" & NIAN).Rows(0)(0)
+        Dim x As New FKSetting.XMLRWer(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "FKConfig.xml"), True, "config", False)
+        x.SaveInnerText("特殊功能ID_" & iGN, iSub.ToString, "name", "config")
+        x.SaveInnerText("特殊功能名称_" & iGN, "退料", "name", "config")
+        Dim f As FKGN.FKGN = Open()
+        Saved(BH(1), 1, 1, 5)
+        Click(f, "首单")
+        Click(f, "特殊")
+        Dim sf As FKGN.FKGN = Application.OpenForms.OfType(Of FKGN.FKGN).Single(Function(o) o IsNot f)
+        Assert.StartsWith("退料 - ", sf.Text)
+        Assert.Same(f, sf.Owner)
+        Assert.Equal(BH(1), sf.GetType().GetField("sFuKuanBianHao", BF).GetValue(sf))
+        sf.Close()
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CommandButtonRunsItsStatementOnTheShownDocument()
+        DbTest.Exec("insert into zdycmd (GNSID,USERID,CMDID,Name,Enable,RunMode,CommandText) values (?,?,1,'审核单证',true,'',?)", iGN, FKG.myselfG.YongHuID,
+                    "update JiBenCaoZuo set 审核='admin' where A_GNSID=$1 and BianHao=$2")
+        Saved(BH(1), 1, 1, 5)
+        Dim f As FKGN.FKGN = Open()
+        Dim b As ToolStripItem = P(Of ToolStripItem)(f, "tsbCmd1")
+        Assert.True(b.Available)
+        Assert.Equal("审核单证", b.Text)
+        Assert.False(P(Of ToolStripItem)(f, "tsbCmd2").Available)
+        Click(f, "首单")
+        b.PerformClick()
+        Assert.Equal("admin", DbTest.Rows("select 审核 from JiBenCaoZuo where BianHao='" & BH(1) & "'").Rows(0)(0))
+        ' the reloaded document is reviewed: it can no longer be changed
+        Assert.Equal("审核", P(Of ToolStripItem)(f, "tssZhuangtai").Text)
+        Assert.False(P(Of ToolStripItem)(f, "修改记录").Enabled)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub AutoCommandRunsAfterEachSaveOnTheSavedEntry()
+        DbTest.Exec("insert into zdycmd (GNSID,USERID,CMDID,Name,Enable,RunMode,CommandText) values (?,?,9,'登记',true,'Auto',?)", iGN, FKG.myselfG.YongHuID,
+                    "update JiBenCaoZuo set BeiYong30='已登记' where A_ID=$4::uuid")
+        Dim f As FKGN.FKGN = Open()
+        Enter(f, "Zhaiyao", "购入钢材", "JieFangKeMu", "1403001", "DaiFangKeMu", "2202001", "ShuLiang", "5", "DanJia", "20")
+        Click(f, "保存")
+        Assert.Equal("已登记", DbTest.Rows("select BeiYong30 from JiBenCaoZuo where Nian=" & NIAN).Rows(0)(0))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub EntryRulesRefuseANonNumberAndAnEmptyRequiredField()
+        Dim f As FKGN.FKGN = Open()
+        Enter(f, "ShuLiang", "五")
+        Assert.Contains("输入格式错误，应该为数字！", UI.Messages)
+        Assert.Equal("0", P(Of Control)(f, "ShuLiang").Text)
+        Enter(f, "JieFangKeMu", "1403001", "ShuLiang", "5")
+        Click(f, "保存")
+        Assert.Contains("有必填项为空，不能保存，请检查！", UI.Messages)
+        Assert.Equal(0, DbTest.Rows("select * from JiBenCaoZuo where Nian=" & NIAN).Rows.Count)
+        Assert.True(P(Of ToolStripItem)(f, "保存").Enabled)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub LedgerLineThatCannotBeWrittenUndoesTheSave()
+        ' the template puts the summary into the quantity column
+        DbTest.Exec("update GN_KuCun set 借方数量='ZhaiYao' where GNSID=?", iGN)
+        Dim f As FKGN.FKGN = Open()
+        Enter(f, "Zhaiyao", "购入钢材", "JieFangKeMu", "1403001", "DaiFangKeMu", "2202001", "ShuLiang", "5", "DanJia", "20")
+        Click(f, "保存")
+        Assert.Contains("出现异常，未能成功保存,将自动撤销保存操作！", UI.Messages)
+        Assert.True(CBool(DbTest.Rows("select 删除 from JiBenCaoZuo where Nian=" & NIAN).Rows(0)(0)))
+        Assert.Equal(0, DbTest.Rows("select * from KuCun where 年份=" & NIAN).Rows.Count + DbTest.Rows("select * from PZ where 年份=" & NIAN).Rows.Count)
+        Assert.Equal("-1", DbTest.Rows("select A_JBID from YHZhuangTai where YongHuName='admin'").Rows(0)(0))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SavingIsRefusedOnceTheTermHasEnded()
+        FKG.myselfG.YunUserInfo(0) = Today.AddDays(-1)
+        Dim f As FKGN.FKGN = Open()
+        Enter(f, "Zhaiyao", "购入钢材", "JieFangKeMu", "1403001", "DaiFangKeMu", "2202001", "ShuLiang", "5", "DanJia", "20")
+        Click(f, "保存")
+        Assert.Single(UI.Messages)
+        Assert.Equal(0, DbTest.Rows("select * from JiBenCaoZuo where Nian=" & NIAN).Rows.Count)
         f.Close()
     End Sub
 
