@@ -22,11 +22,13 @@ Public Class WageLedgerTests
         Next
         DbTest.Exec("delete from FKZQ where NY like '" & NIAN & "%'")
         DbTest.Exec("insert into FKZQ (NY,KSRQ,ZZRQ,JIEZHANG,JIZHANG) values (?,?,?,false,false)", NIAN & "01", New Date(NIAN, 1, 1), New Date(NIAN, 1, 31))
+        ' the warehouse the outsourced models are kept in
+        If DbTest.Rows("select ID from CangKuInfo where ShuoMing='外存库'").Rows.Count = 0 Then DbTest.Exec("insert into CangKuInfo (Name,ShuoMing) values ('外存仓','外存库')")
         For Each a As String() In {New String() {"2211", "应付职工薪酬", "0", "GZ"}, New String() {"2211001", "工资", "1", "GZ"}, New String() {"1123", "委外单位", "0", "WW"},
                                    New String() {"1123001", "甲厂", "1", "WW"}, New String() {"1403001", "钢材", "1", "KC"}}
             DbTest.Exec("insert into KMDM (KMDM,KMMC,KMQM,SLDW,Nian,SFMJ,HSLBGZ,HSLBWW,HSLBKC) values (?,?,?,'',?,?,?,?,?)", a(0), a(1), a(1), NIAN, a(2) = "1", a(3) = "GZ", a(3) = "WW", a(3) = "KC")
         Next
-        DbTest.Exec("insert into GZYE (KMDM,Nian,NCDFYE) values ('2211001',?,5000),('2211',?,5000)", NIAN, NIAN)
+        DbTest.Exec("insert into GZYE (KMDM,Nian,NCDFYE) values ('2211001',?,5000)", NIAN)
         DbTest.Exec("insert into WWYE (KMDM,Nian,NCJFSL,NCJFYE) values ('1123001',?,5,500)", NIAN)
         DbTest.Exec("insert into WeiWaiYE (KMDM,Nian,WWKHDM,NCJFSL,NCJFYE) values ('1403001',?,'1123001',5,500)", NIAN)
         For Each l As Object() In {New Object() {2, "GZ1", "计提工资", "2211001", "", 0, 0, 0, 3000}, New Object() {3, "GZ2", "发放工资", "2211001", "", 0, 2000, 0, 0},

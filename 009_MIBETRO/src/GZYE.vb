@@ -54,8 +54,8 @@ Public Class GZYE
     End Function
 
     Private Sub FillDG(ByVal sMinKM As String, ByVal sMaxKM As String, ByVal bXSXJ As Boolean, ByVal bFaSheng As Boolean)
-        Dim dtKM As DataTable = DuQu("select KMDM.KMDM, KMDM.KMMC, KMDM.SFMJ, isNull(y.NCJFSL,0)-isNull(y.NCDFSL,0), isNull(y.NCJFYE,0)-isNull(y.NCDFYE,0) from KMDM left join " & sYEB _
-                                     & " y on y.KMDM=KMDM.KMDM and y.Nian=KMDM.Nian where KMDM.Nian=? and " & sKMTJ & " order by KMDM.KMDM", iNian)
+        Dim dtKM As DataTable = DuQu("select KMDM, KMMC, SFMJ from KMDM where Nian=? and " & sKMTJ & " order by KMDM", iNian)
+        Dim dtYE As DataTable = DuQu("select y.KMDM, y.NCJFSL-y.NCDFSL, y.NCJFYE-y.NCDFYE from " & sYEB & " y, KMDM where y.Nian=? and KMDM.Nian=y.Nian and KMDM.KMDM=y.KMDM and KMDM.SFMJ='true'", iNian)
         Dim dtMX As DataTable = DuQu("select 科目, 月份, sum(借方数量), sum(借方金额), sum(贷方数量), sum(贷方金额) from 工资表 where 年份=? and 月份<=? group by 科目, 月份", iNian, iYue)
         Dim dt As New DataTable
         dt.Columns.Add("科目代码", GetType(String))
@@ -68,8 +68,10 @@ Public Class GZYE
             Dim sKMDM As String = km(0).ToString
             If String.CompareOrdinal(sKMDM, sMinKM) < 0 OrElse (String.CompareOrdinal(sKMDM, sMaxKM) > 0 AndAlso Not sKMDM.StartsWith(sMaxKM)) Then Continue For
             ' Net, debit positive, quantity then amount: at the start, the month's and the year's debits and credits.
-            Dim dQC() As Decimal = {CDec(km(3)), CDec(km(4))}
-            Dim dBJ(1), dBD(1), dLJ(1), dLD(1) As Decimal
+            Dim dQC(1), dBJ(1), dBD(1), dLJ(1), dLD(1) As Decimal
+            For Each r As DataRow In dtYE.Rows
+                If r(0).ToString.StartsWith(sKMDM) Then dQC(0) += CDec(r(1)) : dQC(1) += CDec(r(2))
+            Next
             For Each r As DataRow In dtMX.Rows
                 If Not r(0).ToString.StartsWith(sKMDM) Then Continue For
                 For k As Integer = 0 To 1
