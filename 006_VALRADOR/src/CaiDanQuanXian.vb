@@ -14,7 +14,11 @@ Public Class CaiDanQuanXian
         Dim ds As DataSet = mdw.Reader("select Yonghuid,yonghuname from yonghu where yonghujibie<(select YongHuJiBie from yongHu where YongHuID=" & myselfG.YongHuID & " ) or yonghuid=" & myselfG.YongHuID & "  order by yonghuname")
         Dim i As Integer
         For i = 0 To ds.Tables(0).Rows.Count - 1
-            Me.dgvYongHu.Rows.Add(ds.Tables(0).Rows(i).Item(0), ds.Tables(0).Rows(i).Item(1))
+            ' The row holds its values before it is added: Mono's Rows.Add(values) makes the first row
+            ' current (CellEnter, which reads them) before it fills it.
+            Dim r As DataGridViewRow = dgvYongHu.RowTemplate.Clone()
+            r.CreateCells(dgvYongHu, ds.Tables(0).Rows(i).Item(0), ds.Tables(0).Rows(i).Item(1))
+            dgvYongHu.Rows.Add(r)
         Next
     End Sub
     Private Sub FilldgvGongNeng()

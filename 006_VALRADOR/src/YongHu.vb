@@ -19,7 +19,11 @@ Public Class YongHu
         ' by name. Both grant handlers and the name box depend on this list.
         mydset = myMDB.Reader("select Yonghuid,yonghuname from yonghu where yonghujibie<(select YongHuJiBie from yongHu where YongHuID=" & myselfG.YongHuID & " ) or yonghuid=" & myselfG.YongHuID & "  order by yonghuname")
         For i As Integer = 0 To mydset.Tables(0).Rows.Count - 1
-            dgvYongHu.Rows.Add(mydset.Tables(0).Rows(i).Item(0), mydset.Tables(0).Rows(i).Item(1))
+            ' The row holds its values before it is added: Mono's Rows.Add(values) makes the first row
+            ' current (CellEnter, which reads them) before it fills it.
+            Dim r As DataGridViewRow = dgvYongHu.RowTemplate.Clone()
+            r.CreateCells(dgvYongHu, mydset.Tables(0).Rows(i).Item(0), mydset.Tables(0).Rows(i).Item(1))
+            dgvYongHu.Rows.Add(r)
         Next
     End Sub
     Private Sub FilldgvQuanXian()

@@ -11,7 +11,7 @@ Public Class TORNETIA
     ''' <summary>The report (ZDYBB.ConText) to run; the callers set it before Show.</summary>
     Public sCXName As String
 
-    Private WithEvents btnFLHZ As New Button
+    Private WithEvents btnFLHZ As Button
 
     Public Sub New(ByVal sHash As String)
         MyBase.New("", "")
@@ -35,6 +35,7 @@ Public Class TORNETIA
     End Sub
 
     Private Sub InitializeComponent()
+        btnFLHZ = New Button
         btnFLHZ.Name = "btnFLHZ"
         btnFLHZ.Text = "分类汇总"
         btnFLHZ.SetBounds(664, 142, 84, 26)
