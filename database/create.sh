@@ -4,8 +4,11 @@
 # (User ID=sa;Password=telrilio over TCP on 127.0.0.1), drops and creates the database
 # `telrilio` (or the name given as $1), and loads stubs/SqlServer/compat.sql, database/schema.sql
 # and database/seed.sql. Run it as root (or as postgres); it is quick and can be run again.
+# With --keep first (the program's start, ./run), an existing database is left as it is.
 set -eu
 cd "$(dirname "$0")/.."
+KEEP=0
+if [ "${1:-}" = --keep ]; then KEEP=1; shift; fi
 DB="${1:-telrilio}"
 ROLE=sa
 PASS=telrilio
@@ -22,6 +25,11 @@ fi
 for i in $(seq 1 50); do as_pg pg_isready -q -h /var/run/postgresql && break; sleep 0.2; done
 
 psql_pg() { as_pg psql -X -q -v ON_ERROR_STOP=1 -h /var/run/postgresql "$@"; }
+
+if [ "$KEEP" = 1 ] && [ "$(psql_pg -d postgres -tA -c "SELECT 1 FROM pg_database WHERE datname = '$DB'")" = 1 ]; then
+  echo "database $DB kept"
+  exit 0
+fi
 
 psql_pg -d postgres >/dev/null <<SQL
 SET client_min_messages = warning;

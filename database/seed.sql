@@ -102,3 +102,11 @@ INSERT INTO yonghucdqx (yonghuid, cdquanxian)
     SELECT DISTINCT y.yonghuid, c.cdname FROM yonghu y, cd c WHERE y.yonghuname = 'admin';
 
 INSERT INTO cangkuinfo (name, shuoming) VALUES ('主仓库', '');
+
+-- The roots of the function tree and of the report tree (node Name "1"): new functions and saved
+-- reports are put under ID 1.
+INSERT INTO gongnengshu (id, nian, context, parentid, "index", isgongneng)
+    VALUES (1, extract(year FROM localtimestamp), '功能树', 0, 0, false);
+INSERT INTO zdybb (id, context, parentid, "index", isbaobiao) VALUES (1, '报表树', 0, 0, false);
+SELECT setval(pg_get_serial_sequence('gongnengshu', 'id'), (SELECT max(id) FROM gongnengshu));
+SELECT setval(pg_get_serial_sequence('zdybb', 'id'), (SELECT max(id) FROM zdybb));

@@ -19,8 +19,8 @@ Public Class Freg
             Else
                 DBReader.Write("insert into systemp (sPubKey,sComputerName) values ('" & RStream.Replace("'", "''") & "','" & MCO(CPUID(), HID()) & "')")
             End If
-            TabControl1.TabPages.Remove(tpRCode)
             TabControl1.TabPages.Add(tpDone)
+            TabControl1.TabPages.Remove(tpRCode)
         End If
     End Sub
 
@@ -110,9 +110,11 @@ Public Class Freg
         TabControl1.TabPages.Remove(tpXieYi)
     End Sub
 
+    ' Each step adds the next page before it removes the current one: Mono's TabControl fails when
+    ' its last page goes while a button on it has the focus.
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext.Click
-        TabControl1.TabPages.Remove(tpWelCome)
         TabControl1.TabPages.Add(tpXieYi)
+        TabControl1.TabPages.Remove(tpWelCome)
     End Sub
 
 
@@ -121,13 +123,13 @@ Public Class Freg
     End Sub
 
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPre2.Click
-        TabControl1.TabPages.Remove(tpXieYi)
         TabControl1.TabPages.Add(tpWelCome)
+        TabControl1.TabPages.Remove(tpXieYi)
     End Sub
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAgree.Click
-        TabControl1.TabPages.Remove(tpXieYi)
         TabControl1.TabPages.Add(tpMCode)
+        TabControl1.TabPages.Remove(tpXieYi)
         Call tpMCode_Click(sender, e)
     End Sub
 
@@ -147,8 +149,8 @@ Public Class Freg
     End Sub
 
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext3.Click
-        TabControl1.TabPages.Remove(tpMCode)
         TabControl1.TabPages.Add(tpRCode)
+        TabControl1.TabPages.Remove(tpMCode)
     End Sub
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel3.Click
         Me.Close()

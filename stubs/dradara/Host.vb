@@ -26,8 +26,18 @@ Public Class Host
                     headers.Add(k & ":" & ctx.Request.Headers(k))
                 Next
                 Dim iStatus As Integer, sType As String = Nothing
-                Dim result As Byte() = aspHost.Process(ctx.Request.HttpMethod, ctx.Request.Url.AbsolutePath.TrimStart("/"c),
-                    ctx.Request.Url.Query.TrimStart("?"c), headers.ToArray, body.ToArray, iStatus, sType)
+                Dim result As Byte() = Nothing
+                For iTry As Integer = 1 To 2
+                    Try
+                        result = aspHost.Process(ctx.Request.HttpMethod, ctx.Request.Url.AbsolutePath.TrimStart("/"c),
+                            ctx.Request.Url.Query.TrimStart("?"c), headers.ToArray, body.ToArray, iStatus, sType)
+                        Exit For
+                    Catch ex As Exception When iTry = 1
+                        ' ASP.NET unloads the application when its bin folder changes (a rebuild of the
+                        ' solution), and the host there is gone: a new one serves on.
+                        aspHost = CType(ApplicationHost.CreateApplicationHost(GetType(Host), "/", sRoot), Host)
+                    End Try
+                Next
                 ctx.Response.StatusCode = iStatus
                 If sType IsNot Nothing Then ctx.Response.ContentType = sType
                 ctx.Response.OutputStream.Write(result, 0, result.Length)

@@ -44,9 +44,12 @@ Namespace dradara
             MyBase.New
             ' The endpoint comes from the program's application-scoped setting TelriLio_dradara_Service,
             ' so it can be changed in the config file. This one copy of the proxy is built into Freedom,
-            ' below TelriLio, so it reads that setting's section itself. The assignment runs through the
-            ' shadowed setter below.
-            Me.Url = CType(Global.System.Configuration.ConfigurationManager.GetSection("applicationSettings/TelriLio.My.MySettings"), Global.System.Configuration.ClientSettingsSection).Settings.Get("TelriLio_dradara_Service").Value.ValueXml.InnerText
+            ' below TelriLio, so it reads that setting from the config file itself (under Mono the
+            ' settings section cannot be had through ConfigurationManager once MyBase.New has set up
+            ' System.Web's configuration). The assignment runs through the shadowed setter below.
+            Dim config As New Global.System.Xml.XmlDocument()
+            config.Load(Global.System.AppDomain.CurrentDomain.SetupInformation.ConfigurationFile)
+            Me.Url = config.SelectSingleNode("/configuration/applicationSettings/TelriLio.My.MySettings/setting[@name='TelriLio_dradara_Service']/value").InnerText
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
                 Me.UseDefaultCredentials = true
                 ' The shadowed UseDefaultCredentials setter on the line above has just set the
