@@ -107,28 +107,31 @@ Public Class FKGNTests
 
     <Fact>
     Public Sub SavedLinePostsTheDocumentItsStockLineAndItsVoucher()
+        FKG.myselfG.isOpendedGN = True
         Dim f As FKGN.FKGN = Open()
         Dim sBH As String = BH(1)
         Assert.Equal(sBH, P(Of Control)(f, "BianHao").Text)
-        Enter(f, "Zhaiyao", "购入钢材", "JieFangKeMu", "1403001", "DaiFangKeMu", "2202001", "ShuLiang", "5", "DanJia", "20", "Beiyong1", "批号A")
+        Enter(f, "Zhaiyao", "甲's 钢材", "JieFangKeMu", "1403001", "DaiFangKeMu", "2202001", "ShuLiang", "5", "DanJia", "20", "Beiyong1", "批号A")
         Assert.Equal("100", P(Of Control)(f, "JinE").Text)
         P(Of ToolStripButton)(f, "保存").PerformClick()
 
         Dim jb As DataRow = DbTest.Rows("select * from JiBenCaoZuo where Nian=" & NIAN).Rows(0)
-        Assert.Equal({sBH, "购入钢材", "1403001", "5", "100"}, {jb("BianHao"), jb("ZhaiYao"), jb("JieFangKeMu"), jb("ShuLiang"), jb("JinE")})
+        Assert.Equal({sBH, "甲's 钢材", "1403001", "5", "100"}, {jb("BianHao"), jb("ZhaiYao"), jb("JieFangKeMu"), jb("ShuLiang"), jb("JinE")})
         Dim kc As DataRow = DbTest.Rows("select * from KuCun where 年份=" & NIAN).Rows(0)
         Assert.Equal({sBH, "1403001", "2202001", "批号A"}, {kc("编号"), kc("科目"), kc("对应科目"), kc("备用1")})
         Assert.Equal({5D, 100D}, {CDec(kc("借方数量")), CDec(kc("借方金额"))})
         Assert.Equal("{" & jb("A_ID").ToString & "}", kc("A_JBID"))
-        Dim pz As DataTable = DbTest.Rows("select 凭证号,科目,借方金额,贷方金额 from PZ where 年份=" & NIAN & " order by 行数")
+        Dim pz As DataTable = DbTest.Rows("select 凭证号,科目,借方金额,贷方金额,摘要 from PZ where 年份=" & NIAN & " order by 行数")
         Assert.Equal({"1403001", "2202001"}, {pz.Rows(0)("科目"), pz.Rows(1)("科目")})
         Assert.Equal({100D, 100D}, {CDec(pz.Rows(0)("借方金额")), CDec(pz.Rows(1)("贷方金额"))})
-        Assert.Equal("记      1", pz.Rows(0)("凭证号"))
+        Assert.Equal({"记      1", "甲's 钢材"}, {pz.Rows(0)("凭证号"), pz.Rows(1)("摘要")})
         ' the grid shows the line and the totals row
         Dim dg As DataGridView = P(Of DataGridView)(f, "dgvKuCun")
         Assert.Equal(2, dg.RowCount)
         Assert.Equal("合计：", dg.Rows(1).Cells("摘要").Value.ToString)
         f.Close()
+        ' the function tree may open the next function
+        Assert.False(FKG.myselfG.isOpendedGN)
     End Sub
 
     <Fact>
@@ -160,15 +163,16 @@ Public Class FKGNTests
         Click(f, "首单")
         Assert.Equal({BH(1), "1403001   钢材", "5"}, {P(Of Control)(f, "BianHao").Text, P(Of Control)(f, "JieFangKeMu").Text, P(Of Control)(f, "ShuLiang").Text})
         Click(f, "修改记录")
-        Enter(f, "ShuLiang", "6", "Zhaiyao", "改单")
+        Enter(f, "ShuLiang", "6", "Zhaiyao", "改'单")
         Click(f, "保存")
         Dim jb As DataRow = DbTest.Rows("select * from JiBenCaoZuo where A_ID='" & sID & "'").Rows(0)
-        Assert.Equal({"6", "120", "改单", "admin"}, {jb("ShuLiang"), jb("JinE"), jb("ZhaiYao"), jb("修改人")})
+        Assert.Equal({"6", "120", "改'单", "admin"}, {jb("ShuLiang"), jb("JinE"), jb("ZhaiYao"), jb("修改人")})
         Dim kc As DataRow = DbTest.Rows("select * from KuCun where A_JBID='" & sID & "'").Rows(0)
         Assert.Equal({6D, 120D}, {CDec(kc("借方数量")), CDec(kc("借方金额"))})
-        Assert.Equal("改单", kc("摘要"))
-        Dim pz As DataTable = DbTest.Rows("select 借方金额,贷方金额 from PZ where A_JBID='" & sID & "' order by 行数")
+        Assert.Equal("改'单", kc("摘要"))
+        Dim pz As DataTable = DbTest.Rows("select 借方金额,贷方金额,摘要 from PZ where A_JBID='" & sID & "' order by 行数")
         Assert.Equal({120D, 120D}, {CDec(pz.Rows(0)(0)), CDec(pz.Rows(1)(1))})
+        Assert.Equal("改'单", pz.Rows(1)(2))
         f.Close()
     End Sub
 

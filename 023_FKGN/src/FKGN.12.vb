@@ -43,7 +43,7 @@ Partial Public Class FKGN
             If tPZrs("摘要") = "" Then
                 aSQL = aSQL & ",摘要=''"
             Else
-                aSQL = aSQL & ",摘要='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("摘要")) & "'"
+                aSQL = aSQL & ",摘要='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("摘要"))) & "'"
             End If
             If tPZrs("科目") = "" Then
                 aSQL = aSQL & ",科目=''"
@@ -58,17 +58,17 @@ Partial Public Class FKGN
             If tPZrs("借方数量") = "" Then
                 aSQL = aSQL & ",借方数量=0"
             Else
-                aSQL = aSQL & ",借方数量='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("借方数量")) & "'"
+                aSQL = aSQL & ",借方数量='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("借方数量"))) & "'"
             End If
             If tPZrs("借方单位") = "" Then
                 aSQL = aSQL & ",借方单位=''"
             Else
-                aSQL = aSQL & ",借方单位='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("借方单位")) & "'"
+                aSQL = aSQL & ",借方单位='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("借方单位"))) & "'"
             End If
             If tPZrs("借方单价") = "" Then
                 aSQL = aSQL & ",借方单价=0"
             Else
-                aSQL = aSQL & ",借方单价='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("借方单价")) & "'"
+                aSQL = aSQL & ",借方单价='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("借方单价"))) & "'"
             End If
             If tPZrs("借方金额") = "" Then
                 aSQL = aSQL & ",借方金额=0.00"
@@ -79,17 +79,17 @@ Partial Public Class FKGN
             If tPZrs("贷方数量") = "" Then
                 aSQL = aSQL & ",贷方数量=0"
             Else
-                aSQL = aSQL & ",贷方数量='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("贷方数量")) & "'"
+                aSQL = aSQL & ",贷方数量='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("贷方数量"))) & "'"
             End If
             If tPZrs("贷方单位") = "" Then
                 aSQL = aSQL & ",贷方单位=''"
             Else
-                aSQL = aSQL & ",贷方单位='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("贷方单位")) & "'"
+                aSQL = aSQL & ",贷方单位='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("贷方单位"))) & "'"
             End If
             If tPZrs("贷方单价") = "" Then
                 aSQL = aSQL & ",贷方单价=0"
             Else
-                aSQL = aSQL & ",贷方单价='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("贷方单价")) & "'"
+                aSQL = aSQL & ",贷方单价='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("贷方单价"))) & "'"
             End If
             If tPZrs("贷方金额") = "" Then
                 aSQL = aSQL & ",贷方金额=0"
@@ -113,107 +113,107 @@ Partial Public Class FKGN
             If tPZrs("经手人") = "" Then
                 aSQL = aSQL & ",经手人=''"
             Else
-                aSQL = aSQL & ",经手人='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("经手人")) & "'"
+                aSQL = aSQL & ",经手人='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("经手人"))) & "'"
             End If
             If tPZrs("备用1") = "" Then
                 aSQL = aSQL & ",备用1=''"
             Else
-                aSQL = aSQL & ",备用1='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用1")) & "'"
+                aSQL = aSQL & ",备用1='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用1"))) & "'"
             End If
             If tPZrs("备用2") = "" Then
                 aSQL = aSQL & ",备用2=''"
             Else
-                aSQL = aSQL & ",备用2='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用2")) & "'"
+                aSQL = aSQL & ",备用2='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用2"))) & "'"
             End If
             If tPZrs("备用3") = "" Then
                 aSQL = aSQL & ",备用3=''"
             Else
-                aSQL = aSQL & ",备用3='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用3")) & "'"
+                aSQL = aSQL & ",备用3='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用3"))) & "'"
             End If
             If tPZrs("备用4") = "" Then
                 aSQL = aSQL & ",备用4=''"
             Else
-                aSQL = aSQL & ",备用4='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用4")) & "'"
+                aSQL = aSQL & ",备用4='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用4"))) & "'"
             End If
             If tPZrs("备用5") = "" Then
                 aSQL = aSQL & ",备用5=''"
             Else
-                aSQL = aSQL & ",备用5='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用5")) & "'"
+                aSQL = aSQL & ",备用5='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用5"))) & "'"
             End If
             If tPZrs("备用6") = "" Then
                 aSQL = aSQL & ",备用6=''"
             Else
-                aSQL = aSQL & ",备用6='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用6")) & "'"
+                aSQL = aSQL & ",备用6='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用6"))) & "'"
             End If
             If tPZrs("备用7") = "" Then
                 aSQL = aSQL & ",备用7=''"
             Else
-                aSQL = aSQL & ",备用7='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用7")) & "'"
+                aSQL = aSQL & ",备用7='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用7"))) & "'"
             End If
             If tPZrs("备用8") = "" Then
                 aSQL = aSQL & ",备用8=''"
             Else
-                aSQL = aSQL & ",备用8='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用8")) & "'"
+                aSQL = aSQL & ",备用8='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用8"))) & "'"
             End If
             If tPZrs("备用9") = "" Then
                 aSQL = aSQL & ",备用9=''"
             Else
-                aSQL = aSQL & ",备用9='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用9")) & "'"
+                aSQL = aSQL & ",备用9='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用9"))) & "'"
             End If
             If tPZrs("备用10") = "" Then
                 aSQL = aSQL & ",备用10=''"
             Else
-                aSQL = aSQL & ",备用10='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用10")) & "'"
+                aSQL = aSQL & ",备用10='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用10"))) & "'"
             End If
             If tPZrs("备用11") = "" Then
                 aSQL = aSQL & ",备用11=''"
             Else
-                aSQL = aSQL & ",备用11='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用11")) & "'"
+                aSQL = aSQL & ",备用11='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用11"))) & "'"
             End If
             If tPZrs("备用12") = "" Then
                 aSQL = aSQL & ",备用12=''"
             Else
-                aSQL = aSQL & ",备用12='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用12")) & "'"
+                aSQL = aSQL & ",备用12='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用12"))) & "'"
             End If
             If tPZrs("备用13") = "" Then
                 aSQL = aSQL & ",备用13=''"
             Else
-                aSQL = aSQL & ",备用13='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用13")) & "'"
+                aSQL = aSQL & ",备用13='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用13"))) & "'"
             End If
             If tPZrs("备用14") = "" Then
                 aSQL = aSQL & ",备用14=''"
             Else
-                aSQL = aSQL & ",备用14='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用14")) & "'"
+                aSQL = aSQL & ",备用14='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用14"))) & "'"
             End If
             If tPZrs("备用15") = "" Then
                 aSQL = aSQL & ",备用15=''"
             Else
-                aSQL = aSQL & ",备用15='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用15")) & "'"
+                aSQL = aSQL & ",备用15='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用15"))) & "'"
             End If
             If tPZrs("备用16") = "" Then
                 aSQL = aSQL & ",备用16=''"
             Else
-                aSQL = aSQL & ",备用16='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用16")) & "'"
+                aSQL = aSQL & ",备用16='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用16"))) & "'"
             End If
             If tPZrs("备用17") = "" Then
                 aSQL = aSQL & ",备用17=''"
             Else
-                aSQL = aSQL & ",备用17='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用17")) & "'"
+                aSQL = aSQL & ",备用17='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用17"))) & "'"
             End If
             If tPZrs("备用18") = "" Then
                 aSQL = aSQL & ",备用18=''"
             Else
-                aSQL = aSQL & ",备用18='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用18")) & "'"
+                aSQL = aSQL & ",备用18='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用18"))) & "'"
             End If
             If tPZrs("备用19") = "" Then
                 aSQL = aSQL & ",备用19=''"
             Else
-                aSQL = aSQL & ",备用19='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用19")) & "'"
+                aSQL = aSQL & ",备用19='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用19"))) & "'"
             End If
             If tPZrs("备用20") = "" Then
                 aSQL = aSQL & ",备用20=''"
             Else
-                aSQL = aSQL & ",备用20='" & dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用20")) & "'"
+                aSQL = aSQL & ",备用20='" & SqlText(dsJiBenCaoZuoItem.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(iPZ_j).Item("备用20"))) & "'"
             End If
 
             aSQL = aSQL & ",修改时间='" & tNow & "'"

@@ -72,17 +72,17 @@ Partial Public Class FKGN
             If drPZ.Item("编号") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("编号")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("编号"))) & "'"
             End If
             If drPZ.Item("日期") = "" Then
                 SQL1 = SQL1 & ",'" & tNow & "'"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("日期")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("日期"))) & "'"
             End If
             If drPZ.Item("摘要") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("摘要")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("摘要"))) & "'"
             End If
             If drPZ.Item("科目") = "" Then
                 SQL1 = SQL1 & ",''"
@@ -97,17 +97,17 @@ Partial Public Class FKGN
             If drPZ.Item("借方数量") = "" Then
                 SQL1 = SQL1 & ",0"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("借方数量")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("借方数量"))) & "'"
             End If
             If drPZ.Item("借方单位") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("借方单位")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("借方单位"))) & "'"
             End If
             If drPZ.Item("借方单价") = "" Then
                 SQL1 = SQL1 & ",0"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("借方单价")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("借方单价"))) & "'"
             End If
             If drPZ.Item("借方金额") = "" Then
                 SQL1 = SQL1 & ",0"
@@ -117,17 +117,17 @@ Partial Public Class FKGN
             If drPZ.Item("贷方数量") = "" Then
                 SQL1 = SQL1 & ",0"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("贷方数量")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("贷方数量"))) & "'"
             End If
             If drPZ.Item("贷方单位") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("贷方单位")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("贷方单位"))) & "'"
             End If
             If drPZ.Item("贷方单价") = "" Then
                 SQL1 = SQL1 & ",0"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("贷方单价")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("贷方单价"))) & "'"
             End If
             If drPZ.Item("贷方金额") = "" Then
                 SQL1 = SQL1 & ",0"
@@ -148,107 +148,107 @@ Partial Public Class FKGN
             If drPZ.Item("经手人") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("经手人")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("经手人"))) & "'"
             End If
             If drPZ.Item("备用1") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用1")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用1"))) & "'"
             End If
             If drPZ.Item("备用2") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用2")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用2"))) & "'"
             End If
             If drPZ.Item("备用3") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用3")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用3"))) & "'"
             End If
             If drPZ.Item("备用4") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用4")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用4"))) & "'"
             End If
             If drPZ.Item("备用5") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用5")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用5"))) & "'"
             End If
             If drPZ.Item("备用6") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用6")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用6"))) & "'"
             End If
             If drPZ.Item("备用7") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用7")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用7"))) & "'"
             End If
             If drPZ.Item("备用8") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用8")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用8"))) & "'"
             End If
             If drPZ.Item("备用9") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用9")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用9"))) & "'"
             End If
             If drPZ.Item("备用10") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用10")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用10"))) & "'"
             End If
             If drPZ.Item("备用11") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用11")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用11"))) & "'"
             End If
             If drPZ.Item("备用12") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用12")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用12"))) & "'"
             End If
             If drPZ.Item("备用13") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用13")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用13"))) & "'"
             End If
             If drPZ.Item("备用14") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用14")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用14"))) & "'"
             End If
             If drPZ.Item("备用15") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用15")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用15"))) & "'"
             End If
             If drPZ.Item("备用16") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用16")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用16"))) & "'"
             End If
             If drPZ.Item("备用17") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用17")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用17"))) & "'"
             End If
             If drPZ.Item("备用18") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用18")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用18"))) & "'"
             End If
             If drPZ.Item("备用19") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用19")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用19"))) & "'"
             End If
             If drPZ.Item("备用20") = "" Then
                 SQL1 = SQL1 & ",''"
             Else
-                SQL1 = SQL1 & ",'" & dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用20")) & "'"
+                SQL1 = SQL1 & ",'" & SqlText(dsjbczr.Tables(0).Rows(0).Item(dsPZ.Tables(0).Rows(i).Item("备用20"))) & "'"
             End If
             SQL1 = SQL1 & ",'" & YongHu & "'" '制单
             SQL1 = SQL1 & ",''" '审核
