@@ -60,12 +60,12 @@ Public Class FKGNTests
     End Function
 
     ''' <summary>The function window as the function tree opens it.</summary>
-    Private Function Open() As FKGN.FKGN
+    Private Function Open(Optional ByVal iPZSCFS As Integer = 0, Optional ByVal iZhangShu As Integer = 0) As FKGN.FKGN
         Dim f As New FKGN.FKGN("")
         f.myGongneng = iGN
         f.myGongNengName = "材料入库"
-        f.myPZSCFS = 0
-        f.myPZZhangShu = 0
+        f.myPZSCFS = iPZSCFS
+        f.myPZZhangShu = iZhangShu
         f.Show()
         UI.Pump()
         Return f
@@ -385,6 +385,16 @@ Public Class FKGNTests
         Click(f, "保存")
         Assert.Single(UI.Messages)
         Assert.Equal(0, DbTest.Rows("select * from JiBenCaoZuo where Nian=" & NIAN).Rows.Count)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DocumentsShareAVoucherWhenTheFunctionNumbersByDocumentCount()
+        ' PZSCFS 1: every three documents (DJZhangShu) make one voucher, so the third still joins 记 1
+        Saved(BH(1), 1, 1, 5)
+        Saved(BH(2), 1, 1, 7)
+        Dim f As FKGN.FKGN = Open(1, 3)
+        Assert.Equal({BH(3), "1"}, {P(Of Control)(f, "BianHao").Text, P(Of Control)(f, "PingZhengHao").Text})
         f.Close()
     End Sub
 
