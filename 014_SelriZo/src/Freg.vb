@@ -20,6 +20,7 @@ Public Class Freg
                 DBReader.Write("insert into systemp (sPubKey,sComputerName) values ('" & RStream.Replace("'", "''") & "','" & MCO(CPUID(), HID()) & "')")
             End If
             TabControl1.TabPages.Add(tpDone)
+            TabControl1.SelectedTab = tpDone
             TabControl1.TabPages.Remove(tpRCode)
         End If
     End Sub
@@ -110,10 +111,11 @@ Public Class Freg
         TabControl1.TabPages.Remove(tpXieYi)
     End Sub
 
-    ' Each step adds the next page before it removes the current one: Mono's TabControl fails when
-    ' its last page goes while a button on it has the focus.
+    ' Each step adds and selects the next page before it removes the current one: Mono's TabControl
+    ' fails when its last page goes while a button on it has the focus.
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext.Click
         TabControl1.TabPages.Add(tpXieYi)
+        TabControl1.SelectedTab = tpXieYi
         TabControl1.TabPages.Remove(tpWelCome)
     End Sub
 
@@ -124,11 +126,13 @@ Public Class Freg
 
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPre2.Click
         TabControl1.TabPages.Add(tpWelCome)
+        TabControl1.SelectedTab = tpWelCome
         TabControl1.TabPages.Remove(tpXieYi)
     End Sub
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAgree.Click
         TabControl1.TabPages.Add(tpMCode)
+        TabControl1.SelectedTab = tpMCode
         TabControl1.TabPages.Remove(tpXieYi)
         Call tpMCode_Click(sender, e)
     End Sub
@@ -150,6 +154,7 @@ Public Class Freg
 
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext3.Click
         TabControl1.TabPages.Add(tpRCode)
+        TabControl1.SelectedTab = tpRCode
         TabControl1.TabPages.Remove(tpMCode)
     End Sub
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel3.Click
