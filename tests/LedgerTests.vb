@@ -6,7 +6,7 @@ Imports Xunit
 ''' opened as the menus open them and run through their condition dialogs on vouchers (PZ) and
 ''' opening balances (KMYE) written here.
 ''' </summary>
-Public Class LedgerTests
+Partial Public Class LedgerTests
 
     Private Const NIAN As Integer = 2095
     Private Const BF As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
@@ -17,6 +17,7 @@ Public Class LedgerTests
         FKG.myselfG.NianFen = NIAN
         FKG.myselfG.YueFen = 3
         FKG.myselfG.dQiYongRiQi = New Date(NIAN, 1, 1)
+        FKG.myselfG.sKMJS = "4222"
         DbTest.Exec("delete from KMDM where Nian=?", NIAN)
         DbTest.Exec("delete from KMYE where Nian=?", NIAN)
         DbTest.Exec("delete from PZ where 年份=?", NIAN)
@@ -30,6 +31,7 @@ Public Class LedgerTests
         Next
         DbTest.Exec("insert into KMYE (KMDM,Nian,NCJFYE) values ('1001',?,1000)", NIAN)
         DbTest.Exec("insert into KMYE (KMDM,Nian,NCJFYE) values ('112201',?,500)", NIAN)
+        DbTest.Exec("insert into KMYE (KMDM,Nian,NCJFYE) values ('1122',?,500)", NIAN)
         DbTest.Exec("insert into KMYE (KMDM,Nian,NCDFYE) values ('6001',?,1500)", NIAN)
         ' January: 客户甲 buys for 300; February: 客户甲 pays 200 in cash; March: 客户乙 buys for 100,
         ' not yet posted (记帐 empty).

@@ -72,7 +72,6 @@ Public Class KMYE
             Dim sKMDM As String = km("KMDM").ToString
             If sMinKM <> "" AndAlso String.CompareOrdinal(sKMDM, sMinKM) < 0 Then Continue For
             If sMaxKM <> "" AndAlso String.CompareOrdinal(sKMDM, sMaxKM) > 0 AndAlso Not sKMDM.StartsWith(sMaxKM) Then Continue For
-            If Not bXSXJ AndAlso sKMDM.Length > Math.Max(sMinKM.Length, sMaxKM.Length) Then Continue For
             ' Net figures, debit positive: 0 quantity, 1 amount; at the start, in the month, and the
             ' year's debits and credits.
             Dim dQC(1), dBQJ(1), dBQD(1), dLJJ(1), dLJD(1) As Decimal
@@ -104,12 +103,19 @@ Public Class KMYE
             o(4) = dBQJ(0) : o(5) = dBQJ(1) : o(6) = dBQD(0) : o(7) = dBQD(1)
             o(8) = dLJJ(0) : o(9) = dLJJ(1) : o(10) = dLJD(0) : o(11) = dLJD(1)
             FenFang({dQC(0) + dBQJ(0) - dBQD(0), dQC(1) + dBQJ(1) - dBQD(1)}, o, 12)
+            ' The totals add up every leaf account of the range, shown or not.
+            If CBool(km("SFMJ")) Then
+                For j As Integer = 0 To o.Length - 1
+                    dHJ(j) += o(j)
+                Next
+            End If
+            ' Without 显示下级科目 the accounts are shown down to the level of the range's codes.
+            If Not bXSXJ AndAlso sKMDM.Length > Math.Max(sMinKM.Length, sMaxKM.Length) Then Continue For
             If bFaSheng AndAlso Array.TrueForAll(o, Function(d) d = 0) Then Continue For
             Dim row As DataRow = dt.NewRow
             row(0) = sKMDM
             row(1) = km("KMMC")
             For j As Integer = 0 To o.Length - 1
-                If CBool(km("SFMJ")) Then dHJ(j) += o(j)
                 If o(j) <> 0 Then row(j + 2) = o(j)
             Next
             dt.Rows.Add(row)

@@ -24,7 +24,7 @@ Public Class iniKMYEB
         If data2 = 0 Then '不用录入月份，就创建这种格式的查询语句，导入所有内容
             SQL = "select kmdm.kmdm as 科目代码,kmdm.kmmc as 科目名称,isNull( kmye.ncjfsl , 0 ) as 年初借方数量,isNull( kmye.ncjfye , 0 ) as 年初借方余额," _
                     & "isNull( kmye.ncdfsl , 0 ) as 年初贷方数量,isNull( kmye.ncdfye , 0 ) as 年初贷方余额 " _
-                    & "from kmdm left join kmye on kmdm.kmdm=kmye.kmdm where kmdm.sfmj='true' and sfjy='n' and kmdm.nian=" _
+                    & "from kmdm left join kmye on kmdm.kmdm=kmye.kmdm and kmye.nian=" & data1 & " where kmdm.sfmj='true' and sfjy='n' and kmdm.nian=" _
                     & data1 & " order by kmdm.kmdm"
         Else
             For i = 1 To 11
@@ -43,7 +43,7 @@ Public Class iniKMYEB
             SQL = "select kmdm.kmdm as 科目代码,kmdm.kmmc as 科目名称,isNull( kmye.ncjfsl , 0 ) as 年初借方数量,isNull( kmye.ncjfye , 0 ) as 年初借方余额," _
                     & "isNull( kmye.ncdfsl , 0 ) as 年初贷方数量,isNull( kmye.ncdfye , 0 ) as 年初贷方余额, " _
                     & SQL _
-                    & " from kmdm left join kmye on kmdm.kmdm=kmye.kmdm where kmdm.sfmj='true' and sfjy='n' and kmdm.nian=" _
+                    & " from kmdm left join kmye on kmdm.kmdm=kmye.kmdm and kmye.nian=" & data1 & " where kmdm.sfmj='true' and sfjy='n' and kmdm.nian=" _
                     & data1 & " order by kmdm.kmdm"
         End If
         ds = fMDBW.Reader(SQL)

@@ -207,6 +207,16 @@ Namespace Global.SqlServerStandIn
                         iParam += 1
                         t.Add(New Tok(TokKind.Param, "@p" & iParam))
                     Case TokKind.Num
+                        Dim iAs As Integer = t.Count - 1
+                        While iAs >= 0 AndAlso t(iAs).Kind = TokKind.Space
+                            iAs -= 1
+                        End While
+                        If At(src, i + 1).Kind = TokKind.Word AndAlso iAs >= 0 AndAlso t(iAs).Isw("as") Then
+                            ' An alias that begins with a digit (as 1月借方发生数量) is one name.
+                            t.Add(New Tok(TokKind.QIdent, """" & x.Text & src(i + 1).Text & """"))
+                            i += 2
+                            Continue While
+                        End If
                         t.Add(x)
                         If At(src, i + 1).Kind = TokKind.Word Then t.Add(New Tok(TokKind.Space, " "))
                     Case Else
