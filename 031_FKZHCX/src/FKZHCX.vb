@@ -343,6 +343,8 @@ Public Class FKZHCX
     End Function
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
+        ' The saved report's table ("存储过程" for a procedure report); the form's own stays for the next 查询.
+        Dim sBiao As String = Me.sBiao
         Dim ls As String
         ls = GetSaveLieSetup()
 

@@ -90,7 +90,7 @@ Public Class FKBBCS
     Private Sub FKBBCS_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         Dim dt As DataTable = DuQu("select Biao,Lie,MRTiaoJian,isMingXi,LieSetup,YHKJTJ from ZDYBB where ConText=?", sBBName)
         If dt.Rows.Count = 0 Then
-            MsgBox("报表“" & sBBName & "”不存在！", MsgBoxStyle.Information, "提示")
+            MsgBox("报表《" & sBBName & "》不存在！", MsgBoxStyle.Information, "提示")
             Close()
             Return
         End If
