@@ -101,6 +101,47 @@ Partial Public Class LedgerTests
         f.Close()
     End Sub
 
+    ''' <summary>Runs act and waits for the one file it writes into &lt;program&gt;\Print\sDevice (the Excel stand-in's devices).</summary>
+    Private Shared Function NewFile(ByVal sDevice As String, ByVal act As Action) As String
+        Dim sDir As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Print", sDevice)
+        IO.Directory.CreateDirectory(sDir)
+        Dim before As String() = IO.Directory.GetFiles(sDir)
+        act()
+        Dim t As Date = Now.AddSeconds(60)
+        While IO.Directory.GetFiles(sDir).Length = before.Length AndAlso Now < t
+            UI.Pump()
+            Threading.Thread.Sleep(50)
+        End While
+        Threading.Thread.Sleep(500)
+        Return IO.Directory.GetFiles(sDir).Except(before).Single
+    End Function
+
+    ''' <summary>Every filled cell of a workbook's first sheet.</summary>
+    Private Shared Function Cells(ByVal sFile As String) As List(Of String)
+        Using fs As New IO.FileStream(sFile, IO.FileMode.Open, IO.FileAccess.Read)
+            Dim sh = New NPOI.HSSF.UserModel.HSSFWorkbook(fs).GetSheetAt(0)
+            Dim l As New List(Of String)
+            For r As Integer = sh.FirstRowNum To sh.LastRowNum
+                If sh.GetRow(r) Is Nothing Then Continue For
+                For Each c In sh.GetRow(r).Cells
+                    If c.ToString <> "" Then l.Add(c.ToString)
+                Next
+            Next
+            Return l
+        End Using
+    End Function
+
+    ''' <summary>预览/打印 fills the template 往来客户对账表 with the reconciled ledger and previews it.</summary>
+    <Fact>
+    Public Sub WLKHDZH_PrintsTheReconciliationOnItsTemplate()
+        Dim f = DuiZhang()
+        Dim c As List(Of String) = Cells(NewFile("Preview", Sub() P(Of Button)(f, "btnPrint").PerformClick()))
+        Assert.Contains("客户甲", c)
+        Assert.Contains("WL-2", c)
+        Assert.Contains("600", c)
+        f.Close()
+    End Sub
+
     ''' <summary>
     ''' A voucher entered later on or before the last reconciled date blocks 对账 and opens 对账记录,
     ''' whose 删除最近对账记录 removes the record and the stamps it set.
