@@ -1102,3 +1102,69 @@ BEGIN
   END LOOP;
 END
 $f$;
+
+-- ---- 备份数据 and 恢复数据 --------------------------------------------------------------------
+
+-- backupDatabase: writes the database (the rows of every table of the schema the connection works
+-- in) to one new file in the folder sFileName on the database server, as SQL Server's BACKUP
+-- DATABASE … TO DISK does: <folder>/<database>_<yyyyMMdd_HHmmss>_手工备份.bak (bShouGongBeiFen,
+-- 备份数据) or …_自动备份.bak (the automatic backup); the server makes the folder when missing.
+-- One line per row: the table, a tab, the row as JSON. Returns the file's name.
+CREATE OR REPLACE FUNCTION backupDatabase(sFileName text, bShouGongBeiFen boolean DEFAULT true)
+RETURNS text LANGUAGE plpgsql AS $f$
+DECLARE
+  sDir text := regexp_replace(coalesce(sFileName, ''), '[/\\]+$', '');
+  sFile text;
+  q text;
+BEGIN
+  IF sDir = '' THEN
+    RAISE EXCEPTION '没有指定备份文件夹';
+  END IF;
+  sFile := sDir || '/' || current_database() || '_' || to_char(localtimestamp, 'YYYYMMDD_HH24MISS')
+        || CASE WHEN bShouGongBeiFen THEN '_手工备份' ELSE '_自动备份' END || '.bak';
+  SELECT string_agg(format('SELECT %L, to_jsonb(t) FROM %I.%I t', c.relname, n.nspname, c.relname),
+                    ' UNION ALL ' ORDER BY c.relname)
+    INTO q
+    FROM pg_class c JOIN pg_namespace n ON n.oid = c.relnamespace
+   WHERE n.nspname = current_schema() AND c.relkind = 'r' AND c.relname <> 'compat_spelling';
+  EXECUTE format('COPY (%s) TO PROGRAM %L', q,
+    format('mkdir -p -- ''%s'' && cat > ''%s''', replace(sDir, '''', '''\'''''), replace(sFile, '''', '''\''''')));
+  RETURN sFile;
+END
+$f$;
+
+-- restoreDatabase (恢复数据): brings back a file backupDatabase wrote. Every table of the schema the
+-- connection works in gets exactly the rows the file holds of it (none when it holds none), in one
+-- transaction; serial columns go on after the restored rows. Returns the number of rows restored.
+CREATE OR REPLACE FUNCTION restoreDatabase(sFileName text)
+RETURNS integer LANGUAGE plpgsql AS $f$
+DECLARE
+  t record;
+  n integer := 0;
+  k integer;
+BEGIN
+  CREATE TEMP TABLE restore_rows (tbl text, r jsonb) ON COMMIT DROP;
+  EXECUTE format('COPY restore_rows FROM %L', sFileName);
+  IF NOT EXISTS (SELECT 1 FROM restore_rows) THEN
+    RAISE EXCEPTION '% 不是备份文件', sFileName;
+  END IF;
+  FOR t IN SELECT c.relname, n2.nspname FROM pg_class c JOIN pg_namespace n2 ON n2.oid = c.relnamespace
+            WHERE n2.nspname = current_schema() AND c.relkind = 'r' AND c.relname <> 'compat_spelling'
+  LOOP
+    EXECUTE format('DELETE FROM %I.%I', t.nspname, t.relname);
+    EXECUTE format('INSERT INTO %1$I.%2$I SELECT (jsonb_populate_record(NULL::%1$I.%2$I, r)).* FROM restore_rows WHERE tbl = %3$L',
+                   t.nspname, t.relname, t.relname);
+    GET DIAGNOSTICS k = ROW_COUNT;
+    n := n + k;
+  END LOOP;
+  FOR t IN SELECT c.relname, n2.nspname, a.attname, pg_get_serial_sequence(format('%I.%I', n2.nspname, c.relname), a.attname) AS seq
+             FROM pg_class c JOIN pg_namespace n2 ON n2.oid = c.relnamespace
+             JOIN pg_attribute a ON a.attrelid = c.oid AND a.attnum > 0 AND NOT a.attisdropped
+            WHERE n2.nspname = current_schema() AND c.relkind = 'r'
+  LOOP
+    CONTINUE WHEN t.seq IS NULL;
+    EXECUTE format('SELECT setval(%L, coalesce((SELECT max(%I) FROM %I.%I), 0) + 1, false)', t.seq, t.attname, t.nspname, t.relname);
+  END LOOP;
+  RETURN n;
+END
+$f$;
