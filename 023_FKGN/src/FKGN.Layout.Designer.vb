@@ -1146,9 +1146,7 @@ Partial Class FKGN
         '
         'tsc
         '
-        Me.tsc.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
-                    Or System.Windows.Forms.AnchorStyles.Left) _
-                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.tsc.Dock = System.Windows.Forms.DockStyle.Fill
         '
         'tsc.BottomToolStripPanel
         '
@@ -2023,8 +2021,8 @@ Partial Class FKGN
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.AutoScroll = True
         Me.ClientSize = New System.Drawing.Size(921, 698)
-        Me.Controls.Add(Me.tlpStatus)
         Me.Controls.Add(Me.tsc)
+        Me.Controls.Add(Me.tlpStatus)
         Me.KeyPreview = True
         Me.Name = "FKGN"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
