@@ -7,6 +7,7 @@ Imports Xunit
 ''' groups it with 分类汇总 (FLHZ).
 ''' </summary>
 Public Class ReportTests
+    Implements IDisposable
 
     Private ReadOnly dRi As Date = Today
 
@@ -18,6 +19,11 @@ Public Class ReportTests
         For Each o As Object() In {New Object() {"ZHCX1", "1403", 5}, New Object() {"ZHCX1", "1405", 7}, New Object() {"ZHCX2", "1403", 9}}
             DbTest.Exec("insert into KuCun (年份,月份,日期,编号,科目,借方数量) values (?,?,?,?,?,?)", dRi.Year, dRi.Month, dRi, o(0), o(1), o(2))
         Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        DbTest.Exec("delete from KuCun where 编号 like 'ZHCX%'")
+        DbTest.Exec("delete from ZDYBB where ConText in ('测试综合查询','测试过程报表','测试报表窗')")
     End Sub
 
     Private Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal sName As String) As T
