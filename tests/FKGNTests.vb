@@ -24,7 +24,7 @@ Public Class FKGNTests
         FKG.myselfG.isOpendedGN = False
         DbTest.Exec("delete from YHZhuangTai where YongHuName='admin'")
         DbTest.Exec("insert into YHZhuangTai (YongHuName,YHMAC,A_JBID,LoginTime) values ('admin',?,'-1',?)", My.Computer.Name, FKG.myselfG.dLogin)
-        For Each s As String In {"KuCun where 年份=", "GongZi where 年份=", "PZ where 年份=", "JiBenCaoZuo where Nian=", "KMDM where Nian=", "KMYE where Nian=", "GongNeng where Nian="}
+        For Each s As String In {"KuCun where 年份=", "GongZi where 年份=", "PZ where 年份=", "JiBenCaoZuo where Nian=", "KMDM where Nian=", "KMYE where Nian=", "KCYE where Nian=", "KMFZSX where Nian=", "GongNeng where Nian="}
             DbTest.Exec("delete from " & s & NIAN)
         Next
         For Each s As String In {"GN_KuCun", "GN_GongZi", "GN_PZ", "zdycmd"}
