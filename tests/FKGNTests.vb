@@ -307,6 +307,7 @@ Public Class FKGNTests
         Dim x As New FKSetting.XMLRWer(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "FKConfig.xml"), True, "config", False)
         x.SaveInnerText("特殊功能ID_" & iGN, iSub.ToString, "name", "config")
         x.SaveInnerText("特殊功能名称_" & iGN, "退料", "name", "config")
+        FKG.myselfG.isOpendedGN = True
         Dim f As FKGN.FKGN = Open()
         Saved(BH(1), 1, 1, 5)
         Click(f, "首单")
@@ -316,6 +317,8 @@ Public Class FKGNTests
         Assert.Same(f, sf.Owner)
         Assert.Equal(BH(1), sf.GetType().GetField("sFuKuanBianHao", BF).GetValue(sf))
         sf.Close()
+        ' the function window is still open: the tree still may not open another
+        Assert.True(FKG.myselfG.isOpendedGN)
         f.Close()
     End Sub
 

@@ -72,10 +72,11 @@ Partial Public Class FKGN
 
     ''' <summary>
     ''' The main window opens one function at a time (myselfG.isOpendedGN); closing it lets the
-    ''' next one open.
+    ''' next one open. A sub-function opened by 特殊 belongs to its function window and leaves the
+    ''' flag alone.
     ''' </summary>
     Private Sub FKGN_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        myselfG.isOpendedGN = False
+        If Not TypeOf Owner Is FKGN Then myselfG.isOpendedGN = False
     End Sub
 
 #End Region
