@@ -25,7 +25,11 @@ CREATE TABLE "ZTSX" (
     "Zhi" varchar(255)
 );
 
-CREATE TABLE "FKZQ" (
+-- The periods. On SQL Server the primary key NY is the clustered index, so a plain select returns
+-- the periods in NY order, and the closing forms read the month from the grid row's position;
+-- PostgreSQL moves an updated row to the end. FKZQ is therefore a view (updatable) that keeps
+-- the rows in NY order over the table FKZQ_Rows.
+CREATE TABLE "FKZQ_Rows" (
     "NY" varchar(6) PRIMARY KEY,
     "KSRQ" timestamp,
     "ZZRQ" timestamp,
@@ -34,6 +38,7 @@ CREATE TABLE "FKZQ" (
     "JIZHANG" boolean DEFAULT false,
     "JIEZHANG" boolean DEFAULT false
 );
+CREATE VIEW "FKZQ" AS SELECT * FROM fkzq_rows ORDER BY ny;
 
 CREATE TABLE "YongHu" (
     "YongHuID" serial PRIMARY KEY,

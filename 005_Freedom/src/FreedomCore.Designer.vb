@@ -1517,7 +1517,6 @@ Partial Class FreedomCore
         '
         'dgvKuCun
         '
-        Me.dgvKuCun.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgvKuCun.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvKuCun.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgvKuCun.Location = New System.Drawing.Point(3, 26)

@@ -19,7 +19,7 @@ namespace ComDB
 
             Object[] oPara ;         
             //创建com中的类型实例
-            Object objJRO = Activator.CreateInstance(Type.GetTypeFromProgID("JRO.JetEngine"));         
+            Object objJRO = Microsoft.VisualBasic.Interaction.CreateObject("JRO.JetEngine");         
             //指定方法的参数
             oPara = new Object[] { connectionString, TmpConnectionString };
 

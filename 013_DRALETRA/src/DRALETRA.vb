@@ -158,6 +158,8 @@ Public Class DRALETRA
         dgvXD.Rows(dgvXD.CurrentRow.Index - 2).Cells(1).Value = dgvXD.CurrentRow.Cells(1).Value
         dgvXD.Rows(dgvXD.CurrentRow.Index - 2).Cells(2).Value = dgvXD.CurrentRow.Cells(2).Value
         dgvXD.Rows(dgvXD.CurrentRow.Index - 2).Cells(3).Value = dgvXD.CurrentRow.Cells(3).Value
+        dgvXD.Rows(dgvXD.CurrentRow.Index - 2).Cells(4).Value = dgvXD.CurrentRow.Cells(4).Value
+        dgvXD.Rows(dgvXD.CurrentRow.Index - 2).Cells(5).Value = dgvXD.CurrentRow.Cells(5).Value
         dgvXD.CurrentCell = dgvXD.Rows(dgvXD.CurrentRow.Index - 2).Cells(1)
         dgvXD.Rows.RemoveAt(dgvXD.CurrentRow.Index + 2)
     End Sub
@@ -172,6 +174,8 @@ Public Class DRALETRA
         dgvXD.Rows(dgvXD.CurrentRow.Index + 2).Cells(1).Value = dgvXD.CurrentRow.Cells(1).Value
         dgvXD.Rows(dgvXD.CurrentRow.Index + 2).Cells(2).Value = dgvXD.CurrentRow.Cells(2).Value
         dgvXD.Rows(dgvXD.CurrentRow.Index + 2).Cells(3).Value = dgvXD.CurrentRow.Cells(3).Value
+        dgvXD.Rows(dgvXD.CurrentRow.Index + 2).Cells(4).Value = dgvXD.CurrentRow.Cells(4).Value
+        dgvXD.Rows(dgvXD.CurrentRow.Index + 2).Cells(5).Value = dgvXD.CurrentRow.Cells(5).Value
         dgvXD.CurrentCell = dgvXD.Rows(dgvXD.CurrentRow.Index + 2).Cells(1)
         dgvXD.Rows.RemoveAt(dgvXD.CurrentRow.Index - 2)
     End Sub

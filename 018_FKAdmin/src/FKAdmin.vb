@@ -33,7 +33,7 @@ Public Class FKAdmin
             ' which relabels every remaining row to the start year.
             Rs.Write("delete from KMDM where nian <> (select max(nian) from kmdm)")
             Rs.Write("update KMDM set Nian=" & qiyongriqi.Value.Year)
-            T = "'" & qiyongriqi.Value.Year & "-1-1'"
+            T = "#" & qiyongriqi.Value.Year & "-1-1#"
             ' Clearing first means exactly twelve periods exist afterwards, whatever the template
             ' held.
             Rs.Write("delete from FKZQ")

@@ -40,6 +40,9 @@ Public Class JALVILIX
             cbBBSDT.Text = DS.Tables(0).Rows(0).Item("bbDT")
             cbBBSZT.Text = DS.Tables(0).Rows(0).Item("bbZT")
             cbCDZT.Text = DS.Tables(0).Rows(0).Item("MMZT")
+            ' The MCZT column stores the cell-size string described at Button1_Click. It is read
+            ' before the pictures, which throw when none is set.
+            sGaoKuan = DS.Tables(0).Rows(0).Item("MCZT")
             tlpMain.Refresh()
             tlpMain.BackgroundImage = Image.FromFile(sFilePath & cbMCDT.Text)
             tvGNS.BackGroundImage = Image.FromFile(sFilePath & DS.Tables(0).Rows(0).Item("GNDT"))
@@ -48,8 +51,6 @@ Public Class JALVILIX
             tvBBS.Font = StringToFont(DS.Tables(0).Rows(0).Item("bbZT"))
             MenuStrip1.Font = StringToFont(DS.Tables(0).Rows(0).Item("MMZT"))
             ToolStripStatusLabel1.Font = StringToFont(DS.Tables(0).Rows(0).Item("MMZT"))
-            ' The MCZT column stores the cell-size string described at Button1_Click.
-            sGaoKuan = DS.Tables(0).Rows(0).Item("MCZT")
         Catch ex As Exception
         End Try
         DS.Clear()

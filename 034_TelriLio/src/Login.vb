@@ -3,7 +3,6 @@ Imports FKG
 Imports MDBReadWrite.MDBReadWrite
 Imports System.Security.Cryptography
 Imports System.IO
-Imports System.Text.UnicodeEncoding
 Imports System.Text
 Imports System.Management
 Imports System.Xml

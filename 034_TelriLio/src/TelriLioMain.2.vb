@@ -20,7 +20,7 @@ Partial Public Class TelriLioMain
 
 #Region "变量1.3"
 
-    Dim sFilePath As String
+    ' sFilePath is declared with the form's other fields (TelriLioMain.vb).
 
 #End Region '解决问题：多窗体间传值问题：在登陆窗体前面增加public，本窗体最外开始院长些declarations字样
 
@@ -256,9 +256,9 @@ Partial Public Class TelriLioMain
                         GoTo l1
                     End If
 
-                    ' This needs a public method on this form named after the button plus
-                    ' "_click". isQX first checks that the name exists in the menu.
-                    CallByName(Me, sName & "_click", CallType.Method, sender, e)
+                    ' The tile clicks the menu item of its name, which isQX has found in the
+                    ' user's menu, so that its handler runs whatever its name or access.
+                    CType(Me.GetType.GetProperty(sName, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Me, Nothing), ToolStripMenuItem).PerformClick()
 
                 Case "功能树"
                     Dim uu As MDBReadWrite.MDBReadWrite

@@ -76,6 +76,7 @@ Public Class FKKCJZ
                 Exit Sub
             End If
             Dim t As New System.Threading.Thread(AddressOf JinDu)
+            t.Start()
             '--------------------
             '更改期间的库存结账标记为True
             '--------------------
@@ -208,6 +209,7 @@ Public Class FKKCJZ
         Dim iYF As Integer = CInt(sNY.Substring(4, 2))
         '恢复上月计
         MDBConnect.Write("update KCYE set jfsl" & iYF & "=0,jfje" & iYF & "=0,dfsl" & iYF & "=0,dfje" & iYF & "=0 where  Nian=" & FKG.myselfG.NianFen)
+        MDBConnect.Write("update WeiWaiYE set jfsl" & iYF & "=0,jfje" & iYF & "=0,dfsl" & iYF & "=0,dfje" & iYF & "=0 where  Nian=" & FKG.myselfG.NianFen)
         '更改期间的库存结账标记为False
         MDBConnect.Write("update FKZQ SET KCJZ='false' WHERE NY='" & FKG.myselfG.NianFen & iYF.ToString().PadLeft(2, "0") & "'")
         Me.FillDG()

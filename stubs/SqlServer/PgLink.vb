@@ -14,6 +14,8 @@ Namespace Global.SqlServerStandIn
         Public Function ToNpgsql(ByVal sProgram As String) As String
             Dim src As New DbConnectionStringBuilder
             src.ConnectionString = If(sProgram, "")
+            ' An Access database file (Jet's Data Source): the database it stands for (Mdb).
+            If Mdb.IsMdb(Value(src, "Data Source")) Then Return Mdb.ConnectionString(Value(src, "Data Source"))
             Dim provider As String = Value(src, "Provider")
             If provider <> "" AndAlso provider.IndexOf("SQLOLEDB", StringComparison.OrdinalIgnoreCase) < 0 AndAlso
                provider.IndexOf("SQLNCLI", StringComparison.OrdinalIgnoreCase) < 0 AndAlso
@@ -300,6 +302,13 @@ Namespace Global.SqlServerStandIn
 
         Private ReadOnly SpellCache As New Dictionary(Of String, Dictionary(Of Long, String()))
 
+        ''' <summary>Reads the spellings anew (after Mdb made a schema).</summary>
+        Public Sub ForgetSpellings()
+            SyncLock SpellCache
+                SpellCache.Clear()
+            End SyncLock
+        End Sub
+
         ''' <summary>(table oid * 10000 + column number) -> {name in PostgreSQL, spelling}.</summary>
         Private Function Spellings(ByVal conn As NpgsqlConnection) As Dictionary(Of Long, String())
             Dim key As String = conn.Host & ":" & conn.Port & "/" & conn.Database
@@ -310,7 +319,7 @@ Namespace Global.SqlServerStandIn
                 Try
                     Using cmd As New NpgsqlCommand(
                         "select c.oid::bigint * 10000 + a.attnum, a.attname::text, s.spelling from compat_spelling s " &
-                        "join pg_class c on c.relname = s.relname and c.relnamespace = 'public'::regnamespace " &
+                        "join pg_class c on c.relname = s.relname " &
                         "join pg_attribute a on a.attrelid = c.oid and a.attname = s.attname and a.attnum > 0", conn)
                         Using rd = cmd.ExecuteReader()
                             While rd.Read()

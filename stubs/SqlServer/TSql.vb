@@ -9,6 +9,10 @@
 '   datediff(second, …)        -> datediff('second', …)
 '   convert(nvarchar, x)       -> cast(x as varchar)
 '   2024and                    -> 2024 and
+' and the Jet (Access) forms of the program's .mdb jobs (see Mdb):
+'   #2015-12-31#               -> '2015-12-31'
+'   now                        -> localtimestamp(0)
+'   [';database=f.mdb;pwd=…'].t -> "<schema of f.mdb>".t
 Imports System.Text
 
 Namespace Global.SqlServerStandIn
@@ -115,6 +119,10 @@ Namespace Global.SqlServerStandIn
                         While j < n AndAlso Char.IsDigit(s(j)) : j += 1 : End While
                     End If
                     r.Add(New Tok(TokKind.Num, s.Substring(i, j - i)))
+                ElseIf c = "#"c AndAlso JetDate(s, i) > i Then
+                    ' Jet's date literal #2015-12-31#.
+                    j = JetDate(s, i)
+                    r.Add(New Tok(TokKind.Str, "'" & s.Substring(i + 1, j - i - 2) & "'"))
                 ElseIf IsWordChar(c) Then
                     j = i
                     While j < n AndAlso IsWordChar(s(j)) : j += 1 : End While
@@ -133,6 +141,12 @@ Namespace Global.SqlServerStandIn
                 i = j
             End While
             Return r
+        End Function
+
+        ''' <summary>The end (after the closing #) of a Jet date literal #…# at i, else i.</summary>
+        Private Function JetDate(ByVal s As String, ByVal i As Integer) As Integer
+            Dim m = RegularExpressions.Regex.Match(s.Substring(i), "^#\d{1,4}[-/]\d{1,2}[-/]\d{1,4}( \d{1,2}:\d{2}(:\d{2})?)?#")
+            Return If(m.Success, i + m.Length, i)
         End Function
 
         ''' <summary>The identifiers a statement names, with their spelling, in order.</summary>
@@ -196,7 +210,12 @@ Namespace Global.SqlServerStandIn
                             i += 2
                             Continue While
                         End If
-                        If x.Kind = TokKind.BIdent Then
+                        Dim sJetDb As String = JetDatabase(x)
+                        If sJetDb IsNot Nothing Then
+                            t.Add(New Tok(TokKind.QIdent, """" & Mdb.SchemaOf(sJetDb).Replace("""", """""") & """"))
+                        ElseIf x.Isw("now") AndAlso Not At(src, NextSig(src, i)).IsP("(") AndAlso Not (t.Count > 0 AndAlso t(t.Count - 1).IsP(".")) Then
+                            t.Add(New Tok(TokKind.Word, "localtimestamp(0)"))
+                        ElseIf x.Kind = TokKind.BIdent Then
                             t.Add(New Tok(TokKind.QIdent, """" & x.Name.ToLowerInvariant.Replace("""", """""") & """"))
                         Else
                             t.Add(x)
@@ -227,6 +246,15 @@ Namespace Global.SqlServerStandIn
             t = RewriteFunctions(t)
             t = RewriteTop(t)
             Return t
+        End Function
+
+        ''' <summary>The file of Jet's [';database=file;pwd=…'] source, else Nothing.</summary>
+        Private Function JetDatabase(ByVal x As Tok) As String
+            If x.Kind <> TokKind.BIdent Then Return Nothing
+            For Each part As String In x.Name.Trim("'"c).Split(";"c)
+                If part.Trim.StartsWith("database=", StringComparison.OrdinalIgnoreCase) Then Return part.Trim.Substring(9)
+            Next
+            Return Nothing
         End Function
 
         ''' <summary>datediff(part,…) and convert(type, x).</summary>

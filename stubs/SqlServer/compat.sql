@@ -209,3 +209,35 @@ CREATE VIEW sys.objects AS
            (CASE c.relkind WHEN 'v' THEN 'V' ELSE 'U' END)::char(2) AS type
       FROM pg_class c
      WHERE c.relnamespace = 'public'::regnamespace AND c.relkind IN ('r', 'v', 'p');
+
+-- ---------------------------------------------------------------------------------------------
+-- Access database files (.mdb, Mdb.vb): a copy of a file is a database of its own. It gets the
+-- schema dst, a copy of the schema src that the original stood for: its tables with their rows,
+-- and its views, made anew over dst's tables.
+-- ---------------------------------------------------------------------------------------------
+CREATE FUNCTION compat_copy_schema(src text, dst text) RETURNS void LANGUAGE plpgsql AS $$
+DECLARE
+    r record;
+    views text[] := '{}';
+    defs text[] := '{}';
+BEGIN
+    EXECUTE format('DROP SCHEMA IF EXISTS %I CASCADE', dst);
+    EXECUTE format('CREATE SCHEMA %I', dst);
+    FOR r IN SELECT c.relname FROM pg_class c
+             WHERE c.relnamespace = src::regnamespace AND c.relkind = 'r' AND c.relname <> 'compat_spelling'
+             ORDER BY c.oid LOOP
+        EXECUTE format('CREATE TABLE %I.%I (LIKE %I.%I INCLUDING ALL)', dst, r.relname, src, r.relname);
+        EXECUTE format('INSERT INTO %I.%I SELECT * FROM %I.%I', dst, r.relname, src, r.relname);
+    END LOOP;
+    -- The views' text names src's tables unqualified, so that it reads dst's tables in dst.
+    PERFORM set_config('search_path', quote_ident(src), true);
+    FOR r IN SELECT c.relname, pg_get_viewdef(c.oid) AS def FROM pg_class c
+             WHERE c.relnamespace = src::regnamespace AND c.relkind = 'v' ORDER BY c.oid LOOP
+        views := views || r.relname::text;
+        defs := defs || r.def;
+    END LOOP;
+    PERFORM set_config('search_path', quote_ident(dst) || ', public', true);
+    FOR i IN 1 .. coalesce(array_length(views, 1), 0) LOOP
+        EXECUTE format('CREATE VIEW %I.%I AS %s', dst, views[i], defs[i]);
+    END LOOP;
+END $$;

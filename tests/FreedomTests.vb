@@ -1,0 +1,315 @@
+Imports System.IO
+Imports System.Reflection
+Imports Xunit
+
+''' <summary>
+''' Function design (005_Freedom FreedomCore), its display-column and print settings (013_DRALETRA),
+''' and export / import of a function (043_FKImport, 027_FKImportInFun).
+''' </summary>
+Public Class FreedomTests
+
+    Private Const BF As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
+
+    Public Sub New()
+        UI.Reset()
+        FKG.myselfG.asasR = DbTest.ConStr
+        FKG.myselfG.asasW = DbTest.ConStr
+    End Sub
+
+    ''' <summary>A Friend WithEvents member of a form (control, menu item, grid).</summary>
+    Private Shared Function P(ByVal f As Object, ByVal sName As String) As Object
+        Return f.GetType().GetProperty(sName, BF).GetValue(f, Nothing)
+    End Function
+
+    ''' <summary>Raises a control's LostFocus as leaving it does.</summary>
+    Private Shared Sub Leave(ByVal c As Control)
+        GetType(Control).GetMethod("OnLostFocus", BF).Invoke(c, New Object() {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' FreedomCore as 新建功能 (-1) / 修改功能 (ID) open it, behind the licence check: the form is made
+    ''' without its checking constructor, then given what that constructor gives it besides the check
+    ''' (its components and its Handles MyBase.Load / Me.SizeChanged).
+    ''' </summary>
+    Private Shared Function OpenDesigner(ByVal iID As Integer) As Freedom.FreedomCore
+        Dim t As Type = GetType(Freedom.FreedomCore)
+        Dim f = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(t), Freedom.FreedomCore)
+        GetType(Form).GetConstructor(Type.EmptyTypes).Invoke(f, Nothing)
+        t.GetMethod("InitializeComponent", BF).Invoke(f, Nothing)
+        AddHandler f.Load, CType([Delegate].CreateDelegate(GetType(EventHandler), f, t.GetMethod("FreedomCore_Load", BF)), EventHandler)
+        AddHandler f.SizeChanged, CType([Delegate].CreateDelegate(GetType(EventHandler), f, t.GetMethod("FreedomCore_SizeChanged", BF)), EventHandler)
+        f.myGongneng = iID
+        f.Show()
+        Return f
+    End Function
+
+    Private Shared Sub Click(ByVal f As Object, ByVal sItem As String)
+        CType(P(f, sItem), ToolStripItem).PerformClick()
+    End Sub
+
+    ''' <summary>Answers the next file dialog (Mono's CommonDialog form): types sFile and clicks 打开/保存.</summary>
+    Private Shared Sub AnswerFileDialog(ByVal sFile As String)
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick,
+            Sub()
+                For Each fm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                    If fm.GetType().Name = "DialogForm" AndAlso fm.Visible Then
+                        tm.Stop()
+                        Dim dlg = CType(fm.GetType().GetField("owner", BF).GetValue(fm), FileDialog)
+                        CType(GetType(FileDialog).GetField("fileNameComboBox", BF).GetValue(dlg), ComboBox).Text = sFile
+                        CType(GetType(FileDialog).GetField("openSaveButton", BF).GetValue(dlg), Button).PerformClick()
+                        Return
+                    End If
+                Next
+            End Sub
+        tm.Start()
+    End Sub
+
+    Private Shared Function Rows(ByVal sSQL As String) As DataTable
+        Return DbTest.Rows(sSQL)
+    End Function
+
+    ''' <summary>
+    ''' 新建功能: names the function, sets Beiyong1's value, format, binding and 启用 in the attribute
+    ''' panel, shows the stock and voucher grids only, and saves. Returns the new function's ID.
+    ''' </summary>
+    Private Shared Function DesignAndSave(ByVal sName As String) As Integer
+        Dim f = OpenDesigner(-1)
+        CType(P(f, "txtName"), TextBox).Text = sName
+        CType(P(f, "txtTiShi"), TextBox).Text = "入库单"
+        CType(P(f, "cbSXID"), ComboBox).SelectedItem = "Beiyong1"
+        Dim txtZhi = CType(P(f, "txtSXzhi"), TextBox)
+        txtZhi.Text = "V_Sum(JinE,DanJia)"
+        Leave(txtZhi)
+        CType(P(f, "cbSXgeshi"), ComboBox).SelectedItem = "公式"
+        Dim txtBD = CType(P(f, "txtSXBangDing"), TextBox)
+        txtBD.Text = "V_KM"
+        Leave(txtBD)
+        CType(P(f, "cbSXqiyong"), ComboBox).SelectedItem = "False"
+        CType(P(f, "ckbGongZi"), CheckBox).Checked = False
+        Click(f, "保存")
+        f.Close()
+        Return CInt(Rows("select ID from GongNengShu where Context='" & sName & "'").Rows(0)(0))
+    End Function
+
+    ''' <summary>A stock line of the function's 库存表 template, as 修改功能 finds it.</summary>
+    Private Shared Sub AddStockLine(ByVal iID As Integer)
+        DbTest.Exec("insert into GN_KuCun (GNSID,Hang,显示,编号,日期,摘要,科目,借方数量,借方金额,备用1) values (?,0,'True','BianHao','RiQi','Zhaiyao','JieFangKeMu','ShuLiang','JinE','Beiyong1')", iID)
+    End Sub
+
+    <Fact>
+    Public Sub DesignedFunctionIsSavedToGongNengShuAndGongNeng()
+        Dim sName As String = "设计" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim iID As Integer = DesignAndSave(sName)
+
+        Dim gns As DataRow = Rows("select * from GongNengShu where ID=" & iID).Rows(0)
+        Assert.Equal("入库单", gns("TiShi"))
+        Assert.True(CBool(gns("isGongNeng")))
+        Assert.True(CBool(gns("KuCun")))
+        Assert.False(CBool(gns("GongZi")))
+        ' one GongNeng row per field of the design area, Beiyong1 as set in the attribute panel
+        Dim gn As DataTable = Rows("select * from GongNeng where GNSID=" & iID)
+        Assert.Equal(89, gn.Rows.Count)
+        Dim b1 As DataRow = gn.Select("KJID='Beiyong1'")(0)
+        Assert.Equal("V_Sum(JinE,DanJia)", b1("Zhi"))
+        Assert.Equal("公式", b1("GeShi"))
+        Assert.Equal("V_KM", b1("BangDing"))
+        Assert.False(CBool(b1("QiYong")))
+        Assert.Equal(FKG.myselfG.NianFen, CInt(b1("Nian")))
+        Assert.Equal(0, Rows("select * from GN_KuCun where GNSID=" & iID).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub OpenedFunctionShowsItsDesignSavesItsTemplateAndSaveAsMakesACopy()
+        Dim sName As String = "修改" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim iID As Integer = DesignAndSave(sName)
+        AddStockLine(iID)
+        Call New MDBReadWrite.MDBReadWrite(DbTest.ConStr).Write("update GongNengShu set KuCunSQL='日期,摘要 as 说明',KuCunPrint='日期,摘要' where ID=" & iID)
+
+        Dim f = OpenDesigner(iID)
+        Assert.Equal(sName, CType(P(f, "txtName"), TextBox).Text)
+        Dim b1 = CType(f.Controls.Find("Beiyong1", True)(0), Freedom.FKTextBox)
+        Assert.Equal("V_Sum(JinE,DanJia)", b1.Text)
+        Assert.False(b1.Visible)
+        Assert.Equal("公式", b1.FKShuXing.GeShi)
+        Assert.True(CType(P(f, "ckbKucun"), CheckBox).Checked)
+        Dim dgv = CType(P(f, "dgvKuCun"), DataGridView)
+        Assert.Equal("RiQi", dgv.Rows(0).Cells(2).Value)
+        ' the stock line now takes its amount from DanJia; 保存 writes the template again
+        dgv.Rows(0).Cells(9).Value = "DanJia"
+        Click(f, "保存")
+        Dim kc As DataTable = Rows("select * from GN_KuCun where GNSID=" & iID)
+        Assert.Equal(1, kc.Rows.Count)
+        Assert.Equal("DanJia", kc.Rows(0)("借方金额"))
+        Assert.Equal("RiQi", kc.Rows(0)("日期"))
+        Assert.Equal("Beiyong1", kc.Rows(0)("备用1"))
+        Assert.True(CBool(kc.Rows(0)("显示")))
+        Assert.Equal(89, Rows("select * from GongNeng where GNSID=" & iID).Rows.Count)
+
+        CType(P(f, "txtName"), TextBox).Text = sName & "副本"
+        Click(f, "另存为")
+        f.Close()
+        Dim copy As DataRow = Rows("select * from GongNengShu where Context='" & sName & "副本'").Rows(0)
+        Assert.NotEqual(iID, CInt(copy("ID")))
+        Assert.Equal("日期,摘要 as 说明", copy("KuCunSQL"))
+        Assert.Equal("日期,摘要", copy("KuCunPrint"))
+        Assert.Equal(89, Rows("select * from GongNeng where GNSID=" & copy("ID")).Rows.Count)
+        Assert.Equal(1, Rows("select * from GN_KuCun where GNSID=" & copy("ID")).Rows.Count)
+        ' the original stays
+        Assert.Equal(sName, Rows("select Context from GongNengShu where ID=" & iID).Rows(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub NameInUseIsRefusedAndAMappingToNoFieldIsCleared()
+        Dim sName As String = "重名" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim iID As Integer = DesignAndSave(sName)
+        Dim f = OpenDesigner(-1)
+        CType(P(f, "txtName"), TextBox).Text = sName
+        Click(f, "保存")
+        f.Close()
+        Assert.Contains("您输入的功能名称已经使用，请重新输入！", UI.Messages)
+        Assert.Equal(1, Rows("select ID from GongNengShu where Context='" & sName & "'").Rows.Count)
+        ' a grid cell must name a field of the design area
+        AddStockLine(iID)
+        f = OpenDesigner(iID)
+        Dim dgv = CType(P(f, "dgvKuCun"), DataGridView)
+        dgv.CurrentCell = dgv.Rows(0).Cells(2)
+        dgv.BeginEdit(True)
+        dgv.EditingControl.Text = "NoSuchField"
+        dgv.EndEdit()
+        dgv.CurrentCell = dgv.Rows(0).Cells(3)
+        Assert.Contains("您输入的不是正确的参数ID，请重新输入", UI.Messages)
+        Assert.Equal("", dgv.Rows(0).Cells(2).Value.ToString)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ExportedFunctionImportsAgainAsTheSameFunction()
+        Dim sName As String = "导出" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim iID As Integer = DesignAndSave(sName)
+        AddStockLine(iID)
+        Call New MDBReadWrite.MDBReadWrite(DbTest.ConStr).Write("update GongNengShu set KuCunSQL='日期,摘要',KuCunLK='10 20 ',KuCunPath='入库单.xls' where ID=" & iID)
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), sName & ".xml")
+
+        Dim f = OpenDesigner(iID)
+        AnswerFileDialog(sFile)
+        Click(f, "功能导出")
+        f.Close()
+        Assert.True(File.Exists(sFile))
+
+        Dim s As New FKImportInFun.SelectGNS
+        Dim sShown As String = ""
+        AnswerFileDialog(sFile)
+        UI.OnShow(Of FKImportInFun.SelectGNS)(
+            Sub(d)
+                sShown = CType(d.Controls.Find("TextBox1", True)(0), TextBox).Text
+                d.BeginInvoke(New Action(
+                    Sub()
+                        CType(d.Controls.Find("btnImportin", True)(0), Button).PerformClick()
+                        CType(d.Controls.Find("btnExit", True)(0), Button).PerformClick()
+                    End Sub))
+            End Sub)
+        s.ShowDialog()
+        File.Delete(sFile)
+        Assert.Equal(sName, sShown)
+
+        Dim ids As DataTable = Rows("select ID from GongNengShu where Context='" & sName & "' order by ID")
+        Assert.Equal(2, ids.Rows.Count)
+        Dim iNew As Integer = CInt(ids.Rows(1)(0))
+        Dim gOld As DataRow = Rows("select * from GongNengShu where ID=" & iID).Rows(0)
+        Dim gNew As DataRow = Rows("select * from GongNengShu where ID=" & iNew).Rows(0)
+        Assert.Equal(0, CInt(gNew("ParentID")))
+        For Each c As DataColumn In gOld.Table.Columns
+            If c.ColumnName.ToUpper <> "ID" AndAlso c.ColumnName.ToUpper <> "PARENTID" Then Assert.Equal(gOld(c.ColumnName), gNew(c.ColumnName))
+        Next
+        For Each sTable As String In {"GongNeng", "GN_KuCun", "GN_GongZi", "GN_PZ"}
+            Dim tOld As DataTable = Rows("select * from " & sTable & " where GNSID=" & iID)
+            Dim tNew As DataTable = Rows("select * from " & sTable & " where GNSID=" & iNew)
+            Assert.Equal(tOld.Rows.Count, tNew.Rows.Count)
+            If sTable <> "GN_PZ" Then Assert.NotEqual(0, tOld.Rows.Count)
+            For i As Integer = 0 To tOld.Rows.Count - 1
+                For Each c As DataColumn In tOld.Columns
+                    If c.ColumnName.ToUpper <> "ID" AndAlso c.ColumnName.ToUpper <> "GNSID" Then Assert.Equal(tOld.Rows(i)(c.ColumnName), tNew.Rows(i)(c.ColumnName))
+                Next
+            Next
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub DisplayColumnsOfTheStockGridAreSavedAndReadBack()
+        Dim iID As Integer = DesignAndSave("显示列" & Guid.NewGuid.ToString("N").Substring(0, 8))
+        Dim f = OpenDesigner(iID)
+        UI.OnShow(Of DRALETRA.DRALETRA)(
+            Sub(d)
+                Dim kx = CType(d.Controls.Find("dgvKX", True)(0), DataGridView)
+                Dim xd = CType(d.Controls.Find("dgvXD", True)(0), DataGridView)
+                For Each sLie As String In {"日期", "摘要"}
+                    kx.CurrentCell = kx.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = sLie).Cells(0)
+                    CType(d.Controls.Find("btnAdd", True)(0), Button).PerformClick()
+                Next
+                xd.Rows(1).Cells(2).Value = "说明"
+                xd.Rows(1).Cells(3).Value = "2"
+                xd.Rows(1).Cells(4).Value = "30"
+                xd.Rows(1).Cells(5).Value = "2"
+                ' 上移 keeps the column's width and decimals
+                xd.CurrentCell = xd.Rows(1).Cells(1)
+                CType(d.Controls.Find("btnTop", True)(0), Button).PerformClick()
+                CType(d.Controls.Find("btnSave", True)(0), Button).PerformClick()
+                CType(d.Controls.Find("btnClose", True)(0), Button).PerformClick()
+            End Sub)
+        Click(f, "库存显示列设置")
+        Dim g As DataRow = Rows("select KuCunSQL,KuCunHeJi,KuCunLK,KuCunDot from GongNengShu where ID=" & iID).Rows(0)
+        Assert.Equal("摘要 as 说明,日期", g("KuCunSQL"))
+        Assert.Equal("21", g("KuCunHeJi"))
+        Assert.Equal("30 5 ", g("KuCunLK"))
+        Assert.Equal("2 -1 ", g("KuCunDot"))
+
+        Dim sShown As String = ""
+        Dim bHidden As Boolean
+        UI.OnShow(Of DRALETRA.DRALETRA)(
+            Sub(d)
+                Dim xd = CType(d.Controls.Find("dgvXD", True)(0), DataGridView)
+                sShown = String.Join("|", xd.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join(",", Enumerable.Range(1, 5).Select(Function(i) CStr(r.Cells(i).Value)))))
+                Dim kx = CType(d.Controls.Find("dgvKX", True)(0), DataGridView)
+                bHidden = Not kx.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "摘要").Visible
+                d.Close()
+            End Sub)
+        Click(f, "库存显示列设置")
+        f.Close()
+        Assert.Equal("摘要,说明,2,30,2|日期,,1,5,-1", sShown)
+        Assert.True(bHidden)
+    End Sub
+
+    <Fact>
+    Public Sub PrintSettingsOfTheVoucherGridAreSavedAndReadBack()
+        Dim iID As Integer = DesignAndSave("打印" & Guid.NewGuid.ToString("N").Substring(0, 8))
+        Dim f = OpenDesigner(iID)
+        UI.OnShow(Of DRALETRA.FKPRT)(
+            Sub(d)
+                Dim kx = CType(d.Controls.Find("dgvKX", True)(0), DataGridView)
+                For Each sLie As String In {"摘要", "科目"}
+                    kx.CurrentCell = kx.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = sLie).Cells(0)
+                    CType(d.Controls.Find("btnAdd", True)(0), Button).PerformClick()
+                Next
+                CType(d.Controls.Find("TextBox1", True)(0), TextBox).Text = "凭证.xls"
+                CType(d.Controls.Find("btnSave", True)(0), Button).PerformClick()
+                d.Close()
+            End Sub)
+        Click(f, "凭证打印设置")
+        Dim g As DataRow = Rows("select PZPrint,PZPath from GongNengShu where ID=" & iID).Rows(0)
+        Assert.Equal("摘要,科目", g("PZPrint"))
+        Assert.Equal("凭证.xls", g("PZPath"))
+
+        Dim sShown As String = ""
+        UI.OnShow(Of DRALETRA.FKPRT)(
+            Sub(d)
+                Dim xd = CType(d.Controls.Find("dgvXD", True)(0), DataGridView)
+                sShown = String.Join(",", xd.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value))) & "|" & CType(d.Controls.Find("TextBox1", True)(0), TextBox).Text
+                d.Close()
+            End Sub)
+        Click(f, "凭证打印设置")
+        f.Close()
+        Assert.Equal("摘要,科目|凭证.xls", sShown)
+    End Sub
+
+End Class
