@@ -68,6 +68,32 @@ Partial Public Class LedgerTests
         f.Close()
     End Sub
 
+    ''' <summary>Clicks a drill button and returns the named columns of the ledger (dgMX) that it opens as a dialog.</summary>
+    Private Shared Function Drill(Of T As Form)(ByVal b As ToolStripButton, ByVal ParamArray sCols() As String) As List(Of String)
+        Dim l As List(Of String) = Nothing
+        UI.OnShow(Of T)(Sub(m)
+                            l = Grid(P(Of DataGridView)(m, "dgMX"), sCols)
+                            m.Close()
+                        End Sub)
+        b.PerformClick()
+        Return l
+    End Function
+
+    <Fact>
+    Public Sub KMYE_JournalOfTheCurrentAccount()
+        Dim f = Open(Of FKKMYEB.ZZTJ)(New FKKMYEB.KMYE, Sub(d) P(Of NumericUpDown)(d, "myYue").Value = 2)
+        Dim dg = P(Of DataGridView)(f, "dgYE")
+        dg.CurrentCell = dg.Rows(2).Cells(0)
+        Assert.Equal({"摘要=月初余额", "摘要=销售 对应科目名称=主营业务收入", "摘要=本月合计", "摘要=本年累计", "摘要=收款 对应科目名称=库存现金", "摘要=本月合计", "摘要=本年累计"},
+                     Drill(Of FKKMYEB.KMRJZ)(P(Of ToolStripButton)(f, "日记帐"), "摘要", "对应科目名称"))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub KMYE_ColumnSetupIsKeptForTheNextTable()
+        LieSheZhi(Function() Open(Of FKKMYEB.ZZTJ)(New FKKMYEB.KMYE, Sub(d) P(Of NumericUpDown)(d, "myYue").Value = 2), "dgYE", "科目名称", "iniKMYELie")
+    End Sub
+
     <Fact>
     Public Sub KMMXZ_LedgerOfAnAccountForAMonthRange()
         Dim f = Open(Of FKKMYEB.MXTJ)(New FKKMYEB.KMMXZ(False), TiaoJian(2, 3, "1122"))
@@ -78,28 +104,51 @@ Partial Public Class LedgerTests
         f.Close()
     End Sub
 
-    ''' <summary>列设置: a column hidden in the dialog is kept under iniKMMXlie and hidden again in the next ledger.</summary>
-    <Fact>
-    Public Sub KMMXZ_ColumnSetupIsKeptForTheNextLedger()
+    ''' <summary>
+    ''' 列设置: the column hidden in the dialog is hidden at once, kept under sKey in FKLIESET.XML and
+    ''' hidden again in the next window that open gives.
+    ''' </summary>
+    Private Shared Sub LieSheZhi(ByVal open As Func(Of Form), ByVal sGrid As String, ByVal sLie As String, ByVal sKey As String)
         Dim xml As New FKSetting.XMLRWer(My.Application.Info.DirectoryPath & "\FKLIESET.XML", True, "LieSetup ", False)
         Try
-            Dim f = Open(Of FKKMYEB.MXTJ)(New FKKMYEB.KMMXZ(False), TiaoJian(1, 2, "112201"))
+            Dim f = open()
             UI.OnShow(Of FKXSLie.LieSetup)(Sub(d)
                                                 Dim dgv = P(Of DataGridView)(d, "dgvLie")
-                                                dgv.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells("Lie").Value = "凭证号").Cells("XianShi").Value = CheckState.Unchecked
+                                                dgv.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells("Lie").Value = sLie).Cells("XianShi").Value = CheckState.Unchecked
                                                 P(Of Button)(d, "btnOK").PerformClick()
                                             End Sub)
             P(Of ToolStripButton)(f, "列设置").PerformClick()
-            Assert.False(P(Of DataGridView)(f, "dgMX").Columns("凭证号").Visible)
-            Assert.Contains(",0,凭证号,", xml.Read("iniKMMXlie", "Biao", "BiaoSetup"))
+            Assert.False(P(Of DataGridView)(f, sGrid).Columns(sLie).Visible)
+            Assert.Contains(",0," & sLie & ",", xml.Read(sKey, "Biao", "BiaoSetup"))
             f.Close()
-            f = Open(Of FKKMYEB.MXTJ)(New FKKMYEB.KMMXZ(False), TiaoJian(1, 2, "112201"))
-            Assert.False(P(Of DataGridView)(f, "dgMX").Columns("凭证号").Visible)
-            Assert.True(P(Of DataGridView)(f, "dgMX").Columns("摘要").Visible)
+            f = open()
+            Assert.False(P(Of DataGridView)(f, sGrid).Columns(sLie).Visible)
             f.Close()
         Finally
-            xml.SaveInnerText("iniKMMXlie", "", "Biao", "BiaoSetup")
+            xml.SaveInnerText(sKey, "", "Biao", "BiaoSetup")
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub KMMXZ_ColumnSetupIsKeptForTheNextLedger()
+        LieSheZhi(Function() Open(Of FKKMYEB.MXTJ)(New FKKMYEB.KMMXZ(False), TiaoJian(1, 2, "112201")), "dgMX", "凭证号", "iniKMMXlie")
+    End Sub
+
+    <Fact>
+    Public Sub KMMXZ_ExportsTheLedger()
+        Dim f = Open(Of FKKMYEB.MXTJ)(New FKKMYEB.KMMXZ(False), TiaoJian(1, 2, "112201"))
+        Dim xt As DataTable = New FKPrn.ImportOut().ReadFromExcel(NewFile("Shown", Sub() P(Of ToolStripButton)(f, "导出").PerformClick()))
+        Dim r As DataRow = xt.Rows.Cast(Of DataRow).Single(Function(x) x("摘要").ToString = "收款")
+        Assert.Equal({200D, 600D}, {CDec(r("贷方金额")), CDec(r("结余金额"))})
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub KMMXZ_JournalOfTheSameAccountAndMonths()
+        Dim f = Open(Of FKKMYEB.MXTJ)(New FKKMYEB.KMMXZ(False), TiaoJian(2, 2, "112201"))
+        Assert.Equal({"摘要=月初余额", "摘要=收款 对应科目名称=库存现金", "摘要=本月合计", "摘要=本年累计"},
+                     Drill(Of FKKMYEB.KMRJZ)(P(Of ToolStripButton)(f, "日记帐"), "摘要", "对应科目名称"))
+        f.Close()
     End Sub
 
     <Fact>
@@ -108,6 +157,28 @@ Partial Public Class LedgerTests
         Assert.Equal({"摘要=月初余额", "摘要=销售 对应科目名称=主营业务收入", "摘要=本月合计", "摘要=本年累计", "摘要=收款 对应科目名称=库存现金", "摘要=本月合计", "摘要=本年累计"},
                      Grid(P(Of DataGridView)(f, "dgMX"), "摘要", "对应科目名称"))
         Assert.Equal("600", Fmt(P(Of DataGridView)(f, "dgMX").Rows(5).Cells("结余金额").Value))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub KMRJZ_ColumnSetupIsKeptForTheNextJournal()
+        LieSheZhi(Function() Open(Of FKKMYEB.RJTJ)(New FKKMYEB.KMRJZ(False), TiaoJian(1, 2, "112201")), "dgMX", "对应科目名称", "iniKMRJlie")
+    End Sub
+
+    <Fact>
+    Public Sub KMRJZ_ExportsTheJournal()
+        Dim f = Open(Of FKKMYEB.RJTJ)(New FKKMYEB.KMRJZ(False), TiaoJian(1, 2, "112201"))
+        Dim xt As DataTable = New FKPrn.ImportOut().ReadFromExcel(NewFile("Shown", Sub() P(Of ToolStripButton)(f, "导出").PerformClick()))
+        Dim r As DataRow = xt.Rows.Cast(Of DataRow).Single(Function(x) x("摘要").ToString = "收款")
+        Assert.Equal({"库存现金", "600"}, {r("对应科目名称").ToString, CDec(r("结余金额")).ToString("0.##")})
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub KMRJZ_LedgerOfTheSameAccountAndMonths()
+        Dim f = Open(Of FKKMYEB.RJTJ)(New FKKMYEB.KMRJZ(False), TiaoJian(1, 1, "112201"))
+        Assert.Equal({"摘要=月初余额 借/贷=借 结余金额=500", "摘要=销售 借方金额=300 借/贷=借 结余金额=800", "摘要=本月合计 借方金额=300 借/贷=借 结余金额=800", "摘要=本年累计 借方金额=300"},
+                     Drill(Of FKKMYEB.KMMXZ)(P(Of ToolStripButton)(f, "明细账"), sMX))
         f.Close()
     End Sub
 

@@ -142,6 +142,16 @@ Partial Public Class LedgerTests
         f.Close()
     End Sub
 
+    ''' <summary>导出 writes the reconciled ledger to Excel.</summary>
+    <Fact>
+    Public Sub WLKHDZH_ExportsTheReconciliation()
+        Dim f = DuiZhang()
+        Dim c As List(Of String) = Cells(NewFile("Shown", Sub() P(Of Button)(f, "btnDaoChu").PerformClick()))
+        Assert.Contains("WL-2", c)
+        Assert.Contains("600", c)
+        f.Close()
+    End Sub
+
     ''' <summary>
     ''' A voucher entered later on or before the last reconciled date blocks 对账 and opens 对账记录,
     ''' whose 删除最近对账记录 removes the record and the stamps it set.
