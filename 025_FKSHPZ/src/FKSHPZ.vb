@@ -176,9 +176,8 @@ Public Class FKSHPZ
         If bALL Then
             sWEISHEN = ""
         Else
-            ' With the checkbox on, only rows whose 审核 is non-empty are listed. NULL 审核 is
-            ' excluded too, because NULL <> '' is not true in SQL.
-            sWEISHEN = " and 审核<>'' "
+            ' With the checkbox (只显示未审凭证) on, only unapproved rows (审核 empty or NULL) are listed.
+            sWEISHEN = " and (审核='' or 审核 is null) "
         End If
 
         Dim i As Integer
@@ -365,7 +364,8 @@ Public Class FKSHPZ
         If obj.RowCount = 0 Then
             Exit Sub
         End If
-        obj.Rows.Item(obj.Rows.GetLastRow(DataGridViewElementStates.None)).DefaultCellStyle.BackColor = Color.LightGray
+        ' (Visible rather than None: under Mono, GetLastRow(None) finds no row.)
+        obj.Rows.Item(obj.Rows.GetLastRow(DataGridViewElementStates.Visible)).DefaultCellStyle.BackColor = Color.LightGray
     End Sub
 
     Private Sub SetLK(ByVal obj As DataGridView)
@@ -456,7 +456,7 @@ Public Class FKSHPZ
         If bALL Then
             sWEISHEN = ""
         Else
-            sWEISHEN = " and 审核<>'' "
+            sWEISHEN = " and (审核='' or 审核 is null) "
         End If
         If iPZSCFS = 0 Then
             ds = New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasR).Reader("select DISTINCT  凭证号  from PZ where A_GNSID=" & iGongnengID & " and 年份=" & iNian & " and 月份=" & iYue & sWEISHEN)
@@ -578,11 +578,11 @@ Public Class FKSHPZ
                         Dim i As Integer
                         Dim p As FKPrn.Print
                         For i = 0 To pzhList.Items.Count - 1
-                            p = New FKPrn.Print(sPZH, iGongnengID, iDanZhengType, "")
                             ' Batch printing overwrites sPZH and dsPrint. Afterwards they refer to
                             ' the last printed voucher, which 审核, 销审 and the single print buttons
                             ' then use.
                             sPZH = pzhList.Items(i)
+                            p = New FKPrn.Print(sPZH, iGongnengID, iDanZhengType, "")
                             dsPrint = asR.Reader("select  年份,月份,日期,凭证号,摘要,科目,科目全名 as 借方科目,对应科目,对应科目全名 as 贷方科目,SUM(借方金额) AS 金额,SUM(借方数量) as 借方数量,SUM(贷方数量) AS 贷方数量,SUM(贷方金额) AS 贷方金额 FROM 凭证表 WHERE  凭证号 ='" _
                                                     & SqlStr(sPZH) & "' and 年份 = " & iNian & " and 月份=" & iYue & " and 借方金额<>0  group by 年份,月份,日期,凭证号,摘要,科目,科目全名,对应科目,对应科目全名")
                             p.iNian = iNian
