@@ -34,7 +34,7 @@ Public Class myGNS
                     ClearNullNode(tmpt)
 
                 Else
-                    Me.Nodes.Remove(tmpt)
+                    tmpt.Remove()
                 End If
             End If
         Next

@@ -44,7 +44,7 @@ Public Class JALVILIX
             ' before the pictures, which throw when none is set.
             sGaoKuan = DS.Tables(0).Rows(0).Item("MCZT")
             tlpMain.Refresh()
-            tlpMain.BackgroundImage = Image.FromFile(sFilePath & cbMCDT.Text)
+            tlpMain.BackgroundImage = Image.FromFile((sFilePath & cbMCDT.Text).Replace("\", IO.Path.DirectorySeparatorChar))
             tvGNS.BackGroundImage = Image.FromFile(sFilePath & DS.Tables(0).Rows(0).Item("GNDT"))
             tvGNS.Font = StringToFont(DS.Tables(0).Rows(0).Item("GNZT"))
             tvBBS.BackGroundImage = Image.FromFile(sFilePath & DS.Tables(0).Rows(0).Item("bbDT"))
@@ -155,7 +155,7 @@ Public Class JALVILIX
             Try
                 ' Column index 4 is 按钮底图 in the designer's column order. Reordering columns
                 ' changes what this reads.
-                btn(i).BackgroundImage = Image.FromFile(sFilePath & DataGridView1.Rows(i).Cells(4).Value)
+                btn(i).BackgroundImage = Image.FromFile((sFilePath & DataGridView1.Rows(i).Cells(4).Value).Replace("\", IO.Path.DirectorySeparatorChar))
                 btn(i).BackgroundImageLayout = ImageLayout.Zoom
             Catch ex As Exception
 

@@ -373,7 +373,7 @@ l1:
 
                 ' The image path is sFilePath followed by btnDT. A missing file shows a message
                 ' for that tile, and the tile is still added without an image.
-                btnMyCanShu(i).BackgroundImage = Image.FromFile(sFilePath & dsbtn.Tables(0).Rows(i).Item("btnDT")) '图标
+                btnMyCanShu(i).BackgroundImage = Image.FromFile((sFilePath & dsbtn.Tables(0).Rows(i).Item("btnDT")).Replace("\", IO.Path.DirectorySeparatorChar)) '图标
 
                 btnMyCanShu(i).BackgroundImageLayout = ImageLayout.Zoom '自适应大小.layout对齐方式
 

@@ -38,7 +38,7 @@ Partial Public Class TelriLioMain
                 Try
                     ' sFilePath has no trailing backslash, so GNDT, BBDT and MCDT must start with
                     ' one to name a file inside FKData.
-                    Me.Fkgns1.BackGroundImage = Image.FromFile(sFilePath & .Item("GNDT"))
+                    Me.Fkgns1.BackGroundImage = Image.FromFile((sFilePath & .Item("GNDT")).Replace("\", IO.Path.DirectorySeparatorChar))
                 Catch ex As Exception
 
                 End Try
@@ -48,7 +48,7 @@ Partial Public Class TelriLioMain
 
                 End Try
                 Try
-                    Me.FKBBS.BackGroundImage = Image.FromFile(sFilePath & .Item("BBDT"))
+                    Me.FKBBS.BackGroundImage = Image.FromFile((sFilePath & .Item("BBDT")).Replace("\", IO.Path.DirectorySeparatorChar))
                 Catch ex As Exception
 
                 End Try
@@ -69,7 +69,7 @@ Partial Public Class TelriLioMain
 
                 End Try
                 Try
-                    Me.tlpDi.BackgroundImage = Image.FromFile(sFilePath & .Item("MCDT"))
+                    Me.tlpDi.BackgroundImage = Image.FromFile((sFilePath & .Item("MCDT")).Replace("\", IO.Path.DirectorySeparatorChar))
                 Catch ex As Exception
 
                 End Try
