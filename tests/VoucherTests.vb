@@ -185,7 +185,7 @@ Public Class VoucherTests
     End Sub
 
     <Fact>
-    Public Sub BatchPrintPrintsEveryVoucherOfTheListOnce()
+    Public Sub BatchPrintPrintsEveryVoucherOfTheListOrOfTheChosenRange()
         V(1, 100) : V(2, 200) : V(3, 300)
         Dim before As String() = PrintedBefore()
         Approve(AddressOf ByFunction,
@@ -193,6 +193,15 @@ Public Class VoucherTests
                 Arm(Of FKSHPZ.SelectPage)(Sub(sp) Click(sp, "OK_Button"))
                 Click(f, "连打")
                 Assert.Equal({PZH(1), PZH(2), PZH(3)}, Printed(before, 3))
+                before = PrintedBefore()
+                Arm(Of FKSHPZ.SelectPage)(
+                    Sub(sp)
+                        P(Of RadioButton)(sp, "rbFanWei").Checked = True
+                        P(Of NumericUpDown)(sp, "nuMin").Value = 2
+                        Click(sp, "OK_Button")
+                    End Sub)
+                Click(f, "连打")
+                Assert.Equal({PZH(2), PZH(3)}, Printed(before, 2))
             End Sub)
     End Sub
 
