@@ -19,6 +19,7 @@ Public Class PeriodEndTests
     Public Sub New()
         UI.Reset()
         DbTest.LogIn(New Date(NIAN, 12, 20))
+        FKG.myselfG.bCanBackup = True
         FKG.myselfG.dQiYongRiQi = New Date(NIAN, 1, 1)
         For Each t As String In {"KMDM", "KMYE", "KCYE", "GZYE", "WWYE", "WeiWaiYE", "JiBenCaoZuo"}
             DbTest.Exec("delete from " & t & " where Nian>=?", NIAN)
@@ -183,6 +184,42 @@ Public Class PeriodEndTests
         Assert.Equal("111111111110", Flags("JieZhang"))
         Assert.Equal("NCJFYE=0 NCDFYE=0 JFJE1=5", YE("KMYE", "KMDM='1001' and " & sNext, "NCJFYE", "NCDFYE", "JFJE1"))
         Assert.Equal("NCJFSL=0 NCJFYE=0", YE("KCYE", "KMDM='140301' and CangKuID=7 and " & sNext, "NCJFSL", "NCJFYE"))
+    End Sub
+
+    <Fact>
+    Public Sub APostedMonthThatIsClosedIsReversedOnlyAfterTheCloseIsReopened()
+        FKG.myselfG.YueFen = 1
+        DbTest.Exec("update FKZQ set KCJZ=true,GZJZ=true where NY=?", NIAN & "01")
+        Pz(1, "1001", 300, 0, "admin")
+        Modal(New VALNENIX.FKKCJZ, Sub(f) P(Of Button)(f, "btnKCJZ").PerformClick())
+        Modal(New FKQMJZ.FKKCJZ, Sub(f) P(Of Button)(f, "btnKCJZ").PerformClick())
+        Modal(New VALNENIX.FKKCJZ, Sub(f) P(Of Button)(f, "btnKCFJZ").PerformClick())
+        Assert.Equal({"你选定的月份已经结账,请先反结账,然后再进行反记帐！"}, UI.Messages)
+        Assert.Equal("100000000000 JFJE1=300", Flags("JiZhang") & " " & YE("KMYE", "KMDM='1001' and Nian=" & NIAN, "JFJE1"))
+        Modal(New FKQMJZ.FKKCJZ, Sub(f) P(Of Button)(f, "btnKCFJZ").PerformClick())
+        Modal(New VALNENIX.FKKCJZ, Sub(f) P(Of Button)(f, "btnKCFJZ").PerformClick())
+        Assert.Equal("000000000000 000000000000 JFJE1=0", Flags("JieZhang") & " " & Flags("JiZhang") & " " & YE("KMYE", "KMDM='1001' and Nian=" & NIAN, "JFJE1"))
+    End Sub
+
+    <Fact>
+    Public Sub ACloseWaitsWhileTheBackupHoldsTheDatabase()
+        FKG.myselfG.YueFen = 1
+        DbTest.Exec("insert into GongZi (年份,月份,科目,贷方金额) values (?,1,'221101',500)", NIAN)
+        Dim sDuring As String = Nothing
+        Dim backup As New Threading.Thread(Sub()
+                                               Threading.Thread.Sleep(500)
+                                               sDuring = Flags("GZJZ")
+                                               FKG.myselfG.bCanBackup = True
+                                           End Sub)
+        FKG.myselfG.bCanBackup = False
+        Modal(New FKGZJZ.FKGZJZ, Sub(f)
+                                     backup.Start()
+                                     P(Of Button)(f, "btnKCJZ").PerformClick()
+                                 End Sub)
+        backup.Join()
+        Assert.Equal("000000000000", sDuring)
+        Assert.Equal("100000000000 DFJE1=500", Flags("GZJZ") & " " & YE("GZYE", "KMDM='221101' and Nian=" & NIAN, "DFJE1"))
+        Assert.True(FKG.myselfG.bCanBackup)
     End Sub
 
 End Class

@@ -71,7 +71,6 @@ Public Class FKGZJZ
                     bCanBackup = True
                     Exit Sub
                 End Try
-                thrJindu.Start()
 
                 ' The period is flagged closed before any totals are written, so a failure
                 ' part-way leaves it flagged until the reopen call in the Catch block runs.

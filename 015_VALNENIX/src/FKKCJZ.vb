@@ -85,7 +85,6 @@ Public Class FKKCJZ
                     myselfG.bCanBackup = True
                     Exit Sub
                 End Try
-                newThread.Start()
                 ' The month is flagged as posted before any balances are written. On an exception,
                 ' the Catch block runs the reversal handler.
                 oleRW.oleCommand.CommandText = "update FKZQ SET JIZHANG='true' WHERE NY='" & sQj & "'"

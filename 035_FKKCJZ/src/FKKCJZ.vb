@@ -76,7 +76,6 @@ Public Class FKKCJZ
                 Exit Sub
             End If
             Dim t As New System.Threading.Thread(AddressOf JinDu)
-            t.Start()
             '--------------------
             '更改期间的库存结账标记为True
             '--------------------

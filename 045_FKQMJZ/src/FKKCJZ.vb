@@ -30,11 +30,6 @@ Public Class FKKCJZ
                             "WHERE NY LIKE '" & FKG.myselfG.NianFen & "%'")
     End Sub
 
-    Private Sub JinDu()
-        Dim myJD As New FKG.JinDu("正在结帐，请稍候......", 1)
-        myJD.ShowDialog()
-    End Sub
-
     ''' <summary>The command object is reused, so old parameters are cleared; values go in placeholder order.</summary>
     Private Sub SetCommand(ByVal cmd As System.Data.IDbCommand, ByVal sql As String, ByVal ParamArray values() As Object)
         cmd.Parameters.Clear()
@@ -48,7 +43,6 @@ Public Class FKKCJZ
 
     Private Sub btnKCJZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKCJZ.Click
         Dim MDBConnect As New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasW)
-        Dim t As System.Threading.Thread = Nothing
         Dim bBiaoJi As Boolean = False
         Dim i As Integer = 0
         ' bCanBackup is the lock shared with the backup and the other closes: wait up to 7.5 s.
@@ -86,8 +80,6 @@ Public Class FKKCJZ
                 MsgBox(sNY & " 还没有完成库存结账、工资结账和期间记账，不能结帐！", MsgBoxStyle.Information, "提示")
                 Exit Sub
             End If
-            t = New System.Threading.Thread(AddressOf JinDu)
-            t.Start()
             SetCommand(MDBConnect.oleCommand, "update FKZQ SET JieZhang='true' WHERE NY=?", sNY)
             MDBConnect.oleCommand.ExecuteNonQuery()
             bBiaoJi = True
@@ -104,7 +96,6 @@ Public Class FKKCJZ
             If bBiaoJi Then btnKCFJZ_Click(sender, e)
         Finally
             MDBConnect.oleConnect.Close()
-            If t IsNot Nothing Then t.Abort()
             FKG.myselfG.bCanBackup = True
         End Try
         Me.FillDG()
