@@ -108,7 +108,7 @@ Partial Public Class LedgerTests
     ''' 列设置: the column hidden in the dialog is hidden at once, kept under sKey in FKLIESET.XML and
     ''' hidden again in the next window that open gives.
     ''' </summary>
-    Private Shared Sub LieSheZhi(ByVal open As Func(Of Form), ByVal sGrid As String, ByVal sLie As String, ByVal sKey As String)
+    Private Shared Sub LieSheZhi(ByVal open As Func(Of Form), ByVal sGrid As String, ByVal sLie As String, ByVal sKey As String, Optional ByVal sButton As String = "列设置")
         Dim xml As New FKSetting.XMLRWer(My.Application.Info.DirectoryPath & "\FKLIESET.XML", True, "LieSetup ", False)
         Try
             Dim f = open()
@@ -117,7 +117,7 @@ Partial Public Class LedgerTests
                                                 dgv.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells("Lie").Value = sLie).Cells("XianShi").Value = CheckState.Unchecked
                                                 P(Of Button)(d, "btnOK").PerformClick()
                                             End Sub)
-            P(Of ToolStripButton)(f, "列设置").PerformClick()
+            P(Of Object)(f, sButton).PerformClick()
             Assert.False(P(Of DataGridView)(f, sGrid).Columns(sLie).Visible)
             Assert.Contains(",0," & sLie & ",", xml.Read(sKey, "Biao", "BiaoSetup"))
             f.Close()
@@ -211,24 +211,39 @@ Partial Public Class LedgerTests
         DbTest.Exec("insert into KMYE (KMDM,Nian,NCJFYE) values ('1001',?,77)", NIAN - 1)
         DbTest.Exec("delete from FKZQ where NY like ?", NIAN & "%")
         DbTest.Exec("insert into FKZQ (NY,KSRQ,ZZRQ,JIZHANG) values (?,?,?,false)", NIAN & "01", New Date(NIAN, 1, 1), New Date(NIAN, 1, 31))
-        Dim f As New FKKMYEB.iniKMYEB
-        f.Show()
-        Dim dg = P(Of DataGridView)(f, "dgKMYE")
-        Assert.Equal({"科目代码=1001 年初借方余额=0", "科目代码=112201 年初借方余额=0", "科目代码=112202 年初借方余额=0", "科目代码=6001 年初借方余额=0", "年初借方余额=0"},
-                     Grid(dg, "科目代码", "年初借方余额"))
-        For Each e As Integer() In {New Integer() {0, 3, 1000}, New Integer() {1, 3, 500}, New Integer() {3, 5, 1500}}
-            dg.CurrentCell = dg.Rows(e(0)).Cells(e(1))
-            dg.BeginEdit(True)
-            dg.EditingControl.Text = e(2).ToString
-            dg.EndEdit()
-        Next
-        P(Of Button)(f, "Button1").PerformClick()
-        P(Of Button)(f, "btnSave").PerformClick()
-        f.Close()
+        ' modal, as the menu opens it
+        Dim l As List(Of String) = Nothing
+        UI.OnShow(Of FKKMYEB.iniKMYEB)(Sub(f)
+                                            Dim dg = P(Of DataGridView)(f, "dgKMYE")
+                                            l = Grid(dg, "科目代码", "年初借方余额")
+                                            For Each e As Integer() In {New Integer() {0, 3, 1000}, New Integer() {1, 3, 500}, New Integer() {3, 5, 1500}}
+                                                dg.CurrentCell = dg.Rows(e(0)).Cells(e(1))
+                                                dg.BeginEdit(True)
+                                                dg.EditingControl.Text = e(2).ToString
+                                                dg.EndEdit()
+                                            Next
+                                            ' clicked once this timer tick is over, so that their MsgBox is answered
+                                            f.BeginInvoke(New MethodInvoker(Sub()
+                                                                                P(Of Button)(f, "Button1").PerformClick()
+                                                                                P(Of Button)(f, "btnSave").PerformClick()
+                                                                                P(Of Button)(f, "Button3").PerformClick()
+                                                                            End Sub))
+                                        End Sub)
+        Call New FKKMYEB.iniKMYEB().ShowDialog()
+        Assert.Equal({"科目代码=1001 年初借方余额=0", "科目代码=112201 年初借方余额=0", "科目代码=112202 年初借方余额=0", "科目代码=6001 年初借方余额=0", "年初借方余额=0"}, l)
         Assert.Equal({"余额借贷平！", "科目余额初始化成功！"}, UI.Messages)
         Assert.Equal({"1001 1000 0", "1122 500 0", "112201 500 0", "112202 0 0", "6001 0 1500"},
                      DbTest.Rows("select KMDM, NCJFYE, NCDFYE from KMYE where Nian=" & NIAN & " order by KMDM").Rows.Cast(Of DataRow) _
                          .Select(Function(r) r(0) & " " & Fmt(r(1)) & " " & Fmt(r(2))))
+    End Sub
+
+    <Fact>
+    Public Sub IniKMYEB_ColumnSetupIsKeptForTheNextEntry()
+        LieSheZhi(Function()
+                      Dim f As New FKKMYEB.iniKMYEB
+                      f.Show()
+                      Return f
+                  End Function, "dgKMYE", "年初借方数量", "iniKMlie", "btnLieSetup")
     End Sub
 
     ''' <summary>往来余额表: the balance table of the accounts kept per trading partner only.</summary>
