@@ -414,6 +414,7 @@ Public Class StartTests
         Dim sSet As String = Path.Combine(Path.GetTempPath(), "starttests_" & Now.Ticks & ".mdb")
         Dim iYear As Integer = Today.Year - 1
         File.WriteAllText(sFirst, "")
+        Dim refused As DialogResult = DialogResult.OK
         Try
             Dim lg As TelriLio.Login = LoginBehindTheLicence()
             Ctl(Of ComboBox)(lg, "txtYongHu").SelectedItem = "admin"
@@ -421,6 +422,10 @@ Public Class StartTests
             UI.OnShow(Of FKAdmin.FKAdmin)(
                 Sub(a)
                     Dim tm As Timer = AnswerBoxesMeanwhile()
+                    ' without a name it refuses, and the first run waits for the account set
+                    Ctl(Of TextBox)(a, "zhangtaomingcheng").Text = ""
+                    Ctl(Of Button)(a, "btnOK").PerformClick()
+                    refused = a.DialogResult
                     Ctl(Of TextBox)(a, "zhangtaomingcheng").Text = "测试账套"
                     Ctl(Of DateTimePicker)(a, "qiyongriqi").Value = New Date(iYear, 4, 6)
                     Ctl(Of TextBox)(a, "bianhaoweishu").Text = "5"
@@ -430,6 +435,8 @@ Public Class StartTests
                     tm.Stop()
                 End Sub)
             Ctl(Of Button)(lg, "OK").PerformClick()
+            Assert.Equal("账套名称为必填!", UI.Messages.First)
+            Assert.Equal(DialogResult.None, refused)
             Assert.False(File.Exists(sFirst))
             Assert.True(lg.Visible)
             ' the account set is the copy: its company, start, periods and accounts; the template stays

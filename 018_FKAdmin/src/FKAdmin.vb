@@ -59,6 +59,7 @@ Public Class FKAdmin
                 Rs.Write("update YongHu set Yonghuname='" & guanliyuan.Text.Replace("'", "''") & "',YongHuMiMa=pwdencrypt('" & mima.Text.Replace("'", "''") & "')" & _
                             " where YongHuJiBie=2")
             End If
+            Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         End If
 
