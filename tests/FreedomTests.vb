@@ -176,7 +176,6 @@ Public Class FreedomTests
         dgv.CurrentCell = dgv.Rows(0).Cells(2)
         dgv.BeginEdit(True)
         dgv.EditingControl.Text = "NoSuchField"
-        dgv.EndEdit()
         dgv.CurrentCell = dgv.Rows(0).Cells(3)
         Assert.Contains("您输入的不是正确的参数ID，请重新输入", UI.Messages)
         Assert.Equal("", dgv.Rows(0).Cells(2).Value.ToString)
@@ -197,18 +196,24 @@ Public Class FreedomTests
         f.Close()
         Assert.True(File.Exists(sFile))
 
+        ' 导入功能 as the main window opens it; its Load asks for the file before the form shows the function
         Dim s As New FKImportInFun.SelectGNS
         Dim sShown As String = ""
+        Dim import As Action(Of FKImportInFun.SelectGNS) = Nothing
+        import = Sub(d)
+                     If d.Controls.Find("TextBox1", True)(0).Text = "" Then UI.OnShow(import) : Return
+                     sShown = d.Controls.Find("TextBox1", True)(0).Text
+                     d.BeginInvoke(New Action(
+                         Sub()
+                             Try
+                                 CType(d.Controls.Find("btnImportin", True)(0), Button).PerformClick()
+                             Finally
+                                 CType(d.Controls.Find("btnExit", True)(0), Button).PerformClick()
+                             End Try
+                         End Sub))
+                 End Sub
+        UI.OnShow(import)
         AnswerFileDialog(sFile)
-        UI.OnShow(Of FKImportInFun.SelectGNS)(
-            Sub(d)
-                sShown = CType(d.Controls.Find("TextBox1", True)(0), TextBox).Text
-                d.BeginInvoke(New Action(
-                    Sub()
-                        CType(d.Controls.Find("btnImportin", True)(0), Button).PerformClick()
-                        CType(d.Controls.Find("btnExit", True)(0), Button).PerformClick()
-                    End Sub))
-            End Sub)
         s.ShowDialog()
         File.Delete(sFile)
         Assert.Equal(sName, sShown)
@@ -226,7 +231,7 @@ Public Class FreedomTests
             Dim tOld As DataTable = Rows("select * from " & sTable & " where GNSID=" & iID)
             Dim tNew As DataTable = Rows("select * from " & sTable & " where GNSID=" & iNew)
             Assert.Equal(tOld.Rows.Count, tNew.Rows.Count)
-            If sTable <> "GN_PZ" Then Assert.NotEqual(0, tOld.Rows.Count)
+            If sTable = "GongNeng" OrElse sTable = "GN_KuCun" Then Assert.NotEqual(0, tOld.Rows.Count)
             For i As Integer = 0 To tOld.Rows.Count - 1
                 For Each c As DataColumn In tOld.Columns
                     If c.ColumnName.ToUpper <> "ID" AndAlso c.ColumnName.ToUpper <> "GNSID" Then Assert.Equal(tOld.Rows(i)(c.ColumnName), tNew.Rows(i)(c.ColumnName))

@@ -117,7 +117,8 @@ Partial Public Class FreedomCore
 
     End Sub
 
-    Private Sub dgvKuCun_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvKuCun.CellValidated
+    ' Also on CellEndEdit: Mono raises CellValidated before it commits the edited value, and then only.
+    Private Sub dgvKuCun_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvKuCun.CellValidated, dgvKuCun.CellEndEdit
         If dgvKuCun.CurrentCell.ColumnIndex = 0 Then Exit Sub
 
         If dgvKuCun.CurrentCell.Value.ToString = "" Then Exit Sub
@@ -128,7 +129,7 @@ Partial Public Class FreedomCore
 
 
     End Sub
-    Private Sub dgvGongzi_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvGongzi.CellValidated
+    Private Sub dgvGongzi_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvGongzi.CellValidated, dgvGongzi.CellEndEdit
         If dgvGongzi.CurrentCell.ColumnIndex = 0 Then Exit Sub
 
         If dgvGongzi.CurrentCell.Value.ToString = "" Then Exit Sub
@@ -138,7 +139,7 @@ Partial Public Class FreedomCore
         End If
     End Sub
 
-    Private Sub dgvPZ_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvPingZheng.CellValidated
+    Private Sub dgvPZ_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvPingZheng.CellValidated, dgvPingZheng.CellEndEdit
         If dgvPingZheng.CurrentCell.ColumnIndex = 0 Then Exit Sub
         If dgvPingZheng.CurrentCell.Value.ToString.ToUpper = "A_ID" Then Exit Sub
         If dgvPingZheng.CurrentCell.Value.ToString = "" Then Exit Sub
