@@ -142,6 +142,20 @@ Partial Public Class LedgerTests
         f.Close()
     End Sub
 
+    ''' <summary>选择 picks the partner in the account picker.</summary>
+    <Fact>
+    Public Sub WLKHDZH_PicksThePartnerInThePicker()
+        Dim f As New WLKHDZH.FKWLKHDZH
+        f.Show()
+        UI.OnShow(Of WELVIREN.FKXKM)(Sub(k)
+                                          P(Of TextBox)(k, "txtKey").Text = "客户乙"
+                                          P(Of Button)(k, "btnOK").PerformClick()
+                                      End Sub)
+        P(Of Button)(f, "btnSelect").PerformClick()
+        Assert.Equal("112202      客户乙", P(Of ComboBox)(f, "cbWLKH").SelectedItem)
+        f.Close()
+    End Sub
+
     ''' <summary>导出 writes the reconciled ledger to Excel.</summary>
     <Fact>
     Public Sub WLKHDZH_ExportsTheReconciliation()

@@ -241,3 +241,13 @@ BEGIN
         EXECUTE format('CREATE VIEW %I.%I AS %s', dst, views[i], defs[i]);
     END LOOP;
 END $$;
+
+-- ---------------------------------------------------------------------------------------------
+-- GROUP BY. SQL Server groups the program's small tables by sorting them (stream aggregate), so a
+-- GROUP BY answers in the order of its keys, and the ledgers read it so: 往来客户对账 and the
+-- account ledgers run their balance down rows grouped by month, date and number. PostgreSQL may
+-- group by hashing instead, in no order; with hashing off it groups sorted rows as SQL Server does.
+-- ---------------------------------------------------------------------------------------------
+DO $$ BEGIN
+    EXECUTE format('ALTER DATABASE %I SET enable_hashagg = off', current_database());
+END $$;
