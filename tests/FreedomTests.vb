@@ -43,6 +43,11 @@ Public Class FreedomTests
         Return f
     End Function
 
+    ''' <summary>Presses the left button at (x, y) on a control, or lets it go there.</summary>
+    Private Shared Sub Mouse(ByVal c As Control, ByVal sEvent As String, ByVal x As Integer, ByVal y As Integer)
+        GetType(Control).GetMethod(sEvent, BF).Invoke(c, New Object() {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+    End Sub
+
     Private Shared Sub Click(ByVal f As Object, ByVal sItem As String)
         CType(P(f, sItem), ToolStripItem).PerformClick()
     End Sub
@@ -70,13 +75,20 @@ Public Class FreedomTests
     End Function
 
     ''' <summary>
-    ''' 新建功能: names the function, sets Beiyong1's value, format, binding and 启用 in the attribute
-    ''' panel, shows the stock and voucher grids only, and saves. Returns the new function's ID.
+    ''' 新建功能: names the function, drags lblBeiyong1 12 right and 5 down, sets Beiyong1's value,
+    ''' format, binding and 启用 in the attribute panel, shows the stock and voucher grids only, and
+    ''' saves. Returns the new function's ID.
     ''' </summary>
-    Private Shared Function DesignAndSave(ByVal sName As String) As Integer
+    Private Shared Function DesignAndSave(ByVal sName As String, Optional ByRef ptLabel As Point = Nothing) As Integer
         Dim f = OpenDesigner(-1)
         CType(P(f, "txtName"), TextBox).Text = sName
         CType(P(f, "txtTiShi"), TextBox).Text = "入库单"
+        Dim lbl = f.Controls.Find("lblBeiyong1", True)(0)
+        Dim at As Point = lbl.Location
+        Mouse(lbl, "OnMouseDown", 3, 3)
+        Mouse(lbl, "OnMouseUp", 15, 8)
+        ptLabel = lbl.Location
+        Assert.Equal(at + New Size(12, 5), ptLabel)
         CType(P(f, "cbSXID"), ComboBox).SelectedItem = "Beiyong1"
         Dim txtZhi = CType(P(f, "txtSXzhi"), TextBox)
         txtZhi.Text = "V_Sum(JinE,DanJia)"
@@ -92,15 +104,18 @@ Public Class FreedomTests
         Return CInt(Rows("select ID from GongNengShu where Context='" & sName & "'").Rows(0)(0))
     End Function
 
-    ''' <summary>A stock line of the function's 库存表 template, as 修改功能 finds it.</summary>
-    Private Shared Sub AddStockLine(ByVal iID As Integer)
-        DbTest.Exec("insert into GN_KuCun (GNSID,Hang,显示,编号,日期,摘要,科目,借方数量,借方金额,备用1) values (?,0,'True','BianHao','RiQi','Zhaiyao','JieFangKeMu','ShuLiang','JinE','Beiyong1')", iID)
+    ''' <summary>A line of each of the function's templates (库存表, 工资表, 凭证表), as 修改功能 finds them.</summary>
+    Private Shared Sub AddLines(ByVal iID As Integer)
+        For Each sTable As String In {"GN_KuCun", "GN_GongZi", "GN_PZ"}
+            DbTest.Exec("insert into " & sTable & " (GNSID,Hang,显示,编号,日期,摘要,科目,借方数量,借方金额,备用1) values (?,0,'True','BianHao','RiQi','Zhaiyao','JieFangKeMu','ShuLiang','JinE','Beiyong1')", iID)
+        Next
     End Sub
 
     <Fact>
     Public Sub DesignedFunctionIsSavedToGongNengShuAndGongNeng()
         Dim sName As String = "设计" & Guid.NewGuid.ToString("N").Substring(0, 8)
-        Dim iID As Integer = DesignAndSave(sName)
+        Dim ptLabel As Point
+        Dim iID As Integer = DesignAndSave(sName, ptLabel)
 
         Dim gns As DataRow = Rows("select * from GongNengShu where ID=" & iID).Rows(0)
         Assert.Equal("入库单", gns("TiShi"))
@@ -116,6 +131,8 @@ Public Class FreedomTests
         Assert.Equal("V_KM", b1("BangDing"))
         Assert.False(CBool(b1("QiYong")))
         Assert.Equal(FKG.myselfG.NianFen, CInt(b1("Nian")))
+        Dim lbl As DataRow = gn.Select("KJID='lblBeiyong1'")(0)
+        Assert.Equal(ptLabel, New Point(lbl("X"), lbl("Y")))
         Assert.Equal(0, Rows("select * from GN_KuCun where GNSID=" & iID).Rows.Count)
     End Sub
 
@@ -123,7 +140,7 @@ Public Class FreedomTests
     Public Sub OpenedFunctionShowsItsDesignSavesItsTemplateAndSaveAsMakesACopy()
         Dim sName As String = "修改" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Dim iID As Integer = DesignAndSave(sName)
-        AddStockLine(iID)
+        AddLines(iID)
         Call New MDBReadWrite.MDBReadWrite(DbTest.ConStr).Write("update GongNengShu set KuCunSQL='日期,摘要 as 说明',KuCunPrint='日期,摘要' where ID=" & iID)
 
         Dim f = OpenDesigner(iID)
@@ -133,17 +150,18 @@ Public Class FreedomTests
         Assert.False(b1.Visible)
         Assert.Equal("公式", b1.FKShuXing.GeShi)
         Assert.True(CType(P(f, "ckbKucun"), CheckBox).Checked)
-        Dim dgv = CType(P(f, "dgvKuCun"), DataGridView)
-        Assert.Equal("RiQi", dgv.Rows(0).Cells(2).Value)
-        ' the stock line now takes its amount from DanJia; 保存 writes the template again
-        dgv.Rows(0).Cells(9).Value = "DanJia"
+        Assert.Equal("RiQi", CType(P(f, "dgvKuCun"), DataGridView).Rows(0).Cells(2).Value)
+        ' each template's line now takes its amount from DanJia; 保存 writes the templates again
+        For Each sGrid As String In {"dgvKuCun", "dgvGongzi", "dgvPingZheng"}
+            CType(P(f, sGrid), DataGridView).Rows(0).Cells(9).Value = "DanJia"
+        Next
         Click(f, "保存")
-        Dim kc As DataTable = Rows("select * from GN_KuCun where GNSID=" & iID)
-        Assert.Equal(1, kc.Rows.Count)
-        Assert.Equal("DanJia", kc.Rows(0)("借方金额"))
-        Assert.Equal("RiQi", kc.Rows(0)("日期"))
-        Assert.Equal("Beiyong1", kc.Rows(0)("备用1"))
-        Assert.True(CBool(kc.Rows(0)("显示")))
+        For Each sTable As String In {"GN_KuCun", "GN_GongZi", "GN_PZ"}
+            Dim kc As DataTable = Rows("select * from " & sTable & " where GNSID=" & iID)
+            Assert.Equal(1, kc.Rows.Count)
+            Assert.Equal({"DanJia", "RiQi", "Beiyong1"}, {CStr(kc.Rows(0)("借方金额")), CStr(kc.Rows(0)("日期")), CStr(kc.Rows(0)("备用1"))})
+            Assert.True(CBool(kc.Rows(0)("显示")))
+        Next
         Assert.Equal(89, Rows("select * from GongNeng where GNSID=" & iID).Rows.Count)
 
         CType(P(f, "txtName"), TextBox).Text = sName & "副本"
@@ -170,7 +188,7 @@ Public Class FreedomTests
         Assert.Contains("您输入的功能名称已经使用，请重新输入！", UI.Messages)
         Assert.Equal(1, Rows("select ID from GongNengShu where Context='" & sName & "'").Rows.Count)
         ' a grid cell must name a field of the design area
-        AddStockLine(iID)
+        AddLines(iID)
         f = OpenDesigner(iID)
         Dim dgv = CType(P(f, "dgvKuCun"), DataGridView)
         dgv.CurrentCell = dgv.Rows(0).Cells(2)
@@ -186,7 +204,7 @@ Public Class FreedomTests
     Public Sub ExportedFunctionImportsAgainAsTheSameFunction()
         Dim sName As String = "导出" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Dim iID As Integer = DesignAndSave(sName)
-        AddStockLine(iID)
+        AddLines(iID)
         Call New MDBReadWrite.MDBReadWrite(DbTest.ConStr).Write("update GongNengShu set KuCunSQL='日期,摘要',KuCunLK='10 20 ',KuCunPath='入库单.xls' where ID=" & iID)
         Dim sFile As String = Path.Combine(Path.GetTempPath(), sName & ".xml")
 
@@ -231,7 +249,7 @@ Public Class FreedomTests
             Dim tOld As DataTable = Rows("select * from " & sTable & " where GNSID=" & iID)
             Dim tNew As DataTable = Rows("select * from " & sTable & " where GNSID=" & iNew)
             Assert.Equal(tOld.Rows.Count, tNew.Rows.Count)
-            If sTable = "GongNeng" OrElse sTable = "GN_KuCun" Then Assert.NotEqual(0, tOld.Rows.Count)
+            Assert.NotEqual(0, tOld.Rows.Count)
             For i As Integer = 0 To tOld.Rows.Count - 1
                 For Each c As DataColumn In tOld.Columns
                     If c.ColumnName.ToUpper <> "ID" AndAlso c.ColumnName.ToUpper <> "GNSID" Then Assert.Equal(tOld.Rows(i)(c.ColumnName), tNew.Rows(i)(c.ColumnName))
@@ -241,7 +259,24 @@ Public Class FreedomTests
     End Sub
 
     <Fact>
-    Public Sub DisplayColumnsOfTheStockGridAreSavedAndReadBack()
+    Public Sub DesignHelpShowsTheBasicRules()
+        Dim f = OpenDesigner(-1)
+        Dim sRules As String = ""
+        UI.OnShow(Of Freedom.Help)(
+            Sub(h)
+                sRules = h.Controls.OfType(Of TextBox).First().Text
+                h.Close()
+            End Sub)
+        Try
+            Click(f, "基本规则")
+        Finally
+            f.Close()
+        End Try
+        Assert.Contains("功能名称不能为空", sRules)
+    End Sub
+
+    <Fact>
+    Public Sub DisplayColumnsOfEachGridAreSavedAndReadBack()
         Dim iID As Integer = DesignAndSave("显示列" & Guid.NewGuid.ToString("N").Substring(0, 8))
         Dim f = OpenDesigner(iID)
         UI.OnShow(Of DRALETRA.DRALETRA)(
@@ -280,13 +315,26 @@ Public Class FreedomTests
                 d.Close()
             End Sub)
         Click(f, "库存显示列设置")
+        ' 工资表 and 凭证表 keep lists of their own: each gets its first column
+        For Each sGrid As String In {"工资", "凭证"}
+            UI.OnShow(Of DRALETRA.DRALETRA)(
+                Sub(d)
+                    CType(d.Controls.Find("btnAdd", True)(0), Button).PerformClick()
+                    CType(d.Controls.Find("btnSave", True)(0), Button).PerformClick()
+                    d.Close()
+                End Sub)
+            Click(f, sGrid & "显示列设置")
+        Next
         f.Close()
         Assert.Equal("摘要,说明,2,30,2|日期,,1,5,-1", sShown)
         Assert.True(bHidden)
+        g = Rows("select GongZiSQL,PZSQL from GongNengShu where ID=" & iID).Rows(0)
+        Assert.Equal(Rows("select * from 工资表 where 1<1").Columns(0).ColumnName, g("GongZiSQL"))
+        Assert.Equal(Rows("select * from 凭证表 where 1<1").Columns(0).ColumnName, g("PZSQL"))
     End Sub
 
     <Fact>
-    Public Sub PrintSettingsOfTheVoucherGridAreSavedAndReadBack()
+    Public Sub PrintSettingsOfEachGridAreSavedAndReadBack()
         Dim iID As Integer = DesignAndSave("打印" & Guid.NewGuid.ToString("N").Substring(0, 8))
         Dim f = OpenDesigner(iID)
         UI.OnShow(Of DRALETRA.FKPRT)(
@@ -313,8 +361,21 @@ Public Class FreedomTests
                 d.Close()
             End Sub)
         Click(f, "凭证打印设置")
+        ' 库存表 and 工资表 keep lists of their own: each gets its first column
+        For Each sGrid As String In {"库存", "工资"}
+            UI.OnShow(Of DRALETRA.FKPRT)(
+                Sub(d)
+                    CType(d.Controls.Find("btnAdd", True)(0), Button).PerformClick()
+                    CType(d.Controls.Find("btnSave", True)(0), Button).PerformClick()
+                    d.Close()
+                End Sub)
+            Click(f, sGrid & "打印设置")
+        Next
         f.Close()
         Assert.Equal("摘要,科目|凭证.xls", sShown)
+        g = Rows("select KuCunPrint,GongZiPrint from GongNengShu where ID=" & iID).Rows(0)
+        Assert.Equal(Rows("select * from 库存表 where 1<1").Columns(0).ColumnName, g("KuCunPrint"))
+        Assert.Equal(Rows("select * from 工资表 where 1<1").Columns(0).ColumnName, g("GongZiPrint"))
     End Sub
 
 End Class

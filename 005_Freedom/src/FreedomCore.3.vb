@@ -293,6 +293,10 @@ Partial Public Class FreedomCore
         lblBeiyong26.MouseUp, Beiyong17.MouseUp, lblBeiyong21.MouseUp, Beiyong26.MouseUp, lblBeiyong16.MouseUp, Beiyong21.MouseUp, Beiyong16.MouseUp
         '鼠标松开事件时，显示相应的控件位置
         If e.Button = Windows.Forms.MouseButtons.Left Then
+            ' New location is the control's location at mouse down plus how far the pointer moved
+            ' within it. Me.Location cancels out when the form has not moved. For example, ctrlP
+            ' (100, 40) and a pointer that moved 12 right and 5 down give (112, 45).
+            gbSelect.Controls(sObjName).Location = ctrlP + (e.Location - Me.Location - mouseP)
 
             '设置拉动控件后的X和Y
             txtSXX.Text = gbSelect.Controls(sObjName).Location.X
@@ -314,10 +318,6 @@ Partial Public Class FreedomCore
                     MsgBox("意外的控件类型")
             End Select
 
-            ' New location is the control's location at mouse down plus how far the pointer moved
-            ' within it. Me.Location cancels out when the form has not moved. For example, ctrlP
-            ' (100, 40) and a pointer that moved 12 right and 5 down give (112, 45).
-            gbSelect.Controls(sObjName).Location = ctrlP + (e.Location - Me.Location - mouseP)
             Me.Refresh()
         End If
     End Sub

@@ -19,7 +19,10 @@ Public Class ImportInFun
         rowGNS("ParentID") = iParentID
         rowGNS("Nian") = FKG.myselfG.NianFen
         InsertRow(mdb, "GongNengShu", rowGNS)
-        Dim iGNSID As Integer = mdb.Reader("select max(ID) from GongNengShu").Tables(0).Rows(0).Item(0)
+        ' the new row is the latest of its name (FreedomCore also finds a saved function by its name)
+        mdb.oleCommand.Parameters.AddWithValue("Context", rowGNS("Context"))
+        Dim iGNSID As Integer = mdb.Reader("select max(ID) from GongNengShu where Context=?").Tables(0).Rows(0).Item(0)
+        mdb.oleCommand.Parameters.Clear()
 
         For Each sTable As String In New String() {"GongNeng", "GN_KuCun", "GN_GongZi", "GN_PZ"}
             If ds.Tables.Contains(sTable) Then
