@@ -12,8 +12,7 @@ Public Class FreedomTests
 
     Public Sub New()
         UI.Reset()
-        FKG.myselfG.asasR = DbTest.ConStr
-        FKG.myselfG.asasW = DbTest.ConStr
+        DbTest.LogIn()
     End Sub
 
     ''' <summary>A Friend WithEvents member of a form (control, menu item, grid).</summary>
