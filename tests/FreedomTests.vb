@@ -7,12 +7,20 @@ Imports Xunit
 ''' and export / import of a function (043_FKImport, 027_FKImportInFun).
 ''' </summary>
 Public Class FreedomTests
+    Implements IDisposable
 
     Private Const BF As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
 
     Public Sub New()
         UI.Reset()
         DbTest.LogIn()
+    End Sub
+
+    ''' <summary>Closes a designer that a failed test left open.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In Application.OpenForms.OfType(Of Freedom.FreedomCore).ToList()
+            f.Close()
+        Next
     End Sub
 
     ''' <summary>A Friend WithEvents member of a form (control, menu item, grid).</summary>
