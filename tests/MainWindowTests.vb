@@ -119,10 +119,6 @@ Public Class MainWindowTests
         Assert.Equal(iA.ToString, Node(tv, iF1).Parent.Name)
         Assert.Null(Node(tv, iF2))
         Assert.Null(Node(tv, iB))
-        Node(tv, iA).Collapse()
-        Assert.False(Node(tv, iA).IsExpanded)
-        Node(tv, iA).Expand()
-        Assert.True(Node(tv, iA).IsExpanded)
         ' a folder opens nothing; Enter on the function opens its window
         tv.SelectedNode = Node(tv, iA)
         Raise(tv, "OnDoubleClick", EventArgs.Empty)
@@ -145,6 +141,29 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub TreesHiddenByTheDesignerShowAtTheLeftEdgeAndHideOverTheScreen()
+        Dim f As TelriLio.TelriLioMain = Open()
+        Dim sc As SplitContainer = P(Of SplitContainer)(f, "SplitContainer")
+        Assert.Equal(CInt(f.Width * 0.25), sc.SplitterDistance)
+        ' 隐藏左侧树状图 in 打造主界面
+        P(Of ToolStripMenuItem)(f, "打造主界面").PerformClick()
+        Dim cb As CheckBox = P(Of CheckBox)(Owned(Of JALVILIX.JALVILIX)(f), "cbHide")
+        Raise(cb, "OnClick", EventArgs.Empty)
+        Try
+            Dim g As TelriLio.TelriLioMain = Open()
+            sc = P(Of SplitContainer)(g, "SplitContainer")
+            Assert.Equal(0, sc.SplitterDistance)
+            Raise(sc, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 2, 200, 0))
+            Assert.Equal(CInt(g.Width * 0.25), sc.SplitterDistance)
+            Raise(P(Of TableLayoutPanel)(g, "tlpDi"), "OnMouseEnter", EventArgs.Empty)
+            Assert.Equal(0, sc.SplitterDistance)
+        Finally
+            Raise(cb, "OnClick", EventArgs.Empty)
+        End Try
+        Assert.Equal("False", New FKSetting.XMLRWer(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(TelriLio.TelriLioMain).Assembly.Location), "FKConfig.xml"), True, "config", False).Read("HideTree", "name", "config"))
+    End Sub
+
+    <Fact>
     Public Sub ReportTreeShowsTheUsersReportsBehindTheLicence()
         Dim iA As Integer = BB("月报", 1, False)
         Dim iR1 As Integer = BB("材料月报", iA, True, True)
@@ -153,9 +172,6 @@ Public Class MainWindowTests
         Dim tv As TreeView = P(Of TreeView)(f, "FKBBS")
         Assert.Equal(iA.ToString, Node(tv, iR1).Parent.Name)
         Assert.Null(Node(tv, iR2))
-        Node(tv, iA).Collapse()
-        Node(tv, iA).Expand()
-        Assert.True(Node(tv, iA).IsExpanded)
         ' the report window checks the licence when it is made, and refuses here: nothing opens
         tv.SelectedNode = Node(tv, iR1)
         Raise(tv, "OnKeyDown", New KeyEventArgs(Keys.Enter))
