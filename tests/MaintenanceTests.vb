@@ -17,6 +17,20 @@ Public Class MaintenanceTests
         Return CType(f.Controls.Find(sName, True)(0), T)
     End Function
 
+    ''' <summary>Runs the clicks of a dialog in its own modal loop, after UI's answering tick has
+    ''' returned (Mono's timer does not tick again inside its own tick, so a MsgBox the clicks open
+    ''' would stay unanswered), and closes it if they leave it open.</summary>
+    Private Shared Sub InDialog(Of T As Form)(ByVal clicks As Action(Of T))
+        UI.OnShow(Of T)(Sub(f) f.BeginInvoke(New MethodInvoker(
+            Sub()
+                Try
+                    clicks(f)
+                Finally
+                    If f.DialogResult = DialogResult.None Then f.DialogResult = DialogResult.Cancel
+                End Try
+            End Sub)))
+    End Sub
+
     Private Shared Function Val1(ByVal sSQL As String) As Object
         Dim t As DataTable = DbTest.Rows(sSQL)
         Return If(t.Rows.Count = 0, Nothing, t.Rows(0)(0))
@@ -74,16 +88,18 @@ Public Class MaintenanceTests
 
                 ' 恢复数据: the newest backup in the folder
                 UI.Answer(DialogResult.Yes)
-                UI.OnShow(Of FKRestore.Restore)(
+                Dim sListed As String = ""
+                InDialog(Of FKRestore.Restore)(
                     Sub(f)
                         Dim lb As ListBox = Ctl(Of ListBox)(f, "lbFiles")
-                        Assert.Equal(Path.GetFileName(sAuto), lb.Items(0).ToString)
+                        sListed = lb.Items(0).ToString
                         lb.SelectedIndex = 0
                         Ctl(Of Button)(f, "btnOK").PerformClick()
                     End Sub)
                 Using r As New FKRestore.Restore
                     Assert.Equal(DialogResult.OK, r.ShowDialog())
                 End Using
+                Assert.Equal(Path.GetFileName(sAuto), sListed)
                 Assert.Contains("数据恢复成功，请重新登录！", UI.Messages)
                 Assert.Equal(sName, Val1("select Qiyeming from ZT").ToString)
                 Assert.Null(Val1("select YongHuID from YongHu where YongHuName='备份后的用户'"))
@@ -98,7 +114,7 @@ Public Class MaintenanceTests
                 File.WriteAllText(sFile, "不是备份" & vbLf)
                 Dim iUsers As Integer = CInt(Val1("select count(*) from YongHu"))
                 UI.Answer(DialogResult.Yes)
-                UI.OnShow(Of FKRestore.Restore)(
+                InDialog(Of FKRestore.Restore)(
                     Sub(f)
                         Ctl(Of TextBox)(f, "txtFile").Text = sFile
                         Ctl(Of Button)(f, "btnOK").PerformClick()
@@ -154,11 +170,12 @@ Public Class MaintenanceTests
             DbTest.Exec("insert into KMYE (KMDM,Nian) values ('101201',?)", NIAN)
             DbTest.Exec("insert into JiBenCaoZuo (Nian,Yue,JieFangKeMu,删除) values (?,3,'101202',false)", NIAN)
             UI.Answer(DialogResult.Yes)
-            UI.OnShow(Of Other.delKMDM)(
+            Dim iListed As Integer
+            InDialog(Of Other.delKMDM)(
                 Sub(d)
                     Ctl(Of TextBox)(d, "txtKMDM").Text = "1012"
                     Ctl(Of Button)(d, "btnQuery").PerformClick()
-                    Assert.Equal(3, Ctl(Of CheckedListBox)(d, "clbKM").Items.Count)
+                    iListed = Ctl(Of CheckedListBox)(d, "clbKM").Items.Count
                     Ctl(Of Button)(d, "btnAll").PerformClick()
                     Ctl(Of Button)(d, "btnDel").PerformClick()
                     Ctl(Of Button)(d, "btnClose").PerformClick()
@@ -167,6 +184,7 @@ Public Class MaintenanceTests
                 main.Show()
                 Ctl(Of Button)(main, "Button4").PerformClick()
             End Using
+            Assert.Equal(3, iListed)
             ' 101202 is used this year, so 1012 keeps a sub-account and stays too
             Assert.Equal("已删除 1 个科目" & vbCrLf & "以下科目已使用或有下级科目，没有删除：" & vbCrLf & "101202、1012", UI.Messages(1))
             Assert.Equal({"1012", "101202"}, DbTest.Rows("select KMDM from KMDM where KMDM like '1012%' and Nian=" & NIAN & " order by KMDM").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
@@ -247,7 +265,7 @@ Public Class MaintenanceTests
                 Assert.Equal(0, CInt(Val1("select count(*) from PZ where 年份=" & SPLIT)))
                 Assert.Equal(1, CInt(Val1("select count(*) from [';database=" & sBakFile & "'].KuCun where 年份=" & SPLIT)))
                 Dim dz As DataRow = DbTest.Rows("select YEFX,YEJINE,DZHDATE from WLKHDZH where WLKHDM='1122901'").Rows(0)
-                Assert.Equal({"应收", "500", CStr(New Date(SPLIT, 12, 31))}, {dz(0).ToString, CDec(dz(1)).ToString("0"), CDate(dz(2)).ToString})
+                Assert.Equal({"应收", "500", CStr(New Date(SPLIT, 12, 31))}, {dz(0).ToString, CDec(dz(1)).ToString("0"), CStr(CDate(dz(2)))})
 
                 DoubleClick(lbBak, CStr(SPLIT))
                 Ctl(Of Button)(f, "btnHebing").PerformClick()

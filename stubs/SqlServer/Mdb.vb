@@ -36,15 +36,26 @@ Namespace Global.SqlServerStandIn
             Return Resolve(sFile, Nothing)
         End Function
 
+        ''' <summary>The file's full path; as on Windows, a name differing only in case finds it.</summary>
         Private Function FullPath(ByVal sFile As String) As String
             Dim s As String = sFile.Trim.Replace("\"c, Path.DirectorySeparatorChar)
-            Return Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, s))
+            Dim sPath As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, s))
+            If File.Exists(sPath) Then Return sPath
+            Dim sDir As String = Path.GetPathRoot(sPath)
+            For Each sPart As String In sPath.Substring(sDir.Length).Split(Path.DirectorySeparatorChar)
+                Dim sNext As String = Path.Combine(sDir, sPart)
+                If Not File.Exists(sNext) AndAlso Not Directory.Exists(sNext) AndAlso Directory.Exists(sDir) Then
+                    sNext = If(Directory.GetFileSystemEntries(sDir).FirstOrDefault(Function(x) String.Equals(Path.GetFileName(x), sPart, StringComparison.OrdinalIgnoreCase)), sNext)
+                End If
+                sDir = sNext
+            Next
+            Return sDir
         End Function
 
         Private Function Resolve(ByVal sFile As String, ByRef sServer As String) As String
             SyncLock GetType(Mdb)
                 Dim sPath As String = FullPath(sFile)
-                If Not File.Exists(sPath) Then Throw New FileNotFoundException("找不到文件“" & sFile & "”。", sFile)
+                If Not File.Exists(sPath) Then Throw New FileNotFoundException("找不到文件：" & sFile, sFile)
                 Dim b As New DbConnectionStringBuilder
                 b.ConnectionString = File.ReadAllText(sPath).Trim
                 Dim sSchema As String = CStr(If(b.ContainsKey("Schema"), b("Schema"), "public"))
@@ -70,7 +81,7 @@ Namespace Global.SqlServerStandIn
                     End If
                     Using cmd As New NpgsqlCommand("select count(*) from pg_namespace where nspname = @s", c)
                         cmd.Parameters.AddWithValue("s", sSchema)
-                        If CLng(cmd.ExecuteScalar()) = 0 Then Throw New InvalidOperationException("“" & sFile & "”不是有效的数据库：其中的表不存在。")
+                        If CLng(cmd.ExecuteScalar()) = 0 Then Throw New InvalidOperationException("不是有效的数据库（其中的表不存在）：" & sFile)
                     End Using
                 End Using
                 Return sSchema

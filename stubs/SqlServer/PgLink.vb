@@ -20,7 +20,7 @@ Namespace Global.SqlServerStandIn
             If provider <> "" AndAlso provider.IndexOf("SQLOLEDB", StringComparison.OrdinalIgnoreCase) < 0 AndAlso
                provider.IndexOf("SQLNCLI", StringComparison.OrdinalIgnoreCase) < 0 AndAlso
                provider.IndexOf("MSOLEDBSQL", StringComparison.OrdinalIgnoreCase) < 0 Then
-                Throw New InvalidOperationException("未在本地计算机上注册“" & provider & "”提供程序。")
+                Throw New InvalidOperationException("未在本地计算机上注册提供程序：" & provider)
             End If
             Dim host As String = Value(src, "Data Source", "Server", "Address", "Addr", "Network Address")
             If host = "" Then Throw New InvalidOperationException("连接字符串中没有 Data Source。")
