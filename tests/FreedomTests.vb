@@ -341,6 +341,35 @@ Public Class FreedomTests
     End Sub
 
     <Fact>
+    Public Sub DisplayColumnTotalsTakeOnly1To3()
+        Dim sName As String = "合计" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        DbTest.Exec("insert into GongNengShu (Context,isGongNeng) values (?,'true')", sName)
+        Dim d As New DRALETRA.DRALETRA With {.myTableName = "库存表", .myGongNengID = Rows("select ID from GongNengShu where Context='" & sName & "'").Rows(0)(0)}
+        Dim sTotal As String = ""
+        UI.OnShow(Of DRALETRA.DRALETRA)(
+            Sub(x)
+                ' after the tick, so that the message box it raises is answered
+                x.BeginInvoke(New Action(
+                    Sub()
+                        Try
+                            Dim xd = CType(x.Controls.Find("dgvXD", True)(0), DataGridView)
+                            CType(x.Controls.Find("btnAdd", True)(0), Button).PerformClick()
+                            xd.CurrentCell = xd.Rows(0).Cells(3)
+                            xd.BeginEdit(True)
+                            xd.EditingControl.Text = "9"
+                            xd.CurrentCell = xd.Rows(0).Cells(4)
+                            sTotal = CStr(xd.Rows(0).Cells(3).Value)
+                        Finally
+                            x.Close()
+                        End Try
+                    End Sub))
+            End Sub)
+        d.ShowDialog()
+        Assert.Contains("合计设置列只可以输入""1，2，3""中的一个数字！", UI.Messages)
+        Assert.Equal("1", sTotal)
+    End Sub
+
+    <Fact>
     Public Sub PrintSettingsOfEachGridAreSavedAndReadBack()
         Dim iID As Integer = DesignAndSave("打印" & Guid.NewGuid.ToString("N").Substring(0, 8))
         Dim f = OpenDesigner(iID)

@@ -249,7 +249,8 @@ Public Class DRALETRA
         btnDel_Click(sender, e)
     End Sub
 
-    Private Sub dgvXD_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvXD.CellValidated
+    ' Also on CellEndEdit: Mono raises CellValidated before it commits the edited value, and then only.
+    Private Sub dgvXD_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvXD.CellValidated, dgvXD.CellEndEdit
         ' Only 1, 2, 3 or blank is accepted; blank is saved as "1".
         If e.ColumnIndex = 3 Then
             If dgvXD.CurrentCell.Value.ToString = "1" Or dgvXD.CurrentCell.Value.ToString = "2" Or dgvXD.CurrentCell.Value.ToString = "3" Or dgvXD.CurrentCell.Value.ToString = "" Then
