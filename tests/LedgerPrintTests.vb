@@ -171,19 +171,24 @@ Public Class LedgerPrintTests
     Public Sub VoucherPrintsOnTheTemplateItsFunctionNames()
         DbTest.Exec("delete from GongNengShu where ID=9093")
         DbTest.Exec("insert into GongNengShu (ID,ConText,isGongNeng,PZ,PZPath,PZPrint) values (9093,'打印测试',true,true,'','摘要,借方金额')")
-        Pz(3, 8, "记-0009", "第二行", "1001", 30, 0, False)
-        Pz(3, 8, "记-0009", "第一行", "1002", 20, 0, False)
-        DbTest.Exec("update PZ set 行数=2 where 年份=? and 摘要='第二行'", NIAN)
-        Dim p As New FKPrn.Print("记-0009", 9093, 3, "") With {.iNian = NIAN, .iYue = 3}
-        ' the function names no template yet
-        Assert.Empty(ExcelTests.NewFiles("Print", Sub() p.Print()))
-        Assert.Contains("未指定模板文件,不能完成打印", UI.Messages)
-        DbTest.Exec("update GongNengShu set PZPath='总分类帐_FKSYS.xls' where ID=9093")
-        p = New FKPrn.Print("记-0009", 9093, 3, "") With {.iNian = NIAN, .iYue = 3}
-        Dim pages As String() = ExcelTests.NewFiles("Print", Sub() p.Print())
-        Assert.Single(pages)
-        Dim sh As ISheet = ExcelTests.Book(pages(0)).GetSheetAt(0)
-        Assert.Equal({"第一行", "20", "第二行", "30", ""}, {ExcelTests.Cell(sh, 4, 1), ExcelTests.Cell(sh, 4, 2), ExcelTests.Cell(sh, 5, 1), ExcelTests.Cell(sh, 5, 2), ExcelTests.Cell(sh, 6, 1)})
+        ' the row is removed again: the tree managers take the newest ID for their new node
+        Try
+            Pz(3, 8, "记-0009", "第二行", "1001", 30, 0, False)
+            Pz(3, 8, "记-0009", "第一行", "1002", 20, 0, False)
+            DbTest.Exec("update PZ set 行数=2 where 年份=? and 摘要='第二行'", NIAN)
+            Dim p As New FKPrn.Print("记-0009", 9093, 3, "") With {.iNian = NIAN, .iYue = 3}
+            ' the function names no template yet
+            Assert.Empty(ExcelTests.NewFiles("Print", Sub() p.Print()))
+            Assert.Contains("未指定模板文件,不能完成打印", UI.Messages)
+            DbTest.Exec("update GongNengShu set PZPath='总分类帐_FKSYS.xls' where ID=9093")
+            p = New FKPrn.Print("记-0009", 9093, 3, "") With {.iNian = NIAN, .iYue = 3}
+            Dim pages As String() = ExcelTests.NewFiles("Print", Sub() p.Print())
+            Assert.Single(pages)
+            Dim sh As ISheet = ExcelTests.Book(pages(0)).GetSheetAt(0)
+            Assert.Equal({"第一行", "20", "第二行", "30", ""}, {ExcelTests.Cell(sh, 4, 1), ExcelTests.Cell(sh, 4, 2), ExcelTests.Cell(sh, 5, 1), ExcelTests.Cell(sh, 5, 2), ExcelTests.Cell(sh, 6, 1)})
+        Finally
+            DbTest.Exec("delete from GongNengShu where ID=9093")
+        End Try
     End Sub
 
     <Fact>

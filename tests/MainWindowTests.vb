@@ -84,7 +84,7 @@ Public Class MainWindowTests
     ''' <summary>A GongNengShu row of the tests' year; returns its ID.</summary>
     Private Function GN(ByVal sText As String, ByVal iParent As Integer, ByVal bGongNeng As Boolean, Optional ByVal bRight As Boolean = False) As Integer
         DbTest.Exec("insert into GongNengShu (Nian,ConText,ParentID,[Index],isGongNeng,PZSCFS,DJZhangShu) values (?,?,?,0,?,0,0)", NIAN, sText, iParent, bGongNeng)
-        Dim id As Integer = DbTest.Rows("select max(ID) from GongNengShu").Rows(0)(0)
+        Dim id As Integer = DbTest.Rows("select max(ID) from GongNengShu where Nian=" & NIAN).Rows(0)(0)
         If bRight Then DbTest.Exec("insert into YongHuQuanXian (YongHuID,YongHuQuanXian) values (?,?)", FKG.myselfG.YongHuID, id)
         Return id
     End Function
