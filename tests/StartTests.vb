@@ -414,6 +414,9 @@ Public Class StartTests
         Dim sSet As String = Path.Combine(Path.GetTempPath(), "starttests_" & Now.Ticks & ".mdb")
         Dim iYear As Integer = Today.Year - 1
         File.WriteAllText(sFirst, "")
+        ' the template's chart of accounts, of two years: the account set keeps the latest
+        DbTest.Exec("delete from KMDM where KMDM='9901'")
+        DbTest.Exec("insert into KMDM (KMDM,Nian,KMMC) values ('9901',?,'模板科目'),('9901',?,'模板科目')", 2085, 2086)
         Dim refused As DialogResult = DialogResult.OK
         Try
             Dim lg As TelriLio.Login = LoginBehindTheLicence()
@@ -450,9 +453,10 @@ Public Class StartTests
             Assert.Equal(iYear & "01", t.Rows(0)(0))
             Assert.True(CBool(t.Rows(2)(1)))
             Assert.False(CBool(t.Rows(3)(1)))
-            Assert.Equal(iYear, CInt(rw.Reader("select min(Nian) from KMDM").Tables(0).Rows(0)(0)))
+            Assert.Equal({iYear, iYear}, {CInt(rw.Reader("select min(Nian) from KMDM").Tables(0).Rows(0)(0)), CInt(rw.Reader("select max(Nian) from KMDM").Tables(0).Rows(0)(0))})
             Assert.Equal("演示公司", DbTest.Rows("select QiYeMing from ZT").Rows(0)(0))
         Finally
+            DbTest.Exec("delete from KMDM where KMDM='9901'")
             File.Delete(sFirst)
             File.Delete(sSet)
         End Try
