@@ -59,24 +59,6 @@ Public Class FreedomTests
         CType(P(f, sItem), ToolStripItem).PerformClick()
     End Sub
 
-    ''' <summary>Answers the next file dialog (Mono's CommonDialog form): types sFile and clicks 打开/保存.</summary>
-    Private Shared Sub AnswerFileDialog(ByVal sFile As String)
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick,
-            Sub()
-                For Each fm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                    If fm.GetType().Name = "DialogForm" AndAlso fm.Visible Then
-                        tm.Stop()
-                        Dim dlg = CType(fm.GetType().GetField("owner", BF).GetValue(fm), FileDialog)
-                        CType(GetType(FileDialog).GetField("fileNameComboBox", BF).GetValue(dlg), ComboBox).Text = sFile
-                        CType(GetType(FileDialog).GetField("openSaveButton", BF).GetValue(dlg), Button).PerformClick()
-                        Return
-                    End If
-                Next
-            End Sub
-        tm.Start()
-    End Sub
-
     Private Shared Function Rows(ByVal sSQL As String) As DataTable
         Return DbTest.Rows(sSQL)
     End Function

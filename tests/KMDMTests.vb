@@ -82,24 +82,6 @@ Public Class KMDMTests
         Throw New Exception(sKMDM & " not in the grid")
     End Sub
 
-    ''' <summary>Answers the next file dialog (Mono's own) as a user does: types sFile and clicks 打开.</summary>
-    Private Shared Sub AnswerFileDialog(ByVal sFile As String)
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick,
-            Sub()
-                For Each fm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                    If fm.GetType().Name = "DialogForm" AndAlso fm.Visible Then
-                        tm.Stop()
-                        Dim dlg As Object = fm.GetType().GetField("owner", BF).GetValue(fm)
-                        CType(GetType(FileDialog).GetField("fileNameComboBox", BF).GetValue(dlg), ComboBox).Text = sFile
-                        CType(GetType(FileDialog).GetField("openSaveButton", BF).GetValue(dlg), Button).PerformClick()
-                        Return
-                    End If
-                Next
-            End Sub
-        tm.Start()
-    End Sub
-
     <Fact>
     Public Sub NewSubAccountTakesItsParentsSettingsAndSaves()
         Using f = OpenKMDM()

@@ -149,24 +149,6 @@ Public Class LedgerPrintTests
         File.Delete(sFile & "_1.xls")
     End Sub
 
-    ''' <summary>Answers the next file dialog (Mono's own) with the given name.</summary>
-    Private Shared Sub AnswerFileDialog(ByVal sFile As String)
-        Dim tm As New Timer With {.Interval = 30}
-        AddHandler tm.Tick,
-            Sub()
-                For Each d As Form In Application.OpenForms
-                    If d.GetType().Name = "DialogForm" AndAlso d.Visible Then
-                        tm.Stop()
-                        Dim fd As Object = d.GetType().GetField("owner", BF).GetValue(d)
-                        CType(GetType(FileDialog).GetField("fileNameComboBox", BF).GetValue(fd), ComboBox).Text = sFile
-                        CType(GetType(FileDialog).GetField("openSaveButton", BF).GetValue(fd), Button).PerformClick()
-                        Return
-                    End If
-                Next
-            End Sub
-        tm.Start()
-    End Sub
-
     <Fact>
     Public Sub VoucherPrintsOnTheTemplateItsFunctionNames()
         DbTest.Exec("delete from GongNengShu where ID=9093")

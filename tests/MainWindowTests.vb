@@ -482,15 +482,7 @@ Public Class MainWindowTests
 
     ''' <summary>Runs EndsTheProgram for the job in a process of its own; returns its output.</summary>
     Private Function RunEnding(ByVal sJob As String) As String
-        Dim psi As New ProcessStartInfo("mono", """" & Environment.GetCommandLineArgs()(0) & """ """ & GetType(MainWindowTests).Assembly.Location & """ -noshadow -method Tests.MainWindowTests.EndsTheProgram")
-        psi.UseShellExecute = False
-        psi.RedirectStandardOutput = True
-        psi.EnvironmentVariables("MAINWINDOW_END") = sJob
-        Using p As Process = Process.Start(psi)
-            Dim s As String = p.StandardOutput.ReadToEnd()
-            Assert.True(p.WaitForExit(120000))
-            Return s
-        End Using
+        Return UI.RunInOwnProcess("Tests.MainWindowTests.EndsTheProgram", "MAINWINDOW_END", sJob)
     End Function
 
     <Fact>

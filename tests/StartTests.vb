@@ -79,24 +79,6 @@ Public Class StartTests
         Return f
     End Function
 
-    ''' <summary>Answers the next file dialog (Mono's CommonDialog form): types sFile and clicks 打开/保存.</summary>
-    Private Shared Sub AnswerFileDialog(ByVal sFile As String)
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick,
-            Sub()
-                For Each fm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                    If fm.GetType().Name = "DialogForm" AndAlso fm.Visible Then
-                        tm.Stop()
-                        Dim dlg = CType(fm.GetType().GetField("owner", BF).GetValue(fm), FileDialog)
-                        CType(GetType(FileDialog).GetField("fileNameComboBox", BF).GetValue(dlg), ComboBox).Text = sFile
-                        CType(GetType(FileDialog).GetField("openSaveButton", BF).GetValue(dlg), Button).PerformClick()
-                        Return
-                    End If
-                Next
-            End Sub
-        tm.Start()
-    End Sub
-
     ''' <summary>Answers (OK) and records the message boxes that open inside an OnShow action, where
     ''' UI's own timer does not tick; stop it when the action ends.</summary>
     Private Shared Function AnswerBoxesMeanwhile() As Timer
@@ -246,15 +228,7 @@ Public Class StartTests
 
     ''' <summary>Runs StartInItsOwnProcess for the job in a process of its own; returns its output.</summary>
     Private Shared Function RunInOwnProcess(ByVal sJob As String) As String
-        Dim psi As New ProcessStartInfo("mono", """" & Environment.GetCommandLineArgs()(0) & """ """ & GetType(StartTests).Assembly.Location & """ -noshadow -method Tests.StartTests.StartInItsOwnProcess")
-        psi.UseShellExecute = False
-        psi.RedirectStandardOutput = True
-        psi.EnvironmentVariables("STARTTESTS_JOB") = sJob
-        Using p As Process = Process.Start(psi)
-            Dim s As String = p.StandardOutput.ReadToEnd()
-            Assert.True(p.WaitForExit(120000))
-            Return s
-        End Using
+        Return UI.RunInOwnProcess("Tests.StartTests.StartInItsOwnProcess", "STARTTESTS_JOB", sJob)
     End Function
 
     ''' <summary>The start's jobs that end the program (End): does its work only in the process

@@ -57,4 +57,37 @@ Public Module UI
         Next
     End Sub
 
+    ''' <summary>Answers the next file dialog (Mono's CommonDialog form): types sFile and clicks 打开/保存.</summary>
+    Public Sub AnswerFileDialog(ByVal sFile As String)
+        Const BF As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick,
+            Sub()
+                For Each fm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                    If fm.GetType().Name = "DialogForm" AndAlso fm.Visible Then
+                        tm.Stop()
+                        Dim dlg = CType(fm.GetType().GetField("owner", BF).GetValue(fm), FileDialog)
+                        CType(GetType(FileDialog).GetField("fileNameComboBox", BF).GetValue(dlg), ComboBox).Text = sFile
+                        CType(GetType(FileDialog).GetField("openSaveButton", BF).GetValue(dlg), Button).PerformClick()
+                        Return
+                    End If
+                Next
+            End Sub
+        tm.Start()
+    End Sub
+
+    ''' <summary>Runs the test method sMethod in a runner process of its own, with the environment
+    ''' variable sVariable set to sJob (a job that ends its program); returns the process's output.</summary>
+    Public Function RunInOwnProcess(ByVal sMethod As String, ByVal sVariable As String, ByVal sJob As String) As String
+        Dim psi As New ProcessStartInfo("mono", """" & Environment.GetCommandLineArgs()(0) & """ """ & GetType(UI).Assembly.Location & """ -noshadow -method " & sMethod)
+        psi.UseShellExecute = False
+        psi.RedirectStandardOutput = True
+        psi.EnvironmentVariables(sVariable) = sJob
+        Using p As Process = Process.Start(psi)
+            Dim s As String = p.StandardOutput.ReadToEnd()
+            Xunit.Assert.True(p.WaitForExit(120000))
+            Return s
+        End Using
+    End Function
+
 End Module
