@@ -542,7 +542,7 @@ Public Class FKWLKHDZH
                 Next
             End If
         Catch ex As Exception
-            mdbrw.Write("insert into WLKHDZH (WLKHDM,DZHDATE,YEFX,YEJINE,SHUOMING,JZYWBH,JZWLBH,DZHTIME,备用) VALUES ('" & Replace(FKF.FKF.getKMDMfromQM(cbWLKH.Text, " "), "'", "''") & "','" & bcRQ.Value.Date & "','" & Replace(bcYEFX.Text, "'", "''") & "'," & bcYE.Text & ",'" & Replace(bcSM.Text, "'", "''") & "','" & Replace(bcGXBH.Text, "'", "''") & "','" & Replace(bcWLBH.Text, "'", "''") & "','" & Now & "','')")
+            mdbrw.Write("insert into WLKHDZH (WLKHDM,DZHDATE,YEFX,YEJINE,SHUOMING,JZYWBH,JZWLBH,DZHTIME,备用) VALUES ('" & Replace(FKF.FKF.getKMDMfromQM(cbWLKH.Text, " "), "'", "''") & "','" & bcRQ.Value.Date & "','" & Replace(bcYEFX.Text, "'", "''") & "'," & bcYE.Text & ",'" & Replace(bcSM.Text, "'", "''") & "','" & Replace(bcGXBH.Text, "'", "''") & "','" & Replace(bcWLBH.Text, "'", "''") & "','" & dNow & "','')")
             For k = 1 To dgvMXZH.Rows.Count - 1
                 mdbrw.Write("update JiBenCaoZuo set dzhtime='" & dNow & "' where Bianhao='" & Replace(Convert.ToString(dgvMXZH.Rows(k).Cells("编号").Value), "'", "''") & "'")
                 mdbrw.Write("update PZ set 对账时间='" & dNow & "' where 编号='" & Replace(Convert.ToString(dgvMXZH.Rows(k).Cells("编号").Value), "'", "''") & "'")
