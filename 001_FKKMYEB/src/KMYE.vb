@@ -42,11 +42,7 @@ Public Class KMYE
     End Sub
 
     Private Shared Function DuQu(ByVal sSQL As String, ByVal ParamArray oZhi() As Object) As DataTable
-        Dim rw As New MDBReadWrite.MDBReadWrite(myselfG.asasR)
-        For Each o As Object In oZhi
-            rw.oleCommand.Parameters.AddWithValue("?", o)
-        Next
-        Return rw.Reader(sSQL).Tables(0)
+        Return New MDBReadWrite.MDBReadWrite(myselfG.asasR).Reader(sSQL, oZhi).Tables(0)
     End Function
 
     Private Sub FillDG(ByVal iNian As Integer, ByVal iYue As Integer, ByVal sMinKM As String, ByVal sMaxKM As String, ByVal bXSXJ As Boolean, ByVal bFaSheng As Boolean, ByVal bSL As Boolean, ByVal bAll As Boolean)

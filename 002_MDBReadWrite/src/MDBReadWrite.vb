@@ -400,6 +400,28 @@ Public Class MDBReadWrite
 
     End Function
 
+    ''' <summary>Reader, Write and bExsit with the statement's ? placeholders taken by the values, in order.</summary>
+    Public Function Reader(ByVal sSQLSelectString As String, ByVal ParamArray values() As Object) As DataSet
+        AddValues(values)
+        Return Reader(sSQLSelectString)
+    End Function
+
+    Public Function Write(ByVal sCMD As String, ByVal ParamArray values() As Object) As Boolean
+        AddValues(values)
+        Return Write(sCMD)
+    End Function
+
+    Public Function bExsit(ByVal sSQLSelectString As String, ByVal ParamArray values() As Object) As Boolean
+        AddValues(values)
+        Return bExsit(sSQLSelectString)
+    End Function
+
+    Private Sub AddValues(ByVal values() As Object)
+        For Each v As Object In values
+            oleCommand.Parameters.AddWithValue("?", v)
+        Next
+    End Sub
+
 
     '数据库解密函数
     Private Function Decrypt(ByVal p_inputString As String, ByVal p_strKeyPath As String) As String

@@ -46,11 +46,7 @@ Public Class GZYE
     End Sub
 
     Private Shared Function DuQu(ByVal sSQL As String, ByVal ParamArray oZhi() As Object) As DataTable
-        Dim rw As New MDBReadWrite.MDBReadWrite(myselfG.asasR)
-        For Each o As Object In oZhi
-            rw.oleCommand.Parameters.AddWithValue("?", o)
-        Next
-        Return rw.Reader(sSQL).Tables(0)
+        Return New MDBReadWrite.MDBReadWrite(myselfG.asasR).Reader(sSQL, oZhi).Tables(0)
     End Function
 
     Private Sub FillDG(ByVal sMinKM As String, ByVal sMaxKM As String, ByVal bXSXJ As Boolean, ByVal bFaSheng As Boolean)

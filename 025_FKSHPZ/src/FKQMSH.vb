@@ -58,11 +58,7 @@ Public Class FKQMSH
     End Sub
 
     Private Sub XieRu(ByVal sSQL As String, ByVal ParamArray oZhi() As Object)
-        Dim rw As New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasW)
-        For Each o As Object In oZhi
-            rw.oleCommand.Parameters.AddWithValue("?", o)
-        Next
-        rw.Write(sSQL)
+        Call New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasW).Write(sSQL, oZhi)
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click

@@ -89,19 +89,11 @@ Public Class FKPZInsert
     End Function
 
     Private Function DuQu(ByVal sSQL As String, ByVal ParamArray oZhi() As Object) As DataTable
-        Dim rw As New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasR)
-        For Each o As Object In oZhi
-            rw.oleCommand.Parameters.AddWithValue("?", o)
-        Next
-        Return rw.Reader(sSQL).Tables(0)
+        Return New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasR).Reader(sSQL, oZhi).Tables(0)
     End Function
 
     Private Sub XieRu(ByVal sSQL As String, ByVal ParamArray oZhi() As Object)
-        Dim rw As New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasW)
-        For Each o As Object In oZhi
-            rw.oleCommand.Parameters.AddWithValue("?", o)
-        Next
-        rw.Write(sSQL)
+        Call New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasW).Write(sSQL, oZhi)
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click

@@ -94,11 +94,7 @@ Public Class FKF
     End Function
 
     Private Shared Function DuQu(ByVal sSQL As String, ByVal ParamArray oZhi() As Object) As DataTable
-        Dim rw As New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasR)
-        For Each o As Object In oZhi
-            rw.oleCommand.Parameters.AddWithValue("?", o)
-        Next
-        Dim ds As DataSet = rw.Reader(sSQL)
+        Dim ds As DataSet = New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasR).Reader(sSQL, oZhi)
         If ds Is Nothing OrElse ds.Tables.Count = 0 Then Return New DataTable
         Return ds.Tables(0)
     End Function
