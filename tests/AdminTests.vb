@@ -11,10 +11,6 @@ Public Class AdminTests
         DbTest.LogIn()
     End Sub
 
-    Private Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal sName As String) As T
-        Return CType(f.Controls.Find(sName, True)(0), T)
-    End Function
-
     Private Shared Function Val1(ByVal sSQL As String) As Object
         Dim t As DataTable = DbTest.Rows(sSQL)
         Return If(t.Rows.Count = 0, Nothing, t.Rows(0)(0))

@@ -54,11 +54,6 @@ Public Class FKGNTests
                     "(?,0,'True','BianHao','RiQi','ZhaiYao','JieFangKeMu','JinE',''),(?,1,'True','BianHao','RiQi','ZhaiYao','DaiFangKeMu','','JinE')", iGN, iGN)
     End Sub
 
-    ''' <summary>A Friend WithEvents member of a form (control, button, grid).</summary>
-    Private Shared Function P(Of T)(ByVal f As Object, ByVal sName As String) As T
-        Return CType(f.GetType().GetProperty(sName, BF).GetValue(f, Nothing), T)
-    End Function
-
     ''' <summary>The function window as the function tree opens it.</summary>
     Private Function Open(Optional ByVal iPZSCFS As Integer = 0, Optional ByVal iZhangShu As Integer = 0) As FKGN.FKGN
         Dim f As New FKGN.FKGN("")
@@ -100,10 +95,6 @@ Public Class FKGNTests
     Private Function BH(ByVal i As Integer) As String
         Return "RK" & NIAN & "05" & i.ToString.PadLeft(FKG.myselfG.iBianHaoWeiShu, "0"c)
     End Function
-
-    Private Shared Sub Click(ByVal f As Form, ByVal sButton As String)
-        P(Of ToolStripItem)(f, sButton).PerformClick()
-    End Sub
 
     <Fact>
     Public Sub SavedLinePostsTheDocumentItsStockLineAndItsVoucher()

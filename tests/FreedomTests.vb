@@ -23,11 +23,6 @@ Public Class FreedomTests
         Next
     End Sub
 
-    ''' <summary>A Friend WithEvents member of a form (control, menu item, grid).</summary>
-    Private Shared Function P(ByVal f As Object, ByVal sName As String) As Object
-        Return f.GetType().GetProperty(sName, BF).GetValue(f, Nothing)
-    End Function
-
     ''' <summary>Raises a control's LostFocus as leaving it does.</summary>
     Private Shared Sub Leave(ByVal c As Control)
         GetType(Control).GetMethod("OnLostFocus", BF).Invoke(c, New Object() {EventArgs.Empty})
@@ -55,10 +50,6 @@ Public Class FreedomTests
         GetType(Control).GetMethod(sEvent, BF).Invoke(c, New Object() {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
     End Sub
 
-    Private Shared Sub Click(ByVal f As Object, ByVal sItem As String)
-        CType(P(f, sItem), ToolStripItem).PerformClick()
-    End Sub
-
     Private Shared Function Rows(ByVal sSQL As String) As DataTable
         Return DbTest.Rows(sSQL)
     End Function
@@ -70,24 +61,24 @@ Public Class FreedomTests
     ''' </summary>
     Private Shared Function DesignAndSave(ByVal sName As String, Optional ByRef ptLabel As Point = Nothing) As Integer
         Dim f = OpenDesigner(-1)
-        CType(P(f, "txtName"), TextBox).Text = sName
-        CType(P(f, "txtTiShi"), TextBox).Text = "入库单"
+        P(Of TextBox)(f, "txtName").Text = sName
+        P(Of TextBox)(f, "txtTiShi").Text = "入库单"
         Dim lbl = f.Controls.Find("lblBeiyong1", True)(0)
         Dim at As Point = lbl.Location
         Mouse(lbl, "OnMouseDown", 3, 3)
         Mouse(lbl, "OnMouseUp", 15, 8)
         ptLabel = lbl.Location
         Assert.Equal(at + New Size(12, 5), ptLabel)
-        CType(P(f, "cbSXID"), ComboBox).SelectedItem = "Beiyong1"
-        Dim txtZhi = CType(P(f, "txtSXzhi"), TextBox)
+        P(Of ComboBox)(f, "cbSXID").SelectedItem = "Beiyong1"
+        Dim txtZhi = P(Of TextBox)(f, "txtSXzhi")
         txtZhi.Text = "V_Sum(JinE,DanJia)"
         Leave(txtZhi)
-        CType(P(f, "cbSXgeshi"), ComboBox).SelectedItem = "公式"
-        Dim txtBD = CType(P(f, "txtSXBangDing"), TextBox)
+        P(Of ComboBox)(f, "cbSXgeshi").SelectedItem = "公式"
+        Dim txtBD = P(Of TextBox)(f, "txtSXBangDing")
         txtBD.Text = "V_KM"
         Leave(txtBD)
-        CType(P(f, "cbSXqiyong"), ComboBox).SelectedItem = "False"
-        CType(P(f, "ckbGongZi"), CheckBox).Checked = False
+        P(Of ComboBox)(f, "cbSXqiyong").SelectedItem = "False"
+        P(Of CheckBox)(f, "ckbGongZi").Checked = False
         Click(f, "保存")
         f.Close()
         Return CInt(Rows("select ID from GongNengShu where Context='" & sName & "'").Rows(0)(0))
@@ -133,16 +124,16 @@ Public Class FreedomTests
         Call New MDBReadWrite.MDBReadWrite(DbTest.ConStr).Write("update GongNengShu set KuCunSQL='日期,摘要 as 说明',KuCunPrint='日期,摘要' where ID=" & iID)
 
         Dim f = OpenDesigner(iID)
-        Assert.Equal(sName, CType(P(f, "txtName"), TextBox).Text)
+        Assert.Equal(sName, P(Of TextBox)(f, "txtName").Text)
         Dim b1 = CType(f.Controls.Find("Beiyong1", True)(0), Freedom.FKTextBox)
         Assert.Equal("V_Sum(JinE,DanJia)", b1.Text)
         Assert.False(b1.Visible)
         Assert.Equal("公式", b1.FKShuXing.GeShi)
-        Assert.True(CType(P(f, "ckbKucun"), CheckBox).Checked)
-        Assert.Equal("RiQi", CType(P(f, "dgvKuCun"), DataGridView).Rows(0).Cells(2).Value)
+        Assert.True(P(Of CheckBox)(f, "ckbKucun").Checked)
+        Assert.Equal("RiQi", P(Of DataGridView)(f, "dgvKuCun").Rows(0).Cells(2).Value)
         ' each template's line now takes its amount from DanJia; 保存 writes the templates again
         For Each sGrid As String In {"dgvKuCun", "dgvGongzi", "dgvPingZheng"}
-            CType(P(f, sGrid), DataGridView).Rows(0).Cells(9).Value = "DanJia"
+            P(Of DataGridView)(f, sGrid).Rows(0).Cells(9).Value = "DanJia"
         Next
         Click(f, "保存")
         For Each sTable As String In {"GN_KuCun", "GN_GongZi", "GN_PZ"}
@@ -153,7 +144,7 @@ Public Class FreedomTests
         Next
         Assert.Equal(89, Rows("select * from GongNeng where GNSID=" & iID).Rows.Count)
 
-        CType(P(f, "txtName"), TextBox).Text = sName & "副本"
+        P(Of TextBox)(f, "txtName").Text = sName & "副本"
         Click(f, "另存为")
         f.Close()
         Dim copy As DataRow = Rows("select * from GongNengShu where Context='" & sName & "副本'").Rows(0)
@@ -171,7 +162,7 @@ Public Class FreedomTests
         Dim sName As String = "重名" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Dim iID As Integer = DesignAndSave(sName)
         Dim f = OpenDesigner(-1)
-        CType(P(f, "txtName"), TextBox).Text = sName
+        P(Of TextBox)(f, "txtName").Text = sName
         Click(f, "保存")
         f.Close()
         Assert.Contains("您输入的功能名称已经使用，请重新输入！", UI.Messages)
@@ -179,7 +170,7 @@ Public Class FreedomTests
         ' a grid cell must name a field of the design area
         AddLines(iID)
         f = OpenDesigner(iID)
-        Dim dgv = CType(P(f, "dgvKuCun"), DataGridView)
+        Dim dgv = P(Of DataGridView)(f, "dgvKuCun")
         dgv.CurrentCell = dgv.Rows(0).Cells(2)
         dgv.BeginEdit(True)
         dgv.EditingControl.Text = "NoSuchField"

@@ -49,11 +49,6 @@ Public Class KMDMTests
         Return If(t.Rows.Count = 0, Nothing, t.Rows(0))
     End Function
 
-    ''' <summary>A Friend WithEvents member of a form (control, grid).</summary>
-    Private Shared Function P(Of T)(ByVal f As Object, ByVal sName As String) As T
-        Return CType(f.GetType().GetProperty(sName, BF).GetValue(f, Nothing), T)
-    End Function
-
     Private Shared Sub Raise(ByVal c As Control, ByVal sOn As String, ByVal e As EventArgs)
         c.GetType().GetMethod(sOn, BF, Nothing, New Type() {e.GetType()}, Nothing).Invoke(c, New Object() {e})
     End Sub

@@ -47,10 +47,6 @@ Public Class LANNERENTests
                     "(?,0,'True','BianHao','RiQi','ZhaiYao','DaiFangKeMu','JieFangKeMu','BeiYong6','DanJia','JinE')", iGN)
     End Sub
 
-    Private Shared Function P(Of T)(ByVal f As Object, ByVal sName As String) As T
-        Return CType(f.GetType().GetProperty(sName, BF).GetValue(f, Nothing), T)
-    End Function
-
     ''' <summary>The form as the menu 三工序机工工资 opens it.</summary>
     Private Function Open() As LANNEREN.LANNEREN
         Dim f As New LANNEREN.LANNEREN
@@ -70,10 +66,6 @@ Public Class LANNERENTests
             c.Text = fields(i + 1)
             f.ActiveControl = P(Of Control)(f, "BianHao")
         Next
-    End Sub
-
-    Private Shared Sub Click(ByVal f As Form, ByVal sButton As String)
-        P(Of ToolStripItem)(f, sButton).PerformClick()
     End Sub
 
     <Fact>

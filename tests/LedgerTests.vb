@@ -9,7 +9,6 @@ Imports Xunit
 Partial Public Class LedgerTests
 
     Private Const NIAN As Integer = 2095
-    Private Const BF As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
 
     Public Sub New()
         UI.Reset()
@@ -48,11 +47,6 @@ Partial Public Class LedgerTests
         DbTest.Exec("insert into PZ (年份,月份,日期,凭证号,编号,摘要,科目,对应科目,借方金额,贷方金额,记帐,行数) values (?,?,?,?,?,?,?,?,?,?,?,1)",
                     NIAN, m, New Date(NIAN, m, d), sPZH, "WL-" & sPZH, sZY, sKM, sDYKM, jf, df, If(bJZ, "admin", ""))
     End Sub
-
-    ''' <summary>A Friend WithEvents member of a form (control, grid, button).</summary>
-    Private Shared Function P(Of T)(ByVal f As Object, ByVal sName As String) As T
-        Return CType(f.GetType().GetProperty(sName, BF).GetValue(f, Nothing), T)
-    End Function
 
     ''' <summary>The grid's rows as "col=value" texts of the named columns, blank cells left out.</summary>
     Private Shared Function Grid(ByVal dg As DataGridView, ByVal ParamArray sCols() As String) As List(Of String)

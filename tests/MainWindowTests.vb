@@ -54,11 +54,6 @@ Public Class MainWindowTests
         FKG.myselfG.setSetupStr(sBackupPath, "BackupPath")
     End Sub
 
-    ''' <summary>A Friend WithEvents member of a form (control, menu item).</summary>
-    Private Shared Function P(Of T)(ByVal f As Object, ByVal sName As String) As T
-        Return CType(f.GetType().GetProperty(sName, BF).GetValue(f, Nothing), T)
-    End Function
-
     Private Shared Function Fld(ByVal o As Object, ByVal sName As String) As Object
         Return o.GetType().GetField(sName, BF).GetValue(o)
     End Function

@@ -13,10 +13,6 @@ Public Class MaintenanceTests
         DbTest.LogIn()
     End Sub
 
-    Private Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal sName As String) As T
-        Return CType(f.Controls.Find(sName, True)(0), T)
-    End Function
-
     ''' <summary>Runs the clicks of a dialog in its own modal loop, after UI's answering tick has
     ''' returned (Mono's timer does not tick again inside its own tick, so a MsgBox the clicks open
     ''' would stay unanswered), and closes it if they leave it open.</summary>

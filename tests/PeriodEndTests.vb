@@ -10,7 +10,6 @@ Imports Xunit
 ''' </summary>
 Public Class PeriodEndTests
 
-    Private Const BF As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
     Private Const NIAN As Integer = 2008
 
     ''' <summary>The administrator on the server in December of a year of its own with twelve open
@@ -37,11 +36,6 @@ Public Class PeriodEndTests
             DbTest.Exec("insert into KMDM (KMDM,KMMC,KMQM,Nian,SFMJ,HSLBKC,HSLBGZ,SFJY) values (?,?,?,?,?,?,?,false)", a(0), a(1), a(1), NIAN, a(2) = "1", a(3) = "KC", a(3) = "GZ")
         Next
     End Sub
-
-    ''' <summary>A Friend WithEvents member of a form.</summary>
-    Private Shared Function P(Of T)(ByVal f As Object, ByVal sName As String) As T
-        Return CType(f.GetType().GetProperty(sName, BF).GetValue(f, Nothing), T)
-    End Function
 
     ''' <summary>Opens a form modally, as the menu does, and acts on it once it shows (from its own
     ''' message loop, so that UI answers the boxes the action raises); the form is closed after the

@@ -26,10 +26,6 @@ Public Class ReportTests
         DbTest.Exec("delete from ZDYBB where ConText in ('测试综合查询','测试过程报表','测试报表窗')")
     End Sub
 
-    Private Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal sName As String) As T
-        Return CType(f.Controls.Find(sName, True)(0), T)
-    End Function
-
     Private Shared Sub DoubleClickItem(ByVal lb As ListBox, ByVal sItem As String)
         lb.SelectedItem = sItem
         lb.GetType().GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lb, New Object() {EventArgs.Empty})

@@ -152,10 +152,6 @@ Public Class SharedLibDbTests
         Next
     End Sub
 
-    Private Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal sName As String) As T
-        Return CType(f.Controls.Find(sName, True)(0), T)
-    End Function
-
     <Fact>
     Public Sub ReportConditionsAreKeptAndFilterTheRun()
         UI.Reset()

@@ -46,10 +46,6 @@ Public Class StartTests
         Next
     End Sub
 
-    Private Shared Function Ctl(Of T As Control)(ByVal f As Control, ByVal sName As String) As T
-        Return CType(f.Controls.Find(sName, True)(0), T)
-    End Function
-
     ''' <summary>Raises a control's event as the user does (OnValidated …).</summary>
     Private Shared Sub Raise(ByVal c As Control, ByVal sOn As String)
         c.GetType().GetMethod(sOn, BF, Nothing, {GetType(EventArgs)}, Nothing).Invoke(c, {EventArgs.Empty})

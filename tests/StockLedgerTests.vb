@@ -10,7 +10,6 @@ Imports Xunit
 ''' </summary>
 Public Class StockLedgerTests
 
-    Private Const BF As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
     Private Const NIAN As Integer = 2012
     Private ReadOnly sRK As String, sCK As String
 
@@ -41,11 +40,6 @@ Public Class StockLedgerTests
 
     Private Shared Function CK() As Integer
         Return DbTest.Rows("select ID from CangKuInfo where Name='主仓库'").Rows(0)(0)
-    End Function
-
-    ''' <summary>A Friend WithEvents member of a form (control, grid, button).</summary>
-    Private Shared Function P(Of T)(ByVal f As Object, ByVal sName As String) As T
-        Return CType(f.GetType().GetProperty(sName, BF).GetValue(f, Nothing), T)
     End Function
 
     ''' <summary>The grid row whose column iCol reads sText.</summary>

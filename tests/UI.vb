@@ -57,6 +57,22 @@ Public Module UI
         Next
     End Sub
 
+    ''' <summary>A Friend WithEvents member of a form (control, grid, button, menu item).</summary>
+    Public Function P(Of T)(ByVal f As Object, ByVal sName As String) As T
+        Return CType(f.GetType().GetProperty(sName, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic).GetValue(f, Nothing), T)
+    End Function
+
+    ''' <summary>Clicks the form's menu item or button of that name.</summary>
+    Public Sub Click(ByVal f As Object, ByVal sName As String)
+        Dim o As Object = P(Of Object)(f, sName)
+        If TypeOf o Is ToolStripItem Then CType(o, ToolStripItem).PerformClick() Else CType(o, Button).PerformClick()
+    End Sub
+
+    ''' <summary>The control of that name anywhere on the form.</summary>
+    Public Function Ctl(Of T As Control)(ByVal f As Control, ByVal sName As String) As T
+        Return CType(f.Controls.Find(sName, True)(0), T)
+    End Function
+
     ''' <summary>Answers the next file dialog (Mono's CommonDialog form): types sFile and clicks 打开/保存.</summary>
     Public Sub AnswerFileDialog(ByVal sFile As String)
         Const BF As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic

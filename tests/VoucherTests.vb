@@ -10,7 +10,6 @@ Imports Xunit
 ''' </summary>
 Public Class VoucherTests
 
-    Private Const BF As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
     Private Const NIAN As Integer = 2044
     Private Const GN As String = "审核测试单"
     Private ReadOnly iGN As Integer
@@ -72,15 +71,6 @@ Public Class VoucherTests
     Private Shared Function Approver(ByVal sTable As String, ByVal sWhere As String) As String
         Return String.Join(",", DbTest.Rows("select distinct coalesce(审核,'') from " & sTable & " where " & If(sTable = "PZ", "年份=", "Nian=") & NIAN & " and " & sWhere & " order by 1").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
     End Function
-
-    Private Shared Function P(Of T)(ByVal f As Object, ByVal sName As String) As T
-        Return CType(f.GetType().GetProperty(sName, BF).GetValue(f, Nothing), T)
-    End Function
-
-    Private Shared Sub Click(ByVal f As Object, ByVal sName As String)
-        Dim o As Object = P(Of Object)(f, sName)
-        If TypeOf o Is ToolStripItem Then CType(o, ToolStripItem).PerformClick() Else CType(o, Button).PerformClick()
-    End Sub
 
     ''' <summary>Acts on the next form of type T once it shows, then closes it; a failure is kept in err.</summary>
     Private Sub Arm(Of T As Form)(ByVal act As Action(Of T))

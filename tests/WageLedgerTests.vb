@@ -10,7 +10,6 @@ Imports Xunit
 ''' </summary>
 Public Class WageLedgerTests
 
-    Private Const BF As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
     Private Const NIAN As Integer = 2013
 
     Public Sub New()
@@ -37,11 +36,6 @@ Public Class WageLedgerTests
                         NIAN, l(0), l(1), New Date(NIAN, CInt(l(0)), 5), l(2), l(3), l(4), l(5), l(6), l(7), l(8))
         Next
     End Sub
-
-    ''' <summary>A Friend WithEvents member of a form (control, grid, button).</summary>
-    Private Shared Function P(Of T)(ByVal f As Object, ByVal sName As String) As T
-        Return CType(f.GetType().GetProperty(sName, BF).GetValue(f, Nothing), T)
-    End Function
 
     Private Shared Function Row(ByVal dg As DataGridView, ByVal iCol As Integer, ByVal sText As String) As DataGridViewRow
         Return dg.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(iCol).Value IsNot Nothing AndAlso r.Cells(iCol).Value.ToString = sText)
