@@ -39,10 +39,7 @@ Public Module DbTest
     ''' <summary>Runs one statement with positional ? parameters; fails the test if it fails.</summary>
     Public Sub Exec(ByVal sSQL As String, ByVal ParamArray values() As Object)
         Dim rw As New MDBReadWrite.MDBReadWrite(ConStr)
-        For Each v As Object In values
-            rw.oleCommand.Parameters.AddWithValue("?", v)
-        Next
-        If Not rw.Write(sSQL) Then Throw New InvalidOperationException(sSQL & ": " & rw.myExceptionInformation)
+        If Not rw.Write(sSQL, values) Then Throw New InvalidOperationException(sSQL & ": " & rw.myExceptionInformation)
     End Sub
 
     ''' <summary>The first result table of a query.</summary>

@@ -400,20 +400,27 @@ Public Class MDBReadWrite
 
     End Function
 
-    ''' <summary>Reader, Write and bExsit with the statement's ? placeholders taken by the values, in order.</summary>
+    ''' <summary>Reader, Write and bExsit with the statement's ? placeholders taken by the values, in order.
+    ''' The values are cleared once the statement has run, so the object can run the next one.</summary>
     Public Function Reader(ByVal sSQLSelectString As String, ByVal ParamArray values() As Object) As DataSet
         AddValues(values)
-        Return Reader(sSQLSelectString)
+        Dim ds As DataSet = Reader(sSQLSelectString)
+        oleCommand.Parameters.Clear()
+        Return ds
     End Function
 
     Public Function Write(ByVal sCMD As String, ByVal ParamArray values() As Object) As Boolean
         AddValues(values)
-        Return Write(sCMD)
+        Dim bDone As Boolean = Write(sCMD)
+        oleCommand.Parameters.Clear()
+        Return bDone
     End Function
 
     Public Function bExsit(ByVal sSQLSelectString As String, ByVal ParamArray values() As Object) As Boolean
         AddValues(values)
-        Return bExsit(sSQLSelectString)
+        Dim bFound As Boolean = bExsit(sSQLSelectString)
+        oleCommand.Parameters.Clear()
+        Return bFound
     End Function
 
     Private Sub AddValues(ByVal values() As Object)

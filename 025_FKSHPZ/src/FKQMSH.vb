@@ -21,12 +21,10 @@ Public Class FKQMSH
 
     Private Sub FillDG()
         Dim rw As New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasR)
-        rw.oleCommand.Parameters.AddWithValue("?", CInt(txtNian.Text))
-        rw.oleCommand.Parameters.AddWithValue("?", CInt(nudYue.Value))
         dgvGN.DataSource = rw.Reader("select GongNengShu.ConText as 功能名称,count(*) as 单据数," &
             "sum(case when isnull(JiBenCaoZuo.审核,'')='' then 1 else 0 end) as 未审核 " &
             "from JiBenCaoZuo,GongNengShu where JiBenCaoZuo.A_GNSID=GongNengShu.ID and JiBenCaoZuo.Nian=? and JiBenCaoZuo.Yue=? " &
-            "and JiBenCaoZuo.删除='false' group by GongNengShu.ConText order by GongNengShu.ConText").Tables(0)
+            "and JiBenCaoZuo.删除='false' group by GongNengShu.ConText order by GongNengShu.ConText", CInt(txtNian.Text), CInt(nudYue.Value)).Tables(0)
     End Sub
 
     Private Sub btnShenHe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShenHe.Click
@@ -44,9 +42,7 @@ Public Class FKQMSH
         Dim sYongHu As String = If(FKG.myselfG.YongHu, "")
         Dim iNian As Integer = CInt(txtNian.Text)
         Dim iYue As Integer = CInt(nudYue.Value)
-        Dim rw As New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasR)
-        rw.oleCommand.Parameters.AddWithValue("?", iNian & iYue.ToString.PadLeft(2, "0"c))
-        If rw.bExsit("select NY from FKZQ where NY=? and JiZhang='true'") Then
+        If New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasR).bExsit("select NY from FKZQ where NY=? and JiZhang='true'", iNian & iYue.ToString.PadLeft(2, "0"c)) Then
             MsgBox("当月已经记帐,请先反记帐,然后再反取消审核!", MsgBoxStyle.Information, "提示")
             Exit Sub
         End If

@@ -20,9 +20,7 @@ Public Class ImportInFun
         rowGNS("Nian") = FKG.myselfG.NianFen
         InsertRow(mdb, "GongNengShu", rowGNS)
         ' the new row is the latest of its name (FreedomCore also finds a saved function by its name)
-        mdb.oleCommand.Parameters.AddWithValue("Context", rowGNS("Context"))
-        Dim iGNSID As Integer = mdb.Reader("select max(ID) from GongNengShu where Context=?").Tables(0).Rows(0).Item(0)
-        mdb.oleCommand.Parameters.Clear()
+        Dim iGNSID As Integer = mdb.Reader("select max(ID) from GongNengShu where Context=?", rowGNS("Context")).Tables(0).Rows(0).Item(0)
 
         For Each sTable As String In New String() {"GongNeng", "GN_KuCun", "GN_GongZi", "GN_PZ"}
             If ds.Tables.Contains(sTable) Then

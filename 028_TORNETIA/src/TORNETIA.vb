@@ -46,9 +46,7 @@ Public Class TORNETIA
     ''' <summary>Takes the report and its table before 报表条件设置 loads them, then runs it.</summary>
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
         sBBName = sCXName
-        Dim rw As New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasR)
-        rw.oleCommand.Parameters.AddWithValue("?", If(sCXName, ""))
-        Dim ds As DataSet = rw.Reader("select Biao from ZDYBB where ConText=?")
+        Dim ds As DataSet = New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasR).Reader("select Biao from ZDYBB where ConText=?", If(sCXName, ""))
         Dim bYou As Boolean = ds IsNot Nothing AndAlso ds.Tables(0).Rows.Count > 0
         If bYou Then sBiao = ds.Tables(0).Rows(0)(0).ToString
         MyBase.OnLoad(e)

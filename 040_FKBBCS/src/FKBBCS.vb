@@ -124,10 +124,7 @@ Public Class FKBBCS
         For Each tj As String() In TiaoJianXiang()
             l.Add(String.Join(vbTab, tj))
         Next
-        Dim rw As New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasW)
-        rw.oleCommand.Parameters.AddWithValue("?", String.Join(vbCrLf, l))
-        rw.oleCommand.Parameters.AddWithValue("?", sBBName)
-        If rw.Write("update ZDYBB set YHKJTJ=? where ConText=?") Then
+        If New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasW).Write("update ZDYBB set YHKJTJ=? where ConText=?", String.Join(vbCrLf, l), sBBName) Then
             drBB("YHKJTJ") = String.Join(vbCrLf, l)
             MsgBox("筛选条件已保存！", MsgBoxStyle.Information, "提示")
         End If

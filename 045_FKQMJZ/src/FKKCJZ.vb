@@ -153,24 +153,18 @@ Public Class FKKCJZ
     Private Sub btnKCFJZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKCFJZ.Click
         Dim MDBConnect As New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasW)
         ' The latest closed period of the year that is not before the start month.
-        MDBConnect.oleCommand.Parameters.AddWithValue("?", FKG.myselfG.dQiYongRiQi.Year.ToString & FKG.myselfG.dQiYongRiQi.Month.ToString.PadLeft(2, "0"))
-        MDBConnect.oleCommand.Parameters.AddWithValue("?", FKG.myselfG.NianFen & "%")
-        Dim ds As DataSet = MDBConnect.Reader("select NY from FKZQ where JieZhang='true' and NY >= ? and NY like ? order by NY desc")
-        MDBConnect.oleCommand.Parameters.Clear()
+        Dim ds As DataSet = MDBConnect.Reader("select NY from FKZQ where JieZhang='true' and NY >= ? and NY like ? order by NY desc",
+                                              FKG.myselfG.dQiYongRiQi.Year.ToString & FKG.myselfG.dQiYongRiQi.Month.ToString.PadLeft(2, "0"), FKG.myselfG.NianFen & "%")
         If ds.Tables(0).Rows.Count = 0 Then
             Exit Sub
         End If
         Dim sNY As String = ds.Tables(0).Rows(0).Item(0)
         If CInt(sNY.Substring(4, 2)) = 12 Then
             For Each sYE As String() In YETables
-                MDBConnect.oleCommand.Parameters.AddWithValue("?", FKG.myselfG.NianFen + 1)
-                MDBConnect.Write("update " & sYE(0) & " set NCJFYE=0,NCDFYE=0,NCJFSL=0,NCDFSL=0 where Nian=?")
-                MDBConnect.oleCommand.Parameters.Clear()
+                MDBConnect.Write("update " & sYE(0) & " set NCJFYE=0,NCDFYE=0,NCJFSL=0,NCDFSL=0 where Nian=?", FKG.myselfG.NianFen + 1)
             Next
         End If
-        MDBConnect.oleCommand.Parameters.AddWithValue("?", sNY)
-        MDBConnect.Write("update FKZQ SET JieZhang='false' WHERE NY=?")
-        MDBConnect.oleCommand.Parameters.Clear()
+        MDBConnect.Write("update FKZQ SET JieZhang='false' WHERE NY=?", sNY)
         Me.FillDG()
     End Sub
 
