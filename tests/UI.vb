@@ -100,9 +100,12 @@ Public Module UI
         psi.RedirectStandardOutput = True
         psi.EnvironmentVariables(sVariable) = sJob
         Using p As Process = Process.Start(psi)
-            Dim s As String = p.StandardOutput.ReadToEnd()
-            Xunit.Assert.True(p.WaitForExit(120000))
-            Return s
+            Dim s As Threading.Tasks.Task(Of String) = p.StandardOutput.ReadToEndAsync()
+            ' a runner still there after two minutes (a job waiting for ever) is ended
+            Dim bExited As Boolean = p.WaitForExit(120000)
+            If Not bExited Then p.Kill()
+            Xunit.Assert.True(bExited, s.Result)
+            Return s.Result
         End Using
     End Function
 

@@ -315,24 +315,58 @@ Public Class VoucherTests
                      String.Join(";", {1, 2, 3, 4}.Select(Function(i) i & "|" & BH(i))), Numbers())
     End Sub
 
+    ''' <summary>手工编号 on May's 记 vouchers: types the new number into one line of each voucher, as
+    ''' the user does, checks that it reached the voucher's other line, and renumbers.</summary>
+    Private Shared Sub TypeNewNumbersAndRenumber(ByVal f As ZPHXG.Form1)
+        P(Of DateTimePicker)(f, "DateTimePicker1").Value = New Date(NIAN, 5, 10)
+        P(Of ComboBox)(f, "ComboBox1").Text = "记"
+        Click(f, "Button1")
+        Dim g As DataGridView = P(Of DataGridView)(f, "DataGridView1")
+        Assert.Equal(4, g.RowCount)
+        For Each i As Integer In {0, 3}
+            g.CurrentCell = g.Rows(i).Cells("新凭证号")
+            g.BeginEdit(True)
+            g.EditingControl.Text = If(i = 0, "2", "1")
+            g.CurrentCell = g.Rows(i).Cells("编号")
+        Next
+        Assert.Equal("2 2 1 1", String.Join(" ", g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("新凭证号").Value.ToString)))
+        Click(f, "Button2")
+    End Sub
+
     <Fact>
     Public Sub ManualNumberingGivesEachVoucherItsTypedNumber()
         V(1, 100) : V(2, 200)
         Dim sOld As String = FKG.myselfG.getConStr()
         FKG.myselfG.setConStr(DbTest.ConStr)
         Try
-            Modal(New ZPHXG.Form1,
-                Sub(f)
-                    P(Of DateTimePicker)(f, "DateTimePicker1").Value = New Date(NIAN, 5, 10)
-                    P(Of ComboBox)(f, "ComboBox1").Text = "记"
-                    Click(f, "Button1")
-                    Dim g As DataGridView = P(Of DataGridView)(f, "DataGridView1")
-                    Assert.Equal(4, g.RowCount)
-                    For Each r As DataGridViewRow In g.Rows
-                        r.Cells("新凭证号").Value = If(r.Cells("编号").Value.ToString = BH(1), 2, 1)
-                    Next
-                    Click(f, "Button2")
+            ' 凭证整理's 手工编号
+            Modal(New FKPZCL.FKPZZL,
+                Sub(z)
+                    Arm(Of ZPHXG.Form1)(AddressOf TypeNewNumbersAndRenumber)
+                    Click(z, "Button3")
                 End Sub)
+        Finally
+            FKG.myselfG.setConStr(sOld)
+        End Try
+        Assert.Equal(PZH(1) & "|" & BH(1) & "|200;" & PZH(2) & "|" & BH(2) & "|100 / 1|" & BH(1) & ";2|" & BH(2), Numbers())
+    End Sub
+
+    ''' <summary>ZPHXG.exe started alone, with Record.xml's connection: it runs in a process of its own
+    ''' (a failed write would wait there for a key file), whose session holds no connection.</summary>
+    <Fact>
+    Public Sub ManualNumberingAloneRenumbersWithTheSavedConnection()
+        If Environment.GetEnvironmentVariable("VOUCHERTESTS_JOB") = "alone" Then
+            ' (this class's constructor there clears the year first)
+            V(1, 100) : V(2, 200)
+            FKG.myselfG.asasR = "" : FKG.myselfG.asasW = ""
+            Modal(New ZPHXG.Form1, AddressOf TypeNewNumbersAndRenumber)
+            Console.WriteLine("ZPHXG: renumbered")
+            Return
+        End If
+        Dim sOld As String = FKG.myselfG.getConStr()
+        FKG.myselfG.setConStr(DbTest.ConStr)
+        Try
+            Assert.Contains("ZPHXG: renumbered", UI.RunInOwnProcess("Tests.VoucherTests.ManualNumberingAloneRenumbersWithTheSavedConnection", "VOUCHERTESTS_JOB", "alone"))
         Finally
             FKG.myselfG.setConStr(sOld)
         End Try

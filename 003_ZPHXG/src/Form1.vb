@@ -3,6 +3,7 @@ Public Class Form1
     Dim iNian As Integer, iYue As Integer
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         myselfG.asasR = myselfG.getConStr
+        myselfG.asasW = myselfG.getConStr
         iNian = DateTimePicker1.Value.Year
         iYue = DateTimePicker1.Value.Month
         With New MDBReadWrite.MDBReadWrite(myselfG.asasR)
@@ -84,7 +85,8 @@ Public Class Form1
         End With
     End Sub
 
-    Private Sub DataGridView1_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellValidated
+    ' Also on CellEndEdit: Mono raises CellValidated before it commits the edited value, and then only.
+    Private Sub DataGridView1_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellValidated, DataGridView1.CellEndEdit
         ' Copies the typed number to every row with the same 编号, so one entry fills the whole
         ' voucher.
         If DataGridView1.Columns(e.ColumnIndex).Name = "新凭证号" Then
