@@ -9,12 +9,9 @@ Imports Xunit
 ''' picker FKXKM filters by keyword and picks with the keyboard or a double-click.
 ''' </summary>
 Public Class KMDMTests
-    Implements IDisposable
 
     Private Const BF As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
     Private Const NIAN As Integer = 2091
-
-    Private ReadOnly oCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
 
     ''' <summary>The administrator logged in to a year of its own, with this chart of accounts (4222):
     ''' 1001 库存现金, 1002 银行存款 (100201 工商银行, 100202 建设银行), 1403 原材料.</summary>
@@ -23,8 +20,6 @@ Public Class KMDMTests
         DbTest.LogIn()
         FKG.myselfG.NianFen = NIAN
         FKG.myselfG.sKMJS = "4222"
-        ' the mnemonic is built from the GB2312 codes of the name, as on a Chinese Windows
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("zh-CN")
         For Each t As String In {"KMDM", "KMFZSX", "JiBenCaoZuo"}
             DbTest.Exec("delete from " & t & " where Nian=" & NIAN)
         Next
@@ -34,10 +29,6 @@ Public Class KMDMTests
             DbTest.Exec("insert into KMDM (KMDM,KMMC,KMQM,ZJF,SLDW,KMLB,ZYGS,SFJY,Nian,HSLBKC,HSLBGZ,HSLBWL,HSLBWW,wbdw,SFMJ) values (?,?,?,?,'',1,6,'n',?,true,false,false,false,'',?)",
                  a(0), a(1), If(a(0).Length > 4, "银行存款_" & a(1), a(1)), a(2), NIAN, a(3) = "1")
         Next
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Threading.Thread.CurrentThread.CurrentCulture = oCulture
     End Sub
 
     Private Shared Function Rows(ByVal sSQL As String) As DataTable
@@ -95,6 +86,12 @@ Public Class KMDMTests
             Assert.Equal({True, False}, {CBool(r("HSLBKC")), CBool(r("SFJY"))})
             Assert.Equal("100203", dg.CurrentRow.Cells(1).Value)
             Assert.Equal(6, dg.RowCount)
+        End Using
+        ' the picker finds it by its mnemonic
+        Using k As New WELVIREN.FKXKM(" sfjy='n'", True)
+            k.Show()
+            P(Of TextBox)(k, "txtKey").Text = "nyyx"
+            Assert.Equal("100203", k.myKM.sKMDM)
         End Using
     End Sub
 

@@ -141,6 +141,14 @@ Public Class MaintenanceTests
             Assert.Equal(1, dg.Rows.Count)
             Assert.Equal("admin", dg.Rows(0).Cells("YongHuName").Value)
             Assert.Equal("共 1 行", Ctl(Of Label)(f, "lblInfo").Text)
+            ' an update fills no grid and changes its rows
+            Ctl(Of TextBox)(f, "txtSQL").Text = "update YHZhuangTai set YHMAC='sqltool' where YongHuName='sqltool'"
+            DbTest.Exec("insert into YHZhuangTai (YongHuName,YHMAC) values ('sqltool','')")
+            Ctl(Of Button)(f, "btnExec").PerformClick()
+            Assert.Equal("语句已执行", Ctl(Of Label)(f, "lblInfo").Text)
+            Assert.Empty(UI.Messages)
+            Assert.Equal("sqltool", Val1("select YHMAC from YHZhuangTai where YongHuName='sqltool'"))
+            DbTest.Exec("delete from YHZhuangTai where YongHuName='sqltool'")
             ' a statement the database refuses: its message, and no grid
             Ctl(Of TextBox)(f, "txtSQL").Text = "select * from 没有这个表"
             Ctl(Of Button)(f, "btnExec").PerformClick()
@@ -224,9 +232,9 @@ Public Class MaintenanceTests
         Next
         DbTest.Exec("delete from JiBenCaoZuo where Nian<=?", SPLIT)
         DbTest.Exec("delete from FKZQ where NY like ?", SPLIT & "%")
-        DbTest.Exec("delete from KMDM where KMDM='1122901'")
-        DbTest.Exec("delete from KMYE where KMDM='1122901'")
-        DbTest.Exec("delete from WLKHDZH where WLKHDM='1122901'")
+        DbTest.Exec("delete from KMDM where KMDM in ('1122901','2202901')")
+        DbTest.Exec("delete from KMYE where KMDM in ('1122901','2202901')")
+        DbTest.Exec("delete from WLKHDZH where WLKHDM in ('1122901','2202901')")
     End Sub
 
     <Fact>
@@ -244,6 +252,9 @@ Public Class MaintenanceTests
             ' a customer whose next-year opening balance becomes the split's reconciliation
             DbTest.Exec("insert into KMDM (KMDM,Nian,KMMC,KMQM,HSLBWL,SFMJ) values ('1122901',?,'拆分客户','应收账款_拆分客户',true,true)", SPLIT)
             DbTest.Exec("insert into KMYE (KMDM,Nian,NCJFYE) values ('1122901',?,500)", SPLIT + 1)
+            ' and a supplier, whose reconciliation carries its opening credit balance
+            DbTest.Exec("insert into KMDM (KMDM,Nian,KMMC,KMQM,HSLBWL,SFMJ) values ('2202901',?,'拆分供应商','应付账款_拆分供应商',true,true)", SPLIT)
+            DbTest.Exec("insert into KMYE (KMDM,Nian,NCDFYE) values ('2202901',?,300)", SPLIT + 1)
             SplitterLogIn()
             Using f As New DataSplitter.DataOrganizeForm
                 f.Show()
@@ -262,6 +273,8 @@ Public Class MaintenanceTests
                 Assert.Equal(1, CInt(Val1("select count(*) from [';database=" & sBakFile & "'].KuCun where 年份=" & SPLIT)))
                 Dim dz As DataRow = DbTest.Rows("select YEFX,YEJINE,DZHDATE from WLKHDZH where WLKHDM='1122901'").Rows(0)
                 Assert.Equal({"应收", "500", CStr(New Date(SPLIT, 12, 31))}, {dz(0).ToString, CDec(dz(1)).ToString("0"), CStr(CDate(dz(2)))})
+                dz = DbTest.Rows("select YEFX,YEJINE from WLKHDZH where WLKHDM='2202901'").Rows(0)
+                Assert.Equal({"应付", "300"}, {dz(0).ToString, CDec(dz(1)).ToString("0")})
 
                 DoubleClick(lbBak, CStr(SPLIT))
                 Ctl(Of Button)(f, "btnHebing").PerformClick()

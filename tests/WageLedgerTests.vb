@@ -134,16 +134,36 @@ Public Class WageLedgerTests
     End Sub
 
     <Fact>
+    Public Sub WageOpeningBalancesTotalEveryAccount()
+        DbTest.Exec("insert into KMDM (KMDM,KMMC,KMQM,SLDW,Nian,SFMJ,HSLBGZ) values ('2211002','奖金','奖金','',?,true,true)", NIAN)
+        DbTest.Exec("insert into GZYE (KMDM,Nian,NCDFYE) values ('2211002',?,2000)", NIAN)
+        Dim f As New MIBETRO.iniGZYEB
+        f.Show()
+        Dim dg As DataGridView = P(Of DataGridView)(f, "dgKMYE")
+        Assert.Equal({"合计", "7000"}, {dg.Rows(2).Cells(1).Value.ToString, CDec(dg.Rows(2).Cells(5).Value).ToString("0")})
+        Assert.Equal("初始化工资余额装入", P(Of Label)(f, "Label1").Text)
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub OutsourcingOpeningBalancesAreSavedWithTheirParents()
+        DbTest.Exec("insert into KMDM (KMDM,KMMC,KMQM,SLDW,Nian,SFMJ,HSLBWW) values ('1123002','乙厂','乙厂','',?,true,true)", NIAN)
+        DbTest.Exec("insert into WWYE (KMDM,Nian,NCJFYE) values ('1123002',?,300)", NIAN)
         Dim f As New FKWWYEB.iniWWYEB
         f.Show()
+        Assert.Equal({"初始委外余额装入", "初始化委外余额装入"}, {f.Text, P(Of Label)(f, "Label1").Text})
         Dim dg As DataGridView = P(Of DataGridView)(f, "dgKMYE")
         Assert.Equal("1123001", dg.Rows(0).Cells(0).Value)
         dg.Rows(0).Cells(3).Value = 800
         P(Of Button)(f, "btnSave").PerformClick()
-        Assert.Contains("工资余额初始化成功！", UI.Messages)
+        Assert.Contains("委外余额初始化成功！", UI.Messages)
         Dim t As DataTable = DbTest.Rows("select KMDM,NCJFYE from WWYE where Nian=" & NIAN & " order by KMDM")
-        Assert.Equal({"1123|800", "1123001|800"}, t.Rows.Cast(Of DataRow).Select(Function(x) x(0) & "|" & CDec(x(1)).ToString("0.##")))
+        Assert.Equal({"1123|1100", "1123001|800", "1123002|300"}, t.Rows.Cast(Of DataRow).Select(Function(x) x(0) & "|" & CDec(x(1)).ToString("0.##")))
+        f.Close()
+        ' opened again, 合计 is the sum of every account
+        f = New FKWWYEB.iniWWYEB
+        f.Show()
+        Assert.Equal(1100D, CDec(P(Of DataGridView)(f, "dgKMYE").Rows(2).Cells(3).Value))
         f.Close()
     End Sub
 

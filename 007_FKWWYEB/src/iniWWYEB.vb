@@ -3,7 +3,7 @@ Public Class iniWWYEB
     Inherits MIBETRO.iniGZYEB
 
     Public Sub New()
-        sYEB = "WWYE" : sKMTJ = "HSLBWW='true'"
+        sYEB = "WWYE" : sKMTJ = "HSLBWW='true'" : sLei = "委外"
         Text = "初始委外余额装入"
     End Sub
 End Class

@@ -1,6 +1,6 @@
 Public Class iniGZYEB
     ''' <summary>The balances and the accounts: the wage ones here, the outsourcing ones in FKWWYEB.iniWWYEB.</summary>
-    Protected Friend sYEB As String = "gzye", sKMTJ As String = "HSLBGZ='true'"
+    Protected Friend sYEB As String = "gzye", sKMTJ As String = "HSLBGZ='true'", sLei As String = "工资"
 
     Private Sub iniKMYEB_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = FKG.myselfG.FKIcon
@@ -9,6 +9,7 @@ Public Class iniGZYEB
 
     End Sub
     Private Sub fillLable()
+        Label1.Text = "初始化" & sLei & "余额装入"
         lblDanWei.Text = lblDanWei.Text & FKG.myselfG.QiYeMingCheng
         lblShijian.Text = "启用时间为：" + FKG.myselfG.dQiYongRiQi.ToShortDateString
     End Sub
@@ -49,7 +50,7 @@ Public Class iniGZYEB
         dtsum(1) = "合计"
         For i = 2 To ds.Tables(0).Columns.Count - 1
             dtsum(i) = 0
-            For iRow = 0 To ds.Tables(0).Rows.Count - 2
+            For iRow = 0 To ds.Tables(0).Rows.Count - 1
                 dtsum(i) = CDec(dtsum(i)) + CDec(ds.Tables(0).Rows(iRow).Item(i))
             Next
         Next
@@ -132,7 +133,7 @@ Public Class iniGZYEB
                 MDW.oleCommand.ExecuteNonQuery()
             Next
 
-            MsgBox("工资余额初始化成功！", MsgBoxStyle.Information, "提示")
+            MsgBox(sLei & "余额初始化成功！", MsgBoxStyle.Information, "提示")
         Else
             MsgBox("系统已经开始使用，不能再修改初始余额！", MsgBoxStyle.Information, "提示")
             MDW.oleConnect.Close()

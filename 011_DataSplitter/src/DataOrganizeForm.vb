@@ -118,7 +118,7 @@ Public Class DataOrganizeForm
                 "(select wlkhdm from wlkhdzh where DZhDate >=#" & TextBox1.Text & "-12-31#)")
         ' Same as above for payables, using the opening credit balance ncdfye.
         Dim mm As Boolean = ss.Write("insert into wlkhdzh (WLKHDM,DZHDATE,YEFX,YEJINE,SHUOMING,JZYWBH,JZWLBH,DZHTIME,备用) select " & _
-                    "kmye.kmdm,#" & TextBox1.Text & "-12-31#,'应付',ncjfye,'拆分自动对账','','',now,'系统拆分对账' from kmye,kmdm where kmye.nian=" & TextBox1.Text + 1 _
+                    "kmye.kmdm,#" & TextBox1.Text & "-12-31#,'应付',ncdfye,'拆分自动对账','','',now,'系统拆分对账' from kmye,kmdm where kmye.nian=" & TextBox1.Text + 1 _
                 & " and kmye.kmdm=kmdm.kmdm and kmdm.hslbwl='true' and kmdm.nian=" & TextBox1.Text & "  and ncdfye>0 and kmdm.sfmj='true'  and kmye.kmdm not in " & _
                 "(select wlkhdm from wlkhdzh where DZhDate >=#" & TextBox1.Text & "-12-31#)")
         ' The split years are deleted from the main database only when both reconciliation inserts

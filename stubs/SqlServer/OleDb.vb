@@ -174,7 +174,8 @@ Namespace Global.System.Data.OleDb
         Protected Overrides Function ExecuteDbDataReader(ByVal behavior As CommandBehavior) As DbDataReader
             Dim t As DataTable() = PgLink.Results(OpenLink(), CommandText, pars.List, CommandType = CommandType.StoredProcedure, CommandTimeout)
             If (behavior And CommandBehavior.CloseConnection) <> 0 Then conn.Close()
-            Return New DataTableReader(t)
+            ' a statement without a result set gives a reader of no columns, which Fill passes over
+            Return New DataTableReader(If(t.Length = 0, {New DataTable}, t))
         End Function
 
         Public Overrides Sub Prepare()
