@@ -102,6 +102,21 @@ Public Class MainWindowTests
     End Function
 
     <Fact>
+    Public Sub MenuIsDrawnAtTheTopAndItsDropDownsShowTheirItems()
+        Dim f As TelriLio.TelriLioMain = Open()
+        Dim ms As MenuStrip = P(Of MenuStrip)(f, "msZDY")
+        Assert.Equal(0, ms.Top)
+        Assert.True(ms.Bottom <= ms.Parent.Height)
+        Assert.Equal({"系统设置", "功能管理", "报表输出", "期末处理", "年度处理", "高级功能", "定制开发", "帮助", "管理员工具"}, ms.Items.Cast(Of ToolStripItem).Select(Function(x) x.Text).ToArray())
+        Dim hb As ToolStripMenuItem = CType(ms.Items(7), ToolStripMenuItem)
+        hb.ShowDropDown()
+        UI.Pump()
+        Assert.True(hb.DropDown.Visible)
+        Assert.Equal({"简介", "使用流程", "功能设计", "", "注册", "关于"}, hb.DropDownItems.Cast(Of ToolStripItem).Where(Function(x) x.Visible).Select(Function(x) x.Text).ToArray())
+        hb.HideDropDown()
+    End Sub
+
+    <Fact>
     Public Sub FunctionTreeShowsTheUsersFunctionsAndOpensOneAtATime()
         Dim iA As Integer = GN("材料", 1, False)
         Dim iF1 As Integer = GN("材料入库", iA, True, True)
@@ -408,6 +423,55 @@ Public Class MainWindowTests
         Finally
             FKG.myselfG.setSetupStr(sOld, "PicturePath")
             IO.Directory.Delete(sDir, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MainScreenDesignerShowsTheChosenTreePicturesAndFontsAgain()
+        Dim sDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "mwtree")
+        IO.Directory.CreateDirectory(IO.Path.Combine(sDir, "Pictrue"))
+        Dim sPic As String = IO.Path.Combine(IO.Path.GetTempPath(), "mwtree.png")
+        Using b As New Bitmap(4, 4)
+            b.Save(sPic, Imaging.ImageFormat.Png)
+        End Using
+        Dim sOld As String = FKG.myselfG.getSetupStr("PicturePath")
+        FKG.myselfG.setSetupStr(sDir, "PicturePath")
+        Try
+            Dim f As TelriLio.TelriLioMain = Open()
+            P(Of ToolStripMenuItem)(f, "打造主界面").PerformClick()
+            Dim j As JALVILIX.JALVILIX = Owned(Of JALVILIX.JALVILIX)(f)
+            ' each picture drop-down copies the chosen file to Pictrue and shows it
+            For Each c As String() In {New String() {"cbMCDT", "tlpMain"}, New String() {"cbGNSDT", "tvGNS"}, New String() {"cbBBSDT", "tvBBS"}}
+                AnswerFileDialog(sPic)
+                Raise(P(Of ComboBox)(j, c(0)), "OnDropDown", EventArgs.Empty)
+                Assert.Equal("\Pictrue\mwtree.png", P(Of ComboBox)(j, c(0)).Text)
+                Dim o As Object = P(Of Object)(j, c(1))
+                Assert.NotNull(If(TypeOf o Is TableLayoutPanel, CType(o, Control).BackgroundImage, CType(o, NewControls.TreeViewWithPaint).BackGroundImage))
+            Next
+            ' the fonts as the font dialogs write them
+            P(Of ComboBox)(j, "cbGNSZT").Text = "DejaVu Sans,14,1,False,False"
+            P(Of ComboBox)(j, "cbCDZT").Text = "DejaVu Sans,13,0,False,False"
+            ' each 保存 on its own page
+            For Each sButton As String In {"BtnSave", "btnGNSSave", "Button3"}
+                Dim b As Button = P(Of Button)(j, sButton)
+                Dim tp As Control = b
+                Do Until TypeOf tp Is TabPage
+                    tp = tp.Parent
+                Loop
+                P(Of TabControl)(j, "TabControl1").SelectedTab = CType(tp, TabPage)
+                b.PerformClick()
+            Next
+            j.Close()
+            P(Of ToolStripMenuItem)(f, "打造主界面").PerformClick()
+            j = Owned(Of JALVILIX.JALVILIX)(f)
+            Assert.NotNull(P(Of NewControls.TreeViewWithPaint)(j, "tvGNS").BackGroundImage)
+            Assert.NotNull(P(Of NewControls.TreeViewWithPaint)(j, "tvBBS").BackGroundImage)
+            Assert.Equal({14.0F, 13.0F}, {P(Of NewControls.TreeViewWithPaint)(j, "tvGNS").Font.SizeInPoints, P(Of MenuStrip)(j, "MenuStrip1").Font.SizeInPoints})
+            Assert.True(P(Of NewControls.TreeViewWithPaint)(j, "tvGNS").Font.Bold)
+        Finally
+            FKG.myselfG.setSetupStr(sOld, "PicturePath")
+            IO.Directory.Delete(sDir, True)
+            IO.File.Delete(sPic)
         End Try
     End Sub
 

@@ -45,9 +45,9 @@ Public Class JALVILIX
             sGaoKuan = DS.Tables(0).Rows(0).Item("MCZT")
             tlpMain.Refresh()
             tlpMain.BackgroundImage = Image.FromFile((sFilePath & cbMCDT.Text).Replace("\", IO.Path.DirectorySeparatorChar))
-            tvGNS.BackGroundImage = Image.FromFile(sFilePath & DS.Tables(0).Rows(0).Item("GNDT"))
+            tvGNS.BackGroundImage = Image.FromFile((sFilePath & DS.Tables(0).Rows(0).Item("GNDT")).Replace("\", IO.Path.DirectorySeparatorChar))
             tvGNS.Font = StringToFont(DS.Tables(0).Rows(0).Item("GNZT"))
-            tvBBS.BackGroundImage = Image.FromFile(sFilePath & DS.Tables(0).Rows(0).Item("bbDT"))
+            tvBBS.BackGroundImage = Image.FromFile((sFilePath & DS.Tables(0).Rows(0).Item("bbDT")).Replace("\", IO.Path.DirectorySeparatorChar))
             tvBBS.Font = StringToFont(DS.Tables(0).Rows(0).Item("bbZT"))
             MenuStrip1.Font = StringToFont(DS.Tables(0).Rows(0).Item("MMZT"))
             ToolStripStatusLabel1.Font = StringToFont(DS.Tables(0).Rows(0).Item("MMZT"))
@@ -105,7 +105,7 @@ Public Class JALVILIX
             ' Only the relative path is stored. It is resolved against sFilePath at load.
             cbMCDT.Text = "\Pictrue\" & IO.Path.GetFileName(dlg.FileName)
             tlpMain.BackgroundImageLayout = ImageLayout.Stretch
-            tlpMain.BackgroundImage = Image.FromFile(sFilePath & cbMCDT.Text)
+            tlpMain.BackgroundImage = Image.FromFile((sFilePath & cbMCDT.Text).Replace("\", IO.Path.DirectorySeparatorChar))
         Else
             ' Cancelling the dialog clears the main background selection.
             cbMCDT.Text = ""
@@ -298,7 +298,7 @@ Public Class JALVILIX
 
             End Try
             cbGNSDT.Text = "\Pictrue\" & IO.Path.GetFileName(dlg.FileName)
-            tvGNS.BackGroundImage = Image.FromFile(sFilePath & "\Pictrue\" & IO.Path.GetFileName(dlg.FileName))
+            tvGNS.BackGroundImage = Image.FromFile((sFilePath & "\Pictrue\" & IO.Path.GetFileName(dlg.FileName)).Replace("\", IO.Path.DirectorySeparatorChar))
             tvGNS.Refresh()
         End If
     End Sub
@@ -321,7 +321,7 @@ Public Class JALVILIX
 
             End Try
             cbBBSDT.Text = "\Pictrue\" & IO.Path.GetFileName(dlg.FileName)
-            tvBBS.BackGroundImage = Image.FromFile(sFilePath & "\Pictrue\" & IO.Path.GetFileName(dlg.FileName))
+            tvBBS.BackGroundImage = Image.FromFile((sFilePath & "\Pictrue\" & IO.Path.GetFileName(dlg.FileName)).Replace("\", IO.Path.DirectorySeparatorChar))
             tvBBS.Refresh()
         End If
     End Sub

@@ -140,6 +140,9 @@ Partial Public Class TelriLioMain
                             Dim toolMain = GetCDFromName(.Item(n).Item(1), Me.MenuStrip1.Items(m))
                             If Not IsNothing(toolMain) Then
                                 toolMain.Text = .Item(n)(2)
+                                ' Taken out of its old menu first: Mono's Add keeps the old (never
+                                ' shown) menu as the item's parent, and the item is then never drawn.
+                                toolMain.Owner.Items.Remove(toolMain)
                                 CType(msZDY.Items(i), ToolStripMenuItem).DropDownItems.Add(toolMain)
                             ' A separator row is added only when its name is in the user's
                             ' CDQuanXian list. Exit For stops it being added once for every
