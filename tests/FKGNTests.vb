@@ -126,6 +126,18 @@ Public Class FKGNTests
     End Sub
 
     <Fact>
+    Public Sub SaveIsRefusedOnceTheVIPTermOfTheCloudSignInHasEnded()
+        ' the company row the cloud sign-in (stubs/dradara) hands out for its unpaid account, as yunLogin keeps it
+        FKG.myselfG.YunUserInfo = New Freedom.dradara.Service().NewLogin("", "13800000000", "", "123456", 1, "").Tables(0).Rows(0)
+        Dim f As FKGN.FKGN = Open()
+        Enter(f, "Zhaiyao", "购入钢材", "JieFangKeMu", "1403001", "DaiFangKeMu", "2202001", "ShuLiang", "5", "DanJia", "20")
+        Click(f, "保存")
+        f.Close()
+        Assert.Equal({"您的软件已到期，请联系销售人员续费。"}, UI.Messages)
+        Assert.Equal(0, DbTest.Rows("select * from JiBenCaoZuo where Nian=" & NIAN).Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub NextLineJoinsTheDocumentAndANewDocumentTakesTheNextNumbers()
         Dim f As FKGN.FKGN = Open()
         Enter(f, "Zhaiyao", "购入钢材", "JieFangKeMu", "1403001", "DaiFangKeMu", "2202001", "ShuLiang", "5", "DanJia", "20")

@@ -112,8 +112,9 @@ Public Class Service
             Dim sField As String = If(bPhone = 1, "regPhone", "loginName")
             For Each r As DataRow In Accounts.Select(sField & "='" & sName.Replace("'", "''") & "'")
                 If CStr(r("regPWS")) = sPWS Then
+                    ' every account here is unpaid (VIP False): its VIP term is a date already past
                     list.Rows.Add(r("comName"), Setting("DBUser"), Setting("DBPassword"), Setting("DBName"), Setting("DBHost"),
-                                  r("loginName"), "", 1, False, r("LoginNumber"), r("freeEndDate"))
+                                  r("loginName"), Today.AddDays(-1).ToString("yyyy-MM-dd"), 1, False, r("LoginNumber"), r("freeEndDate"))
                 End If
             Next
         End SyncLock
