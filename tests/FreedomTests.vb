@@ -116,6 +116,42 @@ Public Class FreedomTests
         Assert.Equal(0, Rows("select * from GN_KuCun where GNSID=" & iID).Rows.Count)
     End Sub
 
+    ''' <summary>Types field names into a template grid's line from its 日期 column on, as the user
+    ''' does: each cell is edited and then left for the next.</summary>
+    Private Shared Sub TypeLine(ByVal dgv As DataGridView, ByVal iRow As Integer, ByVal ParamArray fields() As String)
+        For i As Integer = 0 To fields.Length - 1
+            dgv.CurrentCell = dgv.Rows(iRow).Cells(2 + i)
+            dgv.BeginEdit(True)
+            dgv.EditingControl.Text = fields(i)
+            dgv.CurrentCell = dgv.Rows(iRow).Cells(3 + i)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub LinesTypedIntoTheEmptyTemplatesAreSavedAndShownAgain()
+        Dim sName As String = "录入" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim f = OpenDesigner(-1)
+        P(Of TextBox)(f, "txtName").Text = sName
+        For Each sGrid As String In {"dgvKuCun", "dgvPingZheng"}
+            Dim dgv = P(Of DataGridView)(f, sGrid)
+            TypeLine(dgv, 0, "RiQi", "Zhaiyao")
+            TypeLine(dgv, 1, "RiQi", "JieFangKeMu")
+        Next
+        Click(f, "保存")
+        f.Close()
+        Assert.Empty(UI.Messages)
+        Dim iID As Integer = CInt(Rows("select ID from GongNengShu where Context='" & sName & "'").Rows(0)(0))
+        For Each sTable As String In {"GN_KuCun", "GN_PZ"}
+            Assert.Equal({"RiQi Zhaiyao", "RiQi JieFangKeMu"}, Rows("select 日期,摘要 from " & sTable & " where GNSID=" & iID & " order by Hang").Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)).ToArray())
+        Next
+        ' 修改功能 shows them again, the empty line to type into below
+        f = OpenDesigner(iID)
+        For Each sGrid As String In {"dgvKuCun", "dgvPingZheng"}
+            Assert.Equal({"RiQi Zhaiyao", "RiQi JieFangKeMu", " "}, P(Of DataGridView)(f, sGrid).Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(2).Value.ToString & " " & r.Cells(3).Value.ToString).ToArray())
+        Next
+        f.Close()
+    End Sub
+
     <Fact>
     Public Sub OpenedFunctionShowsItsDesignSavesItsTemplateAndSaveAsMakesACopy()
         Dim sName As String = "修改" & Guid.NewGuid.ToString("N").Substring(0, 8)

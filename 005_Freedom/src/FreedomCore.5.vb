@@ -193,6 +193,13 @@ Partial Public Class FreedomCore
         dgvKuCun.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
         fillmdb.DataBind(dgvGongzi, "select  显示,编号,日期,摘要,科目,对应科目,借方数量,借方单位,借方单价,借方金额,贷方数量,贷方单位,贷方单价,贷方金额,仓库,经手人,备用1,备用2,备用3,备用4,备用5,备用6,备用7,备用8,备用9,备用10,备用11,备用12,备用13,备用14,备用15,备用16,备用17,备用18,备用19,备用20  from GN_GongZi,GongnengShu where GN_GongZi.GNSID=GongNengShu.ID and GongNengShu.ID=" & Me.iGongnengID)
         fillmdb.DataBind(dgvPingZheng, "select  显示,编号,日期,摘要,科目,对应科目,借方数量,借方单位,借方单价,借方金额,贷方数量,贷方单位,贷方单价,贷方金额,仓库,经手人,备用1,备用2,备用3,备用4,备用5,备用6,备用7,备用8,备用9,备用10,备用11,备用12,备用13,备用14,备用15,备用16,备用17,备用18,备用19,备用20  from GN_PZ,GongnengShu where GN_PZ.GNSID=GongNengShu.ID and GongNengShu.ID=" & Me.iGongnengID)
+        ' Mono's grid loses what is typed into the add-row line of a bound table (it adds two table
+        ' rows for it and writes to neither): each table keeps an empty last row instead, which the
+        ' saves pass over as they pass over the add-row line, and gets another once it is typed into.
+        For Each dgv As DataGridView In {dgvKuCun, dgvGongzi, dgvPingZheng}
+            dgv.AllowUserToAddRows = False
+            CType(dgv.DataSource, DataSet).Tables(0).Rows.Add()
+        Next
 
     End Sub
 

@@ -149,6 +149,11 @@ Partial Public Class FreedomCore
             dgvPingZheng.CurrentCell.Value = ""
         End If
     End Sub
+
+    Private Sub dgv_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvKuCun.CellEndEdit, dgvGongzi.CellEndEdit, dgvPingZheng.CellEndEdit
+        Dim dgv As DataGridView = sender
+        If e.RowIndex = dgv.RowCount - 1 AndAlso dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value.ToString <> "" Then CType(dgv.DataSource, DataSet).Tables(0).Rows.Add()
+    End Sub
     Private Sub SaveXSBiao()
         Dim mdbGongN As New MDBReadWrite.MDBReadWrite(myselfG.asasW)
         mdbGongN.Write("update GongNengShu set KuCun='" & ckbKucun.Checked & "',Gongzi='" & ckbGongZi.Checked & "',PZ='" & ckbPingZheng.Checked & "' where ID =" & iGongnengID)
