@@ -377,11 +377,12 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub MainScreenDesignerSavesTilesCellSizesAndPictures()
+    Public Sub MainScreenDesignerSavesTilesCellSizesPicturesAndFonts()
         Dim sDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "mwpic")
         IO.Directory.CreateDirectory(IO.Path.Combine(sDir, "Pictrue"))
         Using b As New Bitmap(4, 4)
             b.Save(IO.Path.Combine(sDir, "Pictrue", "main.png"), Imaging.ImageFormat.Png)
+            b.Save(IO.Path.Combine(sDir, "main.png"), Imaging.ImageFormat.Png)
         End Using
         Dim sOld As String = FKG.myselfG.getSetupStr("PicturePath")
         FKG.myselfG.setSetupStr(sDir, "PicturePath")
@@ -403,7 +404,26 @@ Public Class MainWindowTests
                                                     P(Of Button)(s, "OK_Button").PerformClick()
                                                 End Sub)
             P(Of Button)(j, "Button2").PerformClick()
-            P(Of ComboBox)(j, "cbMCDT").Text = "\Pictrue\main.png"
+            ' each picture drop-down copies the chosen file to Pictrue and shows it
+            For Each c As String() In {New String() {"cbMCDT", "tlpMain"}, New String() {"cbGNSDT", "tvGNS"}, New String() {"cbBBSDT", "tvBBS"}}
+                AnswerFileDialog(IO.Path.Combine(sDir, "main.png"))
+                Raise(P(Of ComboBox)(j, c(0)), "OnDropDown", EventArgs.Empty)
+                Assert.Equal("\Pictrue\main.png", P(Of ComboBox)(j, c(0)).Text)
+                Dim o As Object = P(Of Object)(j, c(1))
+                Assert.NotNull(If(TypeOf o Is TableLayoutPanel, CType(o, Control).BackgroundImage, CType(o, NewControls.TreeViewWithPaint).BackGroundImage))
+            Next
+            ' the tree and menu fonts as the font dialogs write them, each saved on its own page
+            P(Of ComboBox)(j, "cbGNSZT").Text = "DejaVu Sans,14,1,False,False"
+            P(Of ComboBox)(j, "cbCDZT").Text = "DejaVu Sans,13,0,False,False"
+            For Each sButton As String In {"btnGNSSave", "Button3"}
+                Dim tp As Control = P(Of Button)(j, sButton)
+                Do Until TypeOf tp Is TabPage
+                    tp = tp.Parent
+                Loop
+                P(Of TabControl)(j, "TabControl1").SelectedTab = CType(tp, TabPage)
+                P(Of Button)(j, sButton).PerformClick()
+            Next
+            P(Of TabControl)(j, "TabControl1").SelectedIndex = 0
             Dim dg As DataGridView = P(Of DataGridView)(j, "DataGridView1")
             dg.Rows.Add("菜单命令", "关于", Nothing, "关于", "\Pictrue\main.png", "", "1", "2", "80", "中中", "")
             P(Of Button)(j, "BtnSave").PerformClick()
@@ -413,65 +433,20 @@ Public Class MainWindowTests
             Assert.Equal({"关于", "菜单命令", "2", "1", "\Pictrue\main.png"}, {bt("BTNNAME"), bt("BtnType"), bt("ICOLUMN").ToString, bt("IROW").ToString, bt("btnDT")})
             Dim dt As DataRow = DbTest.Rows("select * from DTZT where UserID=" & FKG.myselfG.YongHuID).Rows(0)
             Assert.Equal({"4", "3", "10 20 30 40,20 30 50", "\Pictrue\main.png"}, {dt("MCHANG").ToString, dt("MCLIE").ToString, dt("MCZT"), dt("MCDT")})
-            ' opened again, the designer shows what was saved, the main picture loaded
+            ' opened again, the designer shows what was saved, the pictures loaded
             j.Close()
             P(Of ToolStripMenuItem)(f, "打造主界面").PerformClick()
             j = Owned(Of JALVILIX.JALVILIX)(f)
             Assert.NotNull(P(Of TableLayoutPanel)(j, "tlpMain").BackgroundImage)
+            Assert.NotNull(P(Of NewControls.TreeViewWithPaint)(j, "tvGNS").BackGroundImage)
+            Assert.NotNull(P(Of NewControls.TreeViewWithPaint)(j, "tvBBS").BackGroundImage)
+            Assert.Equal({14.0F, 13.0F}, {P(Of NewControls.TreeViewWithPaint)(j, "tvGNS").Font.SizeInPoints, P(Of MenuStrip)(j, "MenuStrip1").Font.SizeInPoints})
+            Assert.True(P(Of NewControls.TreeViewWithPaint)(j, "tvGNS").Font.Bold)
             Assert.Equal("关于", P(Of DataGridView)(j, "DataGridView1").Rows(0).Cells("命令名称").Value)
             Assert.Empty(UI.Messages)
         Finally
             FKG.myselfG.setSetupStr(sOld, "PicturePath")
             IO.Directory.Delete(sDir, True)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub MainScreenDesignerShowsTheChosenTreePicturesAndFontsAgain()
-        Dim sDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "mwtree")
-        IO.Directory.CreateDirectory(IO.Path.Combine(sDir, "Pictrue"))
-        Dim sPic As String = IO.Path.Combine(IO.Path.GetTempPath(), "mwtree.png")
-        Using b As New Bitmap(4, 4)
-            b.Save(sPic, Imaging.ImageFormat.Png)
-        End Using
-        Dim sOld As String = FKG.myselfG.getSetupStr("PicturePath")
-        FKG.myselfG.setSetupStr(sDir, "PicturePath")
-        Try
-            Dim f As TelriLio.TelriLioMain = Open()
-            P(Of ToolStripMenuItem)(f, "打造主界面").PerformClick()
-            Dim j As JALVILIX.JALVILIX = Owned(Of JALVILIX.JALVILIX)(f)
-            ' each picture drop-down copies the chosen file to Pictrue and shows it
-            For Each c As String() In {New String() {"cbMCDT", "tlpMain"}, New String() {"cbGNSDT", "tvGNS"}, New String() {"cbBBSDT", "tvBBS"}}
-                AnswerFileDialog(sPic)
-                Raise(P(Of ComboBox)(j, c(0)), "OnDropDown", EventArgs.Empty)
-                Assert.Equal("\Pictrue\mwtree.png", P(Of ComboBox)(j, c(0)).Text)
-                Dim o As Object = P(Of Object)(j, c(1))
-                Assert.NotNull(If(TypeOf o Is TableLayoutPanel, CType(o, Control).BackgroundImage, CType(o, NewControls.TreeViewWithPaint).BackGroundImage))
-            Next
-            ' the fonts as the font dialogs write them
-            P(Of ComboBox)(j, "cbGNSZT").Text = "DejaVu Sans,14,1,False,False"
-            P(Of ComboBox)(j, "cbCDZT").Text = "DejaVu Sans,13,0,False,False"
-            ' each 保存 on its own page
-            For Each sButton As String In {"BtnSave", "btnGNSSave", "Button3"}
-                Dim b As Button = P(Of Button)(j, sButton)
-                Dim tp As Control = b
-                Do Until TypeOf tp Is TabPage
-                    tp = tp.Parent
-                Loop
-                P(Of TabControl)(j, "TabControl1").SelectedTab = CType(tp, TabPage)
-                b.PerformClick()
-            Next
-            j.Close()
-            P(Of ToolStripMenuItem)(f, "打造主界面").PerformClick()
-            j = Owned(Of JALVILIX.JALVILIX)(f)
-            Assert.NotNull(P(Of NewControls.TreeViewWithPaint)(j, "tvGNS").BackGroundImage)
-            Assert.NotNull(P(Of NewControls.TreeViewWithPaint)(j, "tvBBS").BackGroundImage)
-            Assert.Equal({14.0F, 13.0F}, {P(Of NewControls.TreeViewWithPaint)(j, "tvGNS").Font.SizeInPoints, P(Of MenuStrip)(j, "MenuStrip1").Font.SizeInPoints})
-            Assert.True(P(Of NewControls.TreeViewWithPaint)(j, "tvGNS").Font.Bold)
-        Finally
-            FKG.myselfG.setSetupStr(sOld, "PicturePath")
-            IO.Directory.Delete(sDir, True)
-            IO.File.Delete(sPic)
         End Try
     End Sub
 
