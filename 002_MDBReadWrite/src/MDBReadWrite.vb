@@ -403,31 +403,25 @@ Public Class MDBReadWrite
     ''' <summary>Reader, Write and bExsit with the statement's ? placeholders taken by the values, in order.
     ''' The values are cleared once the statement has run, so the object can run the next one.</summary>
     Public Function Reader(ByVal sSQLSelectString As String, ByVal ParamArray values() As Object) As DataSet
-        AddValues(values)
-        Dim ds As DataSet = Reader(sSQLSelectString)
-        oleCommand.Parameters.Clear()
-        Return ds
+        Return WithValues(values, Function() Reader(sSQLSelectString))
     End Function
 
     Public Function Write(ByVal sCMD As String, ByVal ParamArray values() As Object) As Boolean
-        AddValues(values)
-        Dim bDone As Boolean = Write(sCMD)
-        oleCommand.Parameters.Clear()
-        Return bDone
+        Return WithValues(values, Function() Write(sCMD))
     End Function
 
     Public Function bExsit(ByVal sSQLSelectString As String, ByVal ParamArray values() As Object) As Boolean
-        AddValues(values)
-        Dim bFound As Boolean = bExsit(sSQLSelectString)
-        oleCommand.Parameters.Clear()
-        Return bFound
+        Return WithValues(values, Function() bExsit(sSQLSelectString))
     End Function
 
-    Private Sub AddValues(ByVal values() As Object)
+    Private Function WithValues(Of T)(ByVal values() As Object, ByVal run As Func(Of T)) As T
         For Each v As Object In values
             oleCommand.Parameters.AddWithValue("?", v)
         Next
-    End Sub
+        Dim result As T = run()
+        oleCommand.Parameters.Clear()
+        Return result
+    End Function
 
 
     '数据库解密函数
