@@ -269,15 +269,7 @@ Public Class FKGNTests
     <Fact>
     Public Sub PreviewAndPrintFillTheStockDocumentTemplate()
         ' the function's template: body from row 3, column 1, five rows a page
-        Dim wb As New NPOI.HSSF.UserModel.HSSFWorkbook
-        Dim r0 As NPOI.SS.UserModel.IRow = wb.CreateSheet("入库单").CreateRow(0)
-        For i As Integer = 0 To 3
-            r0.CreateCell(i).SetCellValue({3, 1, 5, 5}(i))
-        Next
-        Directory.CreateDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates"))
-        Using fs As FileStream = File.Create(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates", "入库单_FKGNT.xls"))
-            wb.Write(fs)
-        End Using
+        WriteTemplate("入库单_FKGNT.xls", "入库单")
         DbTest.Exec("update GongNengShu set KuCunPath='入库单_FKGNT.xls',KuCunPrint='摘要,借方数量' where ID=?", iGN)
         Saved(BH(1), 1, 1, 5)
         Dim f As FKGN.FKGN = Open()

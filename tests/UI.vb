@@ -92,6 +92,20 @@ Public Module UI
         tm.Start()
     End Sub
 
+    ''' <summary>A print template Templates\sFile beside the program, of one sheet sSheet whose A1–D1
+    ''' give the layout the printing reads: body from row 3, column 1, five rows a page.</summary>
+    Public Sub WriteTemplate(ByVal sFile As String, ByVal sSheet As String)
+        Dim wb As New NPOI.HSSF.UserModel.HSSFWorkbook
+        Dim r0 As NPOI.SS.UserModel.IRow = wb.CreateSheet(sSheet).CreateRow(0)
+        For i As Integer = 0 To 3
+            r0.CreateCell(i).SetCellValue({3, 1, 5, 5}(i))
+        Next
+        IO.Directory.CreateDirectory(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates"))
+        Using fs As IO.FileStream = IO.File.Create(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates", sFile))
+            wb.Write(fs)
+        End Using
+    End Sub
+
     ''' <summary>Runs the test method sMethod in a runner process of its own, with the environment
     ''' variable sVariable set to sJob (a job that ends its program); returns the process's output.</summary>
     Public Function RunInOwnProcess(ByVal sMethod As String, ByVal sVariable As String, ByVal sJob As String) As String

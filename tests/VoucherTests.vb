@@ -140,15 +140,7 @@ Public Class VoucherTests
     Private Shared Function PrintedBefore() As String()
         Dim sDir As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Print")
         Directory.CreateDirectory(sDir)
-        Dim wb As New NPOI.HSSF.UserModel.HSSFWorkbook()
-        Dim r0 As NPOI.SS.UserModel.IRow = wb.CreateSheet("凭证").CreateRow(0)
-        For i As Integer = 0 To 3
-            r0.CreateCell(i).SetCellValue({3, 1, 5, 5}(i))
-        Next
-        Directory.CreateDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates"))
-        Using fs As FileStream = File.Create(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates", "凭证VT.xls"))
-            wb.Write(fs)
-        End Using
+        WriteTemplate("凭证VT.xls", "凭证")
         Return Directory.GetFiles(sDir, "凭证VT*")
     End Function
 
