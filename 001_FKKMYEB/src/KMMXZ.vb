@@ -28,6 +28,7 @@ Public Class KMMXZ
     Dim sKMDMMX As String
     Dim th As Thread
     Dim bValided As Boolean = False
+    Dim bCAll As Boolean = True
     Private Sub KMMXZ_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles MyBase.Load
         ' With bKM set, the caller is expected to have called FillDG already, so the condition
@@ -71,6 +72,7 @@ Public Class KMMXZ
         iCNian = iNian
         iCYue = iBYue
         iCYue2 = iEYue
+        bCAll = bAll
         ' Quotes are doubled because the code is concatenated into SQL string literals.
         Dim sKMDMSql As String = Replace(sKMDM, "'", "''")
 
@@ -134,7 +136,7 @@ Public Class KMMXZ
                 & "sum(借方金额) as 借方金额, sum(贷方数量) as 贷方数量,  case when  sum(贷方数量)=0 then 0 else sum(贷方金额)/sum(贷方数量) end  AS 贷方单价," _
                 & "sum(贷方金额) as 贷方金额,'' as [借/贷],1.111 as 结余数量,1.11 as 结余单价,1.11 as 结余金额 FROM pz where 年份=" _
                 & iNian & " and 科目 like '" & sKMDMSql & "%' and 月份=" _
-                & j & sFiltter & "  and (借方金额<>0 or 贷方金额<>0)  group by 月份,日期,凭证号,摘要,仓库"
+                & j & sFiltter & "  and (借方金额<>0 or 贷方金额<>0)  group by 月份,日期,凭证号,摘要,仓库 order by 日期,凭证号"
             Try
                 myasar.oleCommand.CommandText = sSQL
                 myasar.oleDataAdapter.Fill(dst)
@@ -507,9 +509,13 @@ Public Class KMMXZ
     Private Sub tscKMDM_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tscKMDM.SelectedIndexChanged
         ' Set while getKMDM writes to Text, so that write does not reload the grid.
         If bValided Then Exit Sub
+        If Not IsNothing(th) AndAlso th.IsAlive Then
+            MsgBox("正在向Excel导出数据，请稍候...", MsgBoxStyle.Information, My.Application.Info.Title)
+            Exit Sub
+        End If
 
         lblKM.Text = tscKMDM.Text
-        FillDG(getKMDMfromQM(tscKMDM.Text, " "), iCNian, iCYue, iCYue2, True, False, True)
+        FillDG(getKMDMfromQM(tscKMDM.Text, " "), iCNian, iCYue, iCYue2, bCAll, False, True)
         setColor()
     End Sub
 
@@ -547,7 +553,7 @@ Public Class KMMXZ
         Dim kmrjz As New KMRJZ(True)
         kmrjz.sKMTJ = sKMTJ
         ' Uses the account and range last passed to FillDG.
-        kmrjz.FillDG(sKMDMMX, iCNian, iCYue, iCYue2, True, False, False)
+        kmrjz.FillDG(sKMDMMX, iCNian, iCYue, iCYue2, bCAll, False, False)
         kmrjz.ShowDialog()
     End Sub
 
