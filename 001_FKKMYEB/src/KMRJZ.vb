@@ -16,6 +16,7 @@ Public Class KMRJZ
     Private HJRowIndex(24) As Integer
     Private iHJ As Integer = 0
     Private sKMDMRJ As String
+    Private bCAll As Boolean = True
     Private th As System.Threading.Thread
     Private Sub KMRJZ_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Call GC.Collect()
@@ -31,6 +32,7 @@ Public Class KMRJZ
             Call setCase()
         End If
         Me.Icon = myselfG.FKIcon()
+        bLoad = True
     End Sub
     Private Sub setCase()
         Dim TS As New RJTJ
@@ -55,6 +57,7 @@ Public Class KMRJZ
     Public Sub FillDG(ByVal sKMDM As String, _
                       ByVal iNian As Integer, ByVal iBYue As Integer, ByVal iEYue As Integer, Optional ByVal bAll As Boolean = True, Optional ByVal bSL As Boolean = False, Optional ByVal bFromTscKMDM As Boolean = False)
         sKMDMRJ = sKMDM
+        bCAll = bAll
         iCNian = iNian
         iCYue = iBYue
         iCYue2 = iEYue
@@ -117,7 +120,7 @@ Public Class KMRJZ
             ' the list breaks the balance pass and the column hiding. Grouping by 仓库 also splits
             ' one voucher line per warehouse. Unit price is sum(amount)/sum(qty), or 0 when the
             ' quantity is zero; for example, 150 over 3 units gives 50.
-            sCMD = "SELECT 月份 AS 月, day(日期) AS 日, 凭证号, 摘要, KMDM.KMQM as 对应科目名称,sum(借方数量) as 借方数量, case when  sum(借方数量)=0 then 0 else sum(借方金额)/sum(借方数量) end  AS 借方单价, sum(借方金额) as 借方金额, sum(贷方数量) as 贷方数量,  case when  sum(贷方数量)=0 then 0 else sum(贷方金额)/sum(贷方数量) end  AS 贷方单价,sum(贷方金额) as 贷方金额,'' as [借/贷],1.111 as 结余数量,1.11 as 结余单价,1.11 as 结余金额 FROM pz,KMDM where (pz.年份=KMDM.Nian and PZ.对应科目=KMDM.KMDM) and 年份=" & iNian & " and 科目 like '" & sKMDMSQL & "%' and 月份=" & JFSH & sTiaoJian & " and (借方金额<>0 or 贷方金额<>0) group by 月份,日期,凭证号,摘要,KMDM.KMQM,仓库"
+            sCMD = "SELECT 月份 AS 月, day(日期) AS 日, 凭证号, 摘要, KMDM.KMQM as 对应科目名称,sum(借方数量) as 借方数量, case when  sum(借方数量)=0 then 0 else sum(借方金额)/sum(借方数量) end  AS 借方单价, sum(借方金额) as 借方金额, sum(贷方数量) as 贷方数量,  case when  sum(贷方数量)=0 then 0 else sum(贷方金额)/sum(贷方数量) end  AS 贷方单价,sum(贷方金额) as 贷方金额,'' as [借/贷],1.111 as 结余数量,1.11 as 结余单价,1.11 as 结余金额 FROM pz,KMDM where (pz.年份=KMDM.Nian and PZ.对应科目=KMDM.KMDM) and 年份=" & iNian & " and 科目 like '" & sKMDMSQL & "%' and 月份=" & JFSH & sTiaoJian & " and (借方金额<>0 or 贷方金额<>0) group by 月份,日期,凭证号,摘要,KMDM.KMQM,仓库 order by 日期,凭证号"
             Try
                 myRW.oleCommand.CommandText = sCMD
                 myRW.oleDataAdapter.Fill(dsYYE)
@@ -479,9 +482,13 @@ Public Class KMRJZ
         If bValided Then
             Exit Sub
         End If
+        If Not IsNothing(th) AndAlso th.IsAlive Then
+            MsgBox("正在向Excel导出数据，请稍候...", 64, My.Application.Info.Title)
+            Exit Sub
+        End If
         lblKM.Text = tscKMDM.Text
         ' Combo entries are the code, three spaces, then the name, as built in FilltscKM.
-        Call Me.FillDG(FKF.FKF.getKMDMfromQM(tscKMDM.Text, " "), iCNian, iCYue, iCYue2, True, False, True)
+        Call Me.FillDG(FKF.FKF.getKMDMfromQM(tscKMDM.Text, " "), iCNian, iCYue, iCYue2, bCAll, False, True)
         setColor()
     End Sub
     Private Sub FilltscKM()
@@ -517,7 +524,7 @@ Public Class KMRJZ
         Dim rj As New KMMXZ(True)
         rj.sKMTJ = sKMTJ
         ' sKMDMRJ follows the last load, including combo switches.
-        Call rj.FillDG(Me.sKMDMRJ, iCNian, iCYue, iCYue2)
+        Call rj.FillDG(Me.sKMDMRJ, iCNian, iCYue, iCYue2, bCAll)
         rj.ShowDialog()
     End Sub
 
