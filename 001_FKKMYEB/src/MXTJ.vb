@@ -62,7 +62,7 @@ Public Class MXTJ
         ' Users below level 4 may only use codes up to 1121; a higher code is cleared and focus
         ' stays in the box.
         If Not (myReader.Reader("select YongHuJiBie from YongHu where YongHuID=" & FKG.myselfG.YongHuID).Tables(0).Rows(0).Item(0) >= 4) Then
-            If myKMDM.Text > 1121 Then
+            If String.CompareOrdinal(myKMDM.Text, "1121") > 0 Then
                 myKMDM.Clear()
                 e.Cancel = True
                 Exit Sub
