@@ -76,7 +76,7 @@ Public Class ZZTJ
         If mdbR.Reader("select YongHuJiBie from YongHu where YongHuID=" & YongHuID).Tables(0).Rows(0).Item(0) >= 4 Then
         Else
             ' Below level 4, a code above 1121 is cleared and e.Cancel keeps focus in the box.
-            If myMinKM.Text > 1121 Then
+            If String.CompareOrdinal(myMinKM.Text, "1121") > 0 Then
                 myMinKM.Clear()
                 e.Cancel = True
                 Exit Sub
@@ -93,7 +93,7 @@ Public Class ZZTJ
         Dim mdbR As New MDBReadWrite.MDBReadWrite(asasR)
         If mdbR.Reader("select YongHuJiBie from YongHu where YongHuID=" & YongHuID).Tables(0).Rows(0).Item(0) >= 4 Then
         Else
-            If myMaxKM.Text > 1121 Then
+            If String.CompareOrdinal(myMaxKM.Text, "1121") > 0 Then
                 myMaxKM.Clear()
                 e.Cancel = True
                 Exit Sub
