@@ -97,8 +97,11 @@ Public Class iniKMYEB
             fMDBW.oleConnect.Open()
         Catch ex
             fMDBW.oleConnect.Close()
+            MsgBox(ex.Message, MsgBoxStyle.Information)
+            Exit Sub
         End Try
 
+        Try
         Dim ds As New DataSet
         SQL = "select jizhang from FKZQ where ksrq<='" & FKG.myselfG.dQiYongRiQi & "' and ZZRQ >='" & FKG.myselfG.dQiYongRiQi & "'"
         fMDBW.oleCommand.CommandText = SQL
@@ -206,7 +209,9 @@ Public Class iniKMYEB
             MsgBox("系统已经开始使用，不能再修改初始余额！", MsgBoxStyle.Information)
             Exit Sub
         End If
-        fMDBW.oleConnect.Close()
+        Finally
+            fMDBW.oleConnect.Close()
+        End Try
     End Sub
 
     Private Function PingHeng(ByVal bNianChu As Boolean) As Boolean
