@@ -57,8 +57,9 @@ Public Class MDBReadWrite
     Public Function ReadStoredProcedure(ByVal ConnectString As String, ByVal spName As String, ByVal sPara As String) As DataSet
         ConnectString = ConnectString.Replace("Provider=SQLOLEDB.1;", "")
         Dim aSet = New DataSet()
+        Dim cnn As SqlConnection = Nothing
         Try
-            Dim cnn = New SqlConnection(ConnectString)
+            cnn = New SqlConnection(ConnectString)
             cnn.Open()
             Dim custCMD = New SqlDataAdapter(spName, cnn)
             custCMD.SelectCommand.CommandType = CommandType.StoredProcedure
@@ -75,6 +76,7 @@ Public Class MDBReadWrite
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
+            If cnn IsNot Nothing Then cnn.Close()
             Me.oleConnect.Close()
         End Try
         Return aSet
@@ -83,8 +85,9 @@ Public Class MDBReadWrite
     Public Function ExecStoredProcedure(ByVal ConnectString As String, ByVal spName As String, ByVal sPara As String) As DataSet
         ConnectString = ConnectString.Replace("Provider=SQLOLEDB.1;", "")
         Dim aSet = New DataSet()
+        Dim cnn As SqlConnection = Nothing
         Try
-            Dim cnn = New SqlConnection(ConnectString)
+            cnn = New SqlConnection(ConnectString)
             cnn.Open()
             Dim sqlComm As SqlCommand = New SqlCommand(spName, cnn)
             sqlComm.CommandType = CommandType.StoredProcedure
@@ -101,6 +104,7 @@ Public Class MDBReadWrite
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
+            If cnn IsNot Nothing Then cnn.Close()
             Me.oleConnect.Close()
         End Try
         Return aSet
@@ -287,6 +291,7 @@ Public Class MDBReadWrite
 
     Public Function DataBind(ByVal cb As ComboBox, ByVal sSelectCMD As String) As Boolean
 
+        sEx = ""
         Dim aSet As New DataSet
         aSet = Reader(sSelectCMD)
         If sEx = "" Then
@@ -391,7 +396,9 @@ Public Class MDBReadWrite
 
 
     Public Function bExsit(ByVal sSQLSelectString As String) As Boolean
-        Reader(sSQLSelectString)
+        If Reader(sSQLSelectString) Is Nothing Then
+            Return False
+        End If
         If iDatasetRowsCount = 0 Then
             Return False
         Else
