@@ -42,13 +42,17 @@ Public Class Form1
                 MsgBox("必须将全部凭证号一次性更正，否则无法修改凭证号！", vbOKOnly + vbInformation, "提示")
                 Exit Sub
             End If
+            If Not Integer.TryParse(DataGridView1.Rows.Item(i).Cells("新凭证号").Value.ToString, ipzh) Then
+                MsgBox("新凭证号必须为数字，否则无法修改凭证号！", vbOKOnly + vbInformation, "提示")
+                Exit Sub
+            End If
             If i = 0 Then
                 NewPZH(i) = DataGridView1.Rows.Item(i).Cells("新凭证号").Value.ToString
             Else
                 ' Rows are ordered by 凭证号 and 行数, so a run of equal new numbers is one voucher and
                 ' only its first row is recorded. The same number seen again after a gap counts as
                 ' a duplicate.
-                If DataGridView1.Rows.Item(i).Cells("新凭证号").Value.ToString = DataGridView1.Rows.Item(i - 1).Cells("新凭证号").Value.ToString Then
+                If DataGridView1.Rows.Item(i).Cells("新凭证号").Value.ToString = DataGridView1.Rows.Item(i - 1).Cells("新凭证号").Value.ToString AndAlso DataGridView1.Rows.Item(i).Cells("凭证号").Value.ToString = DataGridView1.Rows.Item(i - 1).Cells("凭证号").Value.ToString Then
                     Continue For
                 Else
                     If Array.IndexOf(NewPZH, DataGridView1.Rows.Item(i).Cells("新凭证号").Value.ToString) <> -1 Then
@@ -72,7 +76,7 @@ Public Class Form1
                 ' Replaces the last three characters with the new number, zero-padded: "AB012"
                 ' with new number 7 gives "AB007". 编号 must be at least three characters long.
                 T_BH = BIANHAO.Substring(0, BIANHAO.Length - 3) & DataGridView1.Rows.Item(i).Cells("新凭证号").Value.ToString.PadLeft(3, "0")
-                ' A non-numeric new number throws here, after the temp prefix has already been
+                ' New numbers were checked to be numeric before the temp prefix was
                 ' written.
                 ipzh = CType(DataGridView1.Rows.Item(i).Cells("新凭证号").Value.ToString, Integer)
                 ' Same as above but padded with spaces: "AB 12" with 7 gives "AB  7".
