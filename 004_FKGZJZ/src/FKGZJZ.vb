@@ -33,6 +33,7 @@ Public Class FKGZJZ
 
     Private Sub btnKCJZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKCJZ.Click
         Dim hMDB As New MDBReadWrite.MDBReadWrite(asasW)
+        Dim bPeriodFlagged As Boolean = False
         Try
             Dim ds As DataSet
             Dim sNY As String
@@ -76,6 +77,7 @@ Public Class FKGZJZ
                 ' part-way leaves it flagged until the reopen call in the Catch block runs.
                 hMDB.oleCommand.CommandText = "update FKZQ SET GZJZ='true' WHERE NY='" & EscapeSqlText(myselfG.NianFen) & iYue.ToString.PadLeft(2, "0") & "'"
                 hMDB.oleCommand.ExecuteNonQuery()
+                bPeriodFlagged = True
                 Dim ds1 As New DataSet
                 ' Leaf pass: sums this month's GONGZI rows per account, limited to accounts with
                 ' hslbgz='true' for the year.
@@ -169,9 +171,12 @@ Public Class FKGZJZ
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Information, "异常提示")
             MsgBox("因出现异常,本次结帐未成功,请重新记账!", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "提示")
-            ' Any exception in the close runs the reopen handler, which reverts the latest closed
-            ' period from the start month onward.
-            Call btnKCFJZ_Click(sender, e)
+            ' An exception after the period was flagged runs the reopen handler, which reverts the
+            ' latest closed period from the start month onward.
+            If bPeriodFlagged Then
+                Call btnKCFJZ_Click(sender, e)
+            End If
+            bCanBackup = True
             Exit Sub
         Finally
             hMDB.oleConnect.Close()
