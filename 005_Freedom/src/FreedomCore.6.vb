@@ -235,6 +235,7 @@ Partial Public Class FreedomCore
         Dim mdbGN As New MDBReadWrite.MDBReadWrite(myselfG.asasW)
         Dim s(20) As String
         Dim dsData As DataSet = mdbGN.Reader("select * from Gongnengshu where ID=" & iID)
+        If dsData.Tables(0).Rows.Count = 0 Then Exit Sub
         s(0) = dsData.Tables(0).Rows(0).Item("KuCunSQL").ToString
         s(1) = dsData.Tables(0).Rows(0).Item("KuCunHeji").ToString
         s(2) = dsData.Tables(0).Rows(0).Item("KuCunLK").ToString
