@@ -111,6 +111,7 @@ Public Class YongHu
         End If
     End Sub
     Private Sub btnAddGongNeng_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddGongNeng.Click
+        If dgvGongNeng.CurrentRow Is Nothing Then Exit Sub
         Dim i As Integer
         Dim myMDB As MDBReadWrite.MDBReadWrite
         ' When no row matches, the For loop ends with i equal to RowCount. That is the only case
@@ -131,6 +132,7 @@ Public Class YongHu
     End Sub
     Private Sub btnDelGongNeng_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelGongNeng.Click
         Dim myMDB As New MDBReadWrite.MDBReadWrite(myselfG.asasW)
+        If dgvQuanXian.CurrentRow Is Nothing Then Exit Sub
         myMDB.Write("delete from YongHuQuanXian where YongHuID=" & dgvYongHu.CurrentRow.Cells(0).Value & " and YongHuQuanXian=" & dgvQuanXian.CurrentRow.Cells(1).Value)
         dgvQuanXian.Rows.Remove(dgvQuanXian.CurrentRow)
     End Sub
@@ -244,6 +246,7 @@ Public Class YongHu
     ''' the report ID.
     ''' </summary>
     Private Sub btnAddBaobiao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddBaoBiao.Click
+        If dgvBaoBiao.CurrentRow Is Nothing Then Exit Sub
         Dim i As Integer
         For i = 0 To dgvBBQuanXian.RowCount - 1
             If dgvBBQuanXian.Rows(i).Cells(1).Value = dgvBaoBiao.CurrentRow.Cells(0).Value Then
@@ -259,6 +262,7 @@ Public Class YongHu
 
     Private Sub btnDelBaoBiao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelBaoBiao.Click
         Dim myMDB As New MDBReadWrite.MDBReadWrite(myselfG.asasW)
+        If dgvBBQuanXian.CurrentRow Is Nothing Then Exit Sub
         myMDB.Write("delete from BaoBiaoQuanXian where YongHuID=" & dgvYongHu.CurrentRow.Cells(0).Value & " and YongHuQuanXian=" & dgvBBQuanXian.CurrentRow.Cells(1).Value)
         dgvBBQuanXian.Rows.Remove(dgvBBQuanXian.CurrentRow)
     End Sub
@@ -331,7 +335,7 @@ Public Class YongHu
                 Exit Sub
             Else
                 ' The grids are reloaded only when Write reports success.
-                If myMDB.Write("update YongHu set YongHuName='" & txtNewName.Text.Replace(" ", "").Replace("'", "''") & "' where YongHuName='" & txtYongHuName.Text.Replace(" ", "").Replace("'", "''") & "'" & JiBieFanWei()) = True Then
+                If myMDB.Write("update YongHu set YongHuName='" & txtNewName.Text.Replace(" ", "").Replace("'", "''") & "' where YongHuName='" & txtYongHuName.Text.Replace("'", "''") & "'" & JiBieFanWei()) = True Then
                     MsgBox("用户名修改成功", vbInformation, "提示")
                     ' The fill methods append rows, so all three lists are cleared before
                     ' YongHu_Load refills them.
