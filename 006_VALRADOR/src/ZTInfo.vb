@@ -57,10 +57,9 @@ Public Class ZTInfo
             mdbB.Write("delete from ZTSX")
             ' Count - 2 leaves out the grid's trailing new-row placeholder.
             For i = 0 To dgQY.Rows.Count - 2
-                ' The first row with a blank name or value ends the copy, so later rows are lost,
+                ' A row with a blank name is skipped, and the copy goes on with later rows,
                 ' because ZTSX is already emptied.
-                If dgQY.Rows(i).Cells(0).Value.ToString.Replace(" ", "") = "" Then Exit For
-                If dgQY.Rows(i).Cells(1).Value.ToString.Replace(" ", "") = "" Then Exit For
+                If dgQY.Rows(i).Cells(0).Value.ToString.Replace(" ", "") = "" Then Continue For
                 mdbB.Write("insert into ZTSX (shuxing,zhi) values ('" & dgQY.Rows(i).Cells(0).Value.ToString.Replace("'", "''") & "','" & dgQY.Rows(i).Cells(1).Value.ToString.Replace("'", "''") & "')")
             Next
             bChanged = False
