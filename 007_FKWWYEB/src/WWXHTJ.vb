@@ -98,15 +98,17 @@ Public Class WWXHTJ
         myform.ShowDialog()
         Me.Refresh()
         CType(sender, TextBox).Text = getKMDMfromQM(myform.myKM.sKMDM, " ")
+        myform.Dispose()
         bValided = True
     End Sub
 
     Private Sub myYue_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles myYue.ValueChanged
-        myDate.Maximum = CDate("#" & NianFen & "-" & YueFen & "-1#").AddMonths(1).AddDays(-1).Day
+        myDate.Maximum = CDate("#" & myNian.Value & "-" & myYue.Value & "-1#").AddMonths(1).AddDays(-1).Day
     End Sub
 
     Private Sub myNian_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles myNian.ValueChanged
-        myDate.Maximum = CDate("#" & NianFen & "-" & YueFen & "-1#").AddMonths(1).AddDays(-1).Day
+        If myYue.Value < 1 Then Exit Sub
+        myDate.Maximum = CDate("#" & myNian.Value & "-" & myYue.Value & "-1#").AddMonths(1).AddDays(-1).Day
     End Sub
     '委外客户
     Private Sub myKMDM_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles myKMDM.KeyUp
