@@ -65,7 +65,7 @@ Public Class ImportOut
             For i = 0 To dgv.ColumnCount - 1 '列
                 If dgv.Columns(i).Visible = True Then
                     For j = 0 To dgv.RowCount - 1 '行
-                        eSheet.Cells(j + iStartRow, k) = dgv.Rows(j).Cells(i).Value.ToString
+                        eSheet.Cells(j + iStartRow, k) = Convert.ToString(dgv.Rows(j).Cells(i).Value)
                     Next
                     k = k + 1
                 End If
@@ -82,7 +82,7 @@ Public Class ImportOut
             For i = 0 To dgv.ColumnCount - 1 '列
                 If dgv.Columns(i).Visible = True Then
                     For j = 0 To dgv.RowCount - 1 '行
-                        eSheet.Cells(j + iStartRow + 1, k) = dgv.Rows(j).Cells(i).Value.ToString
+                        eSheet.Cells(j + iStartRow + 1, k) = Convert.ToString(dgv.Rows(j).Cells(i).Value)
                     Next
                     k = k + 1
                 End If
@@ -101,6 +101,7 @@ Public Class ImportOut
         Dim ColCont, RowCount As Integer
 
         openExcel(sFileName)
+        Try
         'Excel  likes this
         ' a b c 
         '1
@@ -129,7 +130,9 @@ Public Class ImportOut
             RowCount = RowCount + 1
         End While
 
-        closeExcel()
+        Finally
+            closeExcel()
+        End Try
         Return iTable
         'Excel  likes this
         ' a b c 
