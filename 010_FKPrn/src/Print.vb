@@ -223,12 +223,18 @@ Public Class Print
         End If
         If sFilename = "" Then
             MsgBox("未指定模板文件,不能完成打印", MsgBoxStyle.Information, My.Application.Info.Title)
+            eApp.Quit()
+            Marshal.ReleaseComObject(eApp)
+            eApp = Nothing
             Return False
         End If
         ' Template names are relative to the Templates folder beside the application.
         sFilename = My.Application.Info.DirectoryPath & "\Templates\" & sFilename
         If Not File.Exists(sFilename) Then
             MsgBox("没有找到指定文件,不能完成打印", MsgBoxStyle.Information, My.Application.Info.Title)
+            eApp.Quit()
+            Marshal.ReleaseComObject(eApp)
+            eApp = Nothing
             Return False
         End If
         openExcel(sFilename)
@@ -243,6 +249,7 @@ Public Class Print
                 Return False
             End If
         ElseIf IsNothing(myDataset) Then
+            closeExcel()
             Return False
         End If
         Try
@@ -347,7 +354,8 @@ Public Class Print
                 ' four of the five slots are used.
                 Dim iAddCollumn(4) As Decimal
                 ' Every page reuses the same body rows. The data is written over the previous
-                ' page, and the sheet is printed or previewed before the next page overwrites it.
+                ' page, and the sheet is printed, previewed or, when exporting, copied to a new
+                ' sheet before the next page overwrites it.
                 For iCurrentYeMa As Integer = 1 To iYemaCount Step 1
                     eSheet.Cells(1, 9) = iCurrentYeMa
                     eSheet.Cells(1, 10) = iYemaCount
@@ -383,6 +391,7 @@ Public Class Print
                     End Try
                     If bImportOutToFile Then
                         eApp.Visible = True
+                        If iCurrentYeMa < iYemaCount Then eSheet.Copy(eSheet)
                     Else
                         ' In multi-page runs a printer error is reported per page and the loop
                         ' goes on. Excel is closed once, after the last page.
@@ -404,7 +413,7 @@ Public Class Print
                         End If
                     End If
                 Next
-                closeExcel()
+                If Not bImportOutToFile Then closeExcel()
             End If
         Else
             Dim iMyrecourdcount As Integer
@@ -546,6 +555,7 @@ Public Class Print
                     End Try
                     If bImportOutToFile Then
                         eApp.Visible = True
+                        If iCurrentYeMa < iYemaCount Then eSheet.Copy(eSheet)
                     Else
                         If bPrint Then
                             Try
@@ -567,7 +577,7 @@ Public Class Print
                         End If
                     End If
                 Next
-                closeExcel()
+                If Not bImportOutToFile Then closeExcel()
             End If
         End If
         Return True
