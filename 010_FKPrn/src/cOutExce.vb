@@ -14,9 +14,9 @@ Public Class cOutExce
         iCol = 0
 
         'arrays for captions and grid cell values
-        Dim captionArray(datagridview.DisplayedColumnCount(True) - 1) As String
-        Dim excelLettersArray(datagridview.DisplayedColumnCount(True) - 1) As String
-        Dim dbFieldNames(datagridview.DisplayedColumnCount(True) - 1) As String
+        Dim captionArray(datagridview.Columns.GetColumnCount(DataGridViewElementStates.Visible) - 1) As String
+        Dim excelLettersArray(datagridview.Columns.GetColumnCount(DataGridViewElementStates.Visible) - 1) As String
+        Dim dbFieldNames(datagridview.Columns.GetColumnCount(DataGridViewElementStates.Visible) - 1) As String
 
         'get captions and cell values
         Dim colCount As Integer
@@ -30,10 +30,9 @@ Public Class cOutExce
                 If iGridColumn.DisplayIndex = iCol Then
                     If iGridColumn.Visible Then
                         captionArray(iCol - colTemp) = iGridColumn.HeaderText
-                        ' 65 is the character code of "A". With the display order visible, hidden,
-                        ' visible, the third column gets slot 1 and letter "B".
-                        i = iCol - colTemp + 65
-                        excelLettersArray(iCol - colTemp) = Convert.ToString(ChrW(i))
+                        ' Slot 0 gets "A", slot 25 "Z" and slot 26 "AA". With the display order visible,
+                        ' hidden, visible, the third column gets slot 1 and letter "B".
+                        excelLettersArray(iCol - colTemp) = ExcelColumnLetters(iCol - colTemp)
                         dbFieldNames(iCol - colTemp) = iGridColumn.Name
                         Exit For
                     Else
@@ -45,11 +44,11 @@ Public Class cOutExce
         Next
 
         'error trap, and export to excel
+        Dim excelBooks As Object = Nothing
         Try
             ' Excel is bound late through its ProgID, so every member below is reached by name
             ' through InvokeMember, and any failure lands in the Catch.
             Dim excelType As Type = Type.GetTypeFromProgID("Excel.Application")
-            Dim excelBooks As Object
             Dim excelBook As Object
             Dim excelBook1 As Object
             Dim excelCells As Object
@@ -71,7 +70,7 @@ Public Class cOutExce
 
             'export captions
             If captions Then
-                For iCol = 0 To datagridview.DisplayedColumnCount(True) - 1
+                For iCol = 0 To captionArray.Length - 1
                     excelCellsParams = New Object(1) {}
                     excelCellsParams(0) = excelLettersArray(iCol) & "1"
                     ' Missing for the second corner keeps the range to the single cell named in
@@ -99,7 +98,7 @@ Public Class cOutExce
                         excelCellsParams(1) = Type.Missing
                         excelCells = excelSheet1.GetType.InvokeMember("Range", BindingFlags.GetProperty, Nothing, excelSheet1, excelCellsParams)
                         excelCellsParams = New Object(0) {}
-                        excelCellsParams(0) = datagridview.Rows(i).Cells(currCol.Name).Value.ToString
+                        excelCellsParams(0) = Convert.ToString(datagridview.Rows(i).Cells(currCol.Name).Value)
                         excelCells.GetType.InvokeMember("Value", BindingFlags.SetProperty, Nothing, excelCells, excelCellsParams)
                         iCol += 1
                     End If
@@ -116,6 +115,12 @@ Public Class cOutExce
 
             'trap and display errors in string
         Catch ex As Exception
+            If excelBooks IsNot Nothing Then
+                excelBooks.GetType.InvokeMember("DisplayAlerts", BindingFlags.SetProperty, Nothing, excelBooks, New Object() {False})
+                excelBooks.GetType.InvokeMember("Quit", BindingFlags.InvokeMethod, Nothing, excelBooks, Nothing)
+                Marshal.ReleaseComObject(excelBooks)
+                excelBooks = Nothing
+            End If
             Dim iError As String = "Error: "
             iError = iError & ex.Message
             iError = iError & " Line: " & ex.Source
@@ -123,5 +128,16 @@ Public Class cOutExce
         End Try
 
     End Sub 'Export data from datagridview to excel
+
+    Private Function ExcelColumnLetters(ByVal index As Integer) As String
+        Dim letters As String = ""
+        Dim n As Integer = index + 1
+        While n > 0
+            n -= 1
+            letters = ChrW(65 + (n Mod 26)) & letters
+            n \= 26
+        End While
+        Return letters
+    End Function
 
 End Class
