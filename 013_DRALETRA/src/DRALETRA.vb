@@ -83,7 +83,7 @@ Public Class DRALETRA
                 sXLS = sLeft.Substring(0, sLeft.IndexOf(" "))
                 ' The alias is what is left after removing the column name and " as ", e.g. "数量 as
                 ' 数" gives column "数量" and alias "数".
-                sAS = sLeft.Replace(sXLS, "").Replace(" as ", "")
+                sAS = sLeft.Substring(sXLS.Length).Replace(" as ", "")
             End If
             If sHeJi.ToString = "" Then
                 sHC = "1"
@@ -261,7 +261,7 @@ Public Class DRALETRA
         End If
         If e.ColumnIndex = 4 Then
             ' A blank width is accepted and saved as "5".
-            If (IsNumeric(dgvXD.CurrentCell.Value) And dgvXD.CurrentCell.Value > 0) Or dgvXD.CurrentCell.Value = "" = True Then
+            If (IsNumeric(dgvXD.CurrentCell.Value) AndAlso dgvXD.CurrentCell.Value > 0) Or dgvXD.CurrentCell.Value = "" = True Then
 
             Else
                 MsgBox("列宽设置列只可以输入大于0的数字！", MsgBoxStyle.Information, "提示")
@@ -270,6 +270,7 @@ Public Class DRALETRA
         End If
         If e.ColumnIndex = 5 Then
             ' Decimals may be -1 through 6; anything else is reset to -1.
+            If IsNumeric(dgvXD.CurrentCell.Value) Then
             If dgvXD.CurrentCell.Value = -1 Then Exit Sub
             If dgvXD.CurrentCell.Value = 0 Then Exit Sub
             If dgvXD.CurrentCell.Value = 1 Then Exit Sub
@@ -278,6 +279,7 @@ Public Class DRALETRA
             If dgvXD.CurrentCell.Value = 4 Then Exit Sub
             If dgvXD.CurrentCell.Value = 5 Then Exit Sub
             If dgvXD.CurrentCell.Value = 6 Then Exit Sub
+            End If
 
             MsgBox("小数位数最多可以设置6位小数，或者设置为 －1 不进行处理！", MsgBoxStyle.Information, "提示")
             dgvXD.CurrentCell.Value = "-1"
