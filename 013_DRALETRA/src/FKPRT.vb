@@ -202,9 +202,9 @@ Public Class FKPRT
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Try
-            File.Open(My.Application.Info.DirectoryPath & "\单证打印设置说明.txt", FileMode.Open)
+            System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath & "\单证打印设置说明.txt")
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
