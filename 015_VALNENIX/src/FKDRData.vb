@@ -76,8 +76,8 @@ Public Class FKDRData
         Else
             ' The chosen function must also exist in this database's gongnengshu, since Rows(0) is
             ' read directly.
-            Dim gnsid As Integer = CType(myW.Reader("select ID from gongnengshu where Context='" & cbGongNeng.SelectedItem.ToString.Replace("'", "''") & "'").Tables(0).Rows(0).Item(0), Integer)
             Try
+                Dim gnsid As Integer = CType(myW.Reader("select ID from gongnengshu where Context='" & cbGongNeng.SelectedItem.ToString.Replace("'", "''") & "'").Tables(0).Rows(0).Item(0), Integer)
                 If myW.Write("INSERT INTO pz select * from [';database=" & TextBox1.Text & ";pwd=DB_PASSWORD_PLACEHOLDER'].pz where 年份=" & CStr(dtpMonth.Value.Year) & " and 月份=" & CStr(dtpMonth.Value.Month) & " and A_GNSID=" & CStr(gnsid) & " and A_JBID not in (select A_JBID from pz  where 年份=" & CStr(dtpMonth.Value.Year) & " and 月份=" & CStr(dtpMonth.Value.Month) & " and A_GNSID=" & CStr(gnsid) & ")") _
                     AndAlso myW.Write("INSERT INTO GongZi select * from [';database=" & TextBox1.Text & ";pwd=DB_PASSWORD_PLACEHOLDER'].GongZi where 年份=" & CStr(dtpMonth.Value.Year) & " and 月份=" & CStr(dtpMonth.Value.Month) & " and A_GNSID=" & CStr(gnsid) & " and A_JBID not in (select A_JBID from GongZi  where 年份=" & CStr(dtpMonth.Value.Year) & " and 月份=" & CStr(dtpMonth.Value.Month) & " and A_GNSID=" & CStr(gnsid) & ")") _
                     AndAlso myW.Write("INSERT INTO KuCun select * from [';database=" & TextBox1.Text & ";pwd=DB_PASSWORD_PLACEHOLDER'].KuCun where 年份=" & CStr(dtpMonth.Value.Year) & " and 月份=" & CStr(dtpMonth.Value.Month) & " and A_GNSID=" & CStr(gnsid) & " and A_JBID not in (select A_JBID from KuCun  where 年份=" & CStr(dtpMonth.Value.Year) & " and 月份=" & CStr(dtpMonth.Value.Month) & " and A_GNSID=" & CStr(gnsid) & ")") _
