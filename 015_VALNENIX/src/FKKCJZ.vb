@@ -25,6 +25,7 @@ Public Class FKKCJZ
 
     Private Sub btnKCJZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKCJZ.Click
         Dim oleRW As New MDBReadWrite.MDBReadWrite(myselfG.asasW)
+        Dim bJiZhang As Boolean = False
         Try
             Dim i, zf As Integer
             Dim sQj As String
@@ -89,6 +90,7 @@ Public Class FKKCJZ
                 ' the Catch block runs the reversal handler.
                 oleRW.oleCommand.CommandText = "update FKZQ SET JIZHANG='true' WHERE NY='" & sQj & "'"
                 oleRW.oleCommand.ExecuteNonQuery()
+                bJiZhang = True
 
                 Dim ds As New DataSet
                 ' First pass: totals per voucher account. The month number selects the KMYE
@@ -119,9 +121,9 @@ Public Class FKKCJZ
                 ds.Clear()
                 ds = New DataSet
                 ' Second pass: adds the month's totals into every non-leaf account (SFMJ='false')
-                ' whose code begins with the voucher account code (charindex = 1). These totals
+                ' whose code is the start of the voucher account code (charindex = 1). These totals
                 ' overwrite that account's month columns.
-                oleRW.oleCommand.CommandText = "select KMDM,sum(借数),sum(借金),sum(贷数),sum(贷金) from (select KMDM, TYE.* from KMDM,(select 科目,sum(借方数量) as 借数,sum(借方金额) as 借金,sum(贷方数量) as 贷数,sum(贷方金额) as 贷金 from PZ where 年份=" & myselfG.NianFen & " and 月份=" & ii & " group by 科目) as TYE where  KMDM.NIAN= " & myselfG.NianFen & " AND KMDM.SFMJ='false' AND (charindex(TYE.科目,kmdm.kmdm)=1 )) as tttt group by KMDM"
+                oleRW.oleCommand.CommandText = "select KMDM,sum(借数),sum(借金),sum(贷数),sum(贷金) from (select KMDM, TYE.* from KMDM,(select 科目,sum(借方数量) as 借数,sum(借方金额) as 借金,sum(贷方数量) as 贷数,sum(贷方金额) as 贷金 from PZ where 年份=" & myselfG.NianFen & " and 月份=" & ii & " group by 科目) as TYE where  KMDM.NIAN= " & myselfG.NianFen & " AND KMDM.SFMJ='false' AND (charindex(kmdm.kmdm,TYE.科目)=1 )) as tttt group by KMDM"
                 oleRW.oleDataAdapter.Fill(ds)
                 For x As Integer = 0 To ds.Tables(0).Rows.Count - 1
                     Dim dsq As New DataSet
@@ -165,7 +167,11 @@ Public Class FKKCJZ
         Catch vd As Exception
             MsgBox(vd.Message, MsgBoxStyle.Information, "异常提示")
             MsgBox("因出现异常,本次记账未成功,请重新记账!", MsgBoxStyle.Information, "提示")
-            btnKCFJZ_Click(sender, e)
+            If bJiZhang Then
+                FillDG()
+                btnKCFJZ_Click(sender, e)
+            End If
+            myselfG.bCanBackup = True
         Finally
             oleRW.oleConnect.Close()
         End Try
