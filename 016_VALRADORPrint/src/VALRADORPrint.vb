@@ -194,6 +194,7 @@ Public Class VALRADORPrint
             printFz.sKMDMBB = dgvYXKM.Rows(i).Cells(2).Value
             printFz.sZQ = nuYear.Value & " 年　" & nuMinMonth.Value & " 月至 " & nuMaxMonth.Value & " 月"
             printFz.dvBaoBiao = FillDG(dgvYXKM.Rows(i).Cells(0).Value, nuYear.Value, nuMinMonth.Value, nuMaxMonth.Value, False, True, False)
+            If IsNothing(printFz.dvBaoBiao) Then Exit For
             printFz.PrintPreview(False)
         Next
         bPrint = False
@@ -217,6 +218,7 @@ Public Class VALRADORPrint
             printFz.sKMDMBB = dgvYXKM.Rows(i).Cells(2).Value
             printFz.sZQ = nuYear.Value & " 年　" & nuMinMonth.Value & " 月至 " & nuMaxMonth.Value & " 月"
             printFz.dvBaoBiao = FillDG(dgvYXKM.Rows(i).Cells(0).Value, nuYear.Value, nuMinMonth.Value, nuMaxMonth.Value, False, True, False)
+            If IsNothing(printFz.dvBaoBiao) Then Exit For
             printFz.Print()
         Next
         bPrint = False
@@ -230,6 +232,7 @@ Public Class VALRADORPrint
     Public Function FillDG(ByVal sKMDM As String, ByVal iNian As Integer, ByVal iBYue As Integer, ByVal iEYue As Integer, Optional ByVal bAll As Boolean = True, Optional ByVal bSL As Boolean = False, Optional ByVal bFromTscKMDM As Boolean = False) As DataView
         ' indexHJ has 25 slots. One opening row plus two total rows for each of 12 months is 1 + 2
         ' × 12 = 25, so iHj must restart for every subject.
+        SyncLock indexHJ
         iHj = 0
         Dim drHeJi As DataRow
         Dim MR As New MDBReadWrite.MDBReadWrite(asasR)
@@ -554,6 +557,7 @@ Public Class VALRADORPrint
             Next
         Next
         Return dv
+        End SyncLock
     End Function
     ''' <summary>
     ''' Else covers rbYJKM, which maps to type 4.
@@ -612,6 +616,7 @@ Public Class VALRADORPrint
             printFz.sZQ = nuYear.Value & " 年　" & nuMinMonth.Value & " 月至 " & nuMaxMonth.Value & " 月"
             dv = New DataView
             dv = FillDG(dgvYXKM.Rows(i).Cells(0).Value, nuYear.Value, nuMinMonth.Value, nuMaxMonth.Value, False, True, False)
+            If IsNothing(dv) Then Exit For
             ' Same summary-only filter as the general-ledger export; it replaces FillDG's filter.
             dv.RowFilter = "月>=" & nuMinMonth.Value() & " and  " & _
                             "(摘要='本月合计' or 摘要='本年累计' or 摘要='月初余额')"
@@ -704,14 +709,15 @@ Public Class VALRADORPrint
         iXH = 1
         openExcel(sFile)
         Try
+        Try
             ' Template cells A1 and B1 give the first data row and column. Without readable
             ' numbers, the data starts at row 5, column 2.
             i7 = CInt(eSheet.Cells(1, 1).value)
             j5 = CInt(eSheet.Cells(1, 2).value)
-            If Not IsNumeric(i7) Then
+            If Not IsNumeric(i7) OrElse i7 < 1 Then
                 i7 = 5
             End If
-            If Not IsNumeric(j5) Then
+            If Not IsNumeric(j5) OrElse j5 < 1 Then
                 j5 = 2
             End If
         Catch ex As Exception
@@ -743,8 +749,8 @@ Public Class VALRADORPrint
             ' subject.
             eSheet.Copy(eBook.Sheets.Item(1))
             ' Excel requires sheet names to be unique and at most 31 characters.
-            eSheet.Name = dgvYXKM.Rows(i).Cells(0).Value & "_" & _
-                          dgvYXKM.Rows(i).Cells(2).Value
+            eSheet.Name = Microsoft.VisualBasic.Left(dgvYXKM.Rows(i).Cells(0).Value & "_" & _
+                          dgvYXKM.Rows(i).Cells(2).Value, 31)
             ' Header cells M1 and N1 receive the subject's KMQM and the period text.
             eSheet.Cells(1, 13) = dgvYXKM.Rows(i).Cells(2).Value
             eSheet.Cells(1, 14) = nuYear.Value & " 年　" & nuMinMonth.Value & " 月至 " & nuMaxMonth.Value & " 月"
@@ -775,8 +781,13 @@ Public Class VALRADORPrint
 
         ' Each part is saved under the chosen name with _1, _2 and so on appended.
         eBook.SaveAs(sSaveFile & "_" & iXH.ToString)
-        closeExcel()
-        bPrint = False
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+            Exit Sub
+        Finally
+            closeExcel()
+            bPrint = False
+        End Try
         MsgBox("导出成功！", MsgBoxStyle.Information, Title:="自由王")
     End Sub
 
@@ -801,10 +812,10 @@ Public Class VALRADORPrint
     Dim sSaveFile As String = ""
     Dim eApptype As Type = CreateObject("Excel.Application").GetType
     ''' <summary>
-    ''' Excel is started late-bound from its ProgID when the form is created. openExcel starts it
-    ''' again after closeExcel has set eApp to Nothing.
+    ''' Excel is started late-bound from its ProgID by openExcel whenever eApp is Nothing, including
+    ''' after closeExcel has set eApp to Nothing.
     ''' </summary>
-    Dim eApp = Activator.CreateInstance(eApptype)
+    Dim eApp As Object = Nothing
     Dim eBook As Excel.Workbook
     Dim eSheet As Excel.Worksheet
     Public Sub openExcel(ByVal myExcelFileName As String)
@@ -874,12 +885,13 @@ Public Class VALRADORPrint
 
         openExcel(sFile)
         Try
+        Try
             i7 = CInt(eSheet.Cells(1, 1).value)
             j5 = CInt(eSheet.Cells(1, 2).value)
-            If Not IsNumeric(i7) Then
+            If Not IsNumeric(i7) OrElse i7 < 1 Then
                 i7 = 5
             End If
-            If Not IsNumeric(j5) Then
+            If Not IsNumeric(j5) OrElse j5 < 1 Then
                 j5 = 2
             End If
         Catch ex As Exception
@@ -906,11 +918,12 @@ Public Class VALRADORPrint
             eSheet.Activate()
 
             eSheet.Copy(eBook.Sheets.Item(1))
-            eSheet.Name = dgvYXKM.Rows(i).Cells(0).Value & "_" & _
-                          dgvYXKM.Rows(i).Cells(2).Value
+            eSheet.Name = Microsoft.VisualBasic.Left(dgvYXKM.Rows(i).Cells(0).Value & "_" & _
+                          dgvYXKM.Rows(i).Cells(2).Value, 31)
             eSheet.Cells(1, 13) = dgvYXKM.Rows(i).Cells(2).Value
             eSheet.Cells(1, 14) = nuYear.Value & " 年　" & nuMinMonth.Value & " 月至 " & nuMaxMonth.Value & " 月"
             dv = FillDG(dgvYXKM.Rows(i).Cells(0).Value, nuYear.Value, nuMinMonth.Value, nuMaxMonth.Value, False, True, False)
+            If IsNothing(dv) Then Exit For
             ' Keeps only 月初余额, 本月合计 and 本年累计 rows from the start month on. This replaces the
             ' filter FillDG set. The relabelled opening row still passes because its 月 equals the
             ' start month.
@@ -934,8 +947,13 @@ Public Class VALRADORPrint
         eSheet.Delete()
 
         eBook.SaveAs(sSaveFile & "_" & iXH.ToString)
-        closeExcel()
-        bPrint = False
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+            Exit Sub
+        Finally
+            closeExcel()
+            bPrint = False
+        End Try
         MsgBox("导出成功！", MsgBoxStyle.Information, Title:="自由王")
     End Sub
 
