@@ -3,7 +3,7 @@ Imports FKG.myselfG
 Public Class GNSGL
     ''' <summary>
     ''' Zero means no cut is pending. Otherwise this holds the database ID of the cut node until it
-    ''' is pasted.
+    ''' is pasted or the tree is reloaded.
     ''' </summary>
     Dim iNodeID As Integer = 0
     Dim objNode As TreeNode
@@ -28,6 +28,9 @@ Public Class GNSGL
         MDB.Write("insert into GongNengShu (Nian,[ConText],ParentID,[Index],isGongNeng,Kucun,GongZi,PZ) values (" & NianFen & ",'新建节点'," & Fkgns1.SelectedNode.Name & ",9,'false','false','false','false')")
         Fkgns1.Nodes.Clear()
         Fkgns1.TvShows(True)
+        iNodeID = 0
+        objNode = Nothing
+        Fkgns1.SelectedNode = Fkgns1.Nodes(0)
     End Sub
 
     Private Sub Fkgns1_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs) Handles Fkgns1.AfterLabelEdit
@@ -105,6 +108,9 @@ Public Class GNSGL
 
             Fkgns1.Nodes.Clear()
             Fkgns1.TvShows(True)
+            iNodeID = 0
+            objNode = Nothing
+            Fkgns1.SelectedNode = Fkgns1.Nodes(0)
         Else
             MsgBox("你选择的节点还有下级节点,无法删除!", MsgBoxStyle.Information, "提示")
         End If
@@ -126,7 +132,7 @@ Public Class GNSGL
     End Sub
 
     Private Sub btnDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDown.Click
-        If iNodeID <> 0 Then
+        If iNodeID <> 0 AndAlso Not IsNothing(Fkgns1.SelectedNode) Then
             ' The detached node is added back with its subtree, then its new parent is saved.
             Fkgns1.SelectedNode.Nodes.Add(objNode)
             Dim MDB As New MDBReadWrite.MDBReadWrite(asasW)
