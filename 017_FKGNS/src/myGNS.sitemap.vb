@@ -18,7 +18,9 @@ Public Class myGNS
             ' Removing leaves can empty a parent, and only a later pass sees that, so the pruning
             ' runs several times.
             For i = 0 To 3
-                ClearNullNode(Me.Nodes.Item(0))
+                For Each rootNode As TreeNode In Me.Nodes
+                    ClearNullNode(rootNode)
+                Next
             Next
 
         End If
@@ -40,7 +42,8 @@ Public Class myGNS
         Next
     End Sub
     Sub AddNode(ByVal ParentID As Integer, ByVal sConText As String)
-        Me.Nodes.Insert(ParentID, sConText)
+        Dim found() As TreeNode = Me.Nodes.Find(ParentID.ToString(), True)
+        If found.Length > 0 Then found(0).Nodes.Add(sConText) Else Me.Nodes.Add(sConText)
     End Sub
     Private Sub ShowTV(ByVal ParentID As Integer, ByVal pNode As Windows.Forms.TreeNode)
         Dim ShowNode As System.Windows.Forms.TreeNode
