@@ -151,7 +151,7 @@ Partial Public Class LANNEREN
         Me.ActiveControl = sender
 
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            Dim fkxkm As New WELVIREN.FKXKM(" KMDM like '" & Replace(DaiFangZhuKeMu.FKShuXing.Zhi, "'", "''") & "'", False, True)
+            Dim fkxkm As New WELVIREN.FKXKM(" KMDM like '" & Replace(CType(sender, FKTextBox).FKShuXing.Zhi, "'", "''") & "'", False, True)
             fkxkm.ShowDialog()
             Me.Refresh()
             Dim myKM As FKG.myselfG.KM
