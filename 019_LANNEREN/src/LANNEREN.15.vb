@@ -7,10 +7,10 @@ Partial Public Class LANNEREN
     ''' </summary>
     Private Sub DSGX()
         If BeiYong8.Text = "" Then Exit Sub
-        ' Skips only when both quantity and price are 0. A zero quantity with a price still adds a
-        ' line.
+        ' Skips when either box is not numeric, or when both quantity and price are 0. A zero
+        ' quantity with a price still adds a line.
+        If IsNumeric(BeiYong2.Text) = False OrElse IsNumeric(BeiYong10.Text) = False Then Exit Sub
         If BeiYong2.Text = 0 AndAlso BeiYong10.Text = 0 Then Exit Sub
-        If IsNumeric(BeiYong10.Text) = False Then Exit Sub
         dHeJi(2) += BeiYong2.Text
         Me.lblCangku.Text = "合计数量：" & dHeJi(2)
         ' The layout is code, two spaces, quantity, two spaces, price, two spaces, product.
@@ -23,8 +23,8 @@ Partial Public Class LANNEREN
     End Sub
     Private Sub DSiGX()
         If BeiYong3.Text = "" Then Exit Sub
+        If IsNumeric(BeiYong9.Text) = False OrElse IsNumeric(BeiYong15.Text) = False Then Exit Sub
         If BeiYong9.Text = 0 AndAlso BeiYong15.Text = 0 Then Exit Sub
-        If IsNumeric(BeiYong15.Text) = False Then Exit Sub
         dHeJi(3) += BeiYong9.Text
         Me.lblMXkemu2.Text = "合计数量：" & dHeJi(3)
         BeiYong14.Text = BeiYong14.Text & FKF.FKF.getKMDMfromQM(BeiYong3.Text, " ") & "  " & BeiYong9.Text & "  " & BeiYong15.Text & "  " & BeiYong9.Text * BeiYong15.Text & Environment.NewLine
@@ -43,7 +43,7 @@ Partial Public Class LANNEREN
             ' is the quantity. Example: "A01  5  3  15" gives "A01", "", "5", " 3  15". This holds
             ' only while the code part contains no space.
             dJinE = Split(sText, " ", 4, CompareMethod.Text).GetValue(2)
-            BeiYong11.Text = BeiYong11.Text.Replace(sText & Environment.NewLine, "")
+            BeiYong11.Text = BeiYong11.Text.Remove(BeiYong11.Text.LastIndexOf(sText & Environment.NewLine, StringComparison.Ordinal), sText.Length + Environment.NewLine.Length)
             ' The total is reduced by the removed quantity, which keeps it equal to the sum of the
             ' lines listed.
             dHeJi(0) -= dJinE
@@ -58,7 +58,7 @@ Partial Public Class LANNEREN
             Dim sText As String = BeiYong12.Lines.GetValue(BeiYong12.Lines.Length - 2)
             Dim dJinE As Decimal
             dJinE = Split(sText, " ", 4, CompareMethod.Text).GetValue(2)
-            BeiYong12.Text = BeiYong12.Text.Replace(sText & Environment.NewLine, "")
+            BeiYong12.Text = BeiYong12.Text.Remove(BeiYong12.Text.LastIndexOf(sText & Environment.NewLine, StringComparison.Ordinal), sText.Length + Environment.NewLine.Length)
             dHeJi(1) -= dJinE
             Me.lblBeiyong11.Text = "合计数量：" & dHeJi(1)
         End If
@@ -71,7 +71,7 @@ Partial Public Class LANNEREN
             Dim sText As String = BeiYong13.Lines.GetValue(BeiYong13.Lines.Length - 2)
             Dim dJinE As Decimal
             dJinE = Split(sText, " ", 4, CompareMethod.Text).GetValue(2)
-            BeiYong13.Text = BeiYong13.Text.Replace(sText & Environment.NewLine, "")
+            BeiYong13.Text = BeiYong13.Text.Remove(BeiYong13.Text.LastIndexOf(sText & Environment.NewLine, StringComparison.Ordinal), sText.Length + Environment.NewLine.Length)
             dHeJi(2) -= dJinE
             Me.lblCangku.Text = "合计数量：" & dHeJi(2)
         End If
@@ -83,7 +83,7 @@ Partial Public Class LANNEREN
             Dim sText As String = BeiYong14.Lines.GetValue(BeiYong14.Lines.Length - 2)
             Dim dJinE As Decimal
             dJinE = Split(sText, " ", 4, CompareMethod.Text).GetValue(2)
-            BeiYong14.Text = BeiYong14.Text.Replace(sText & Environment.NewLine, "")
+            BeiYong14.Text = BeiYong14.Text.Remove(BeiYong14.Text.LastIndexOf(sText & Environment.NewLine, StringComparison.Ordinal), sText.Length + Environment.NewLine.Length)
             dHeJi(3) -= dJinE
             Me.lblMXkemu2.Text = "合计数量：" & dHeJi(3)
         End If
@@ -198,6 +198,8 @@ Partial Public Class LANNEREN
         Dim YunSuanText As String
         If sYunSuanFu = "" Then
             YunSuanText = sText
+        ElseIf sText.Length < sYunSuanFu.Length + 2 OrElse sText.Chars(sYunSuanFu.Length) <> "("c OrElse Not sText.EndsWith(")") Then
+            Return ""
         Else
             ' Strips the name, the character after it and the last character. Example:
             ' "V_Sum(a,b)" has length 10 and the name has length 5, so Substring(6, 3) gives
