@@ -99,7 +99,7 @@ Partial Public Class LANNEREN
 
 
         '判断是否当月已经结账了。
-        If mdb.Reader("select JieZhang from FKZQ where NY='" & NianFen.ToString & YueFen.ToString.PadLeft(2, "0") & "'").Tables(0).Rows.Count = -1 Then
+        If mdb.Reader("select JieZhang from FKZQ where NY='" & NianFen.ToString & YueFen.ToString.PadLeft(2, "0") & "'").Tables(0).Rows(0).Item(0) = True Then
             新增单证.Enabled = False
             新增记录.Enabled = False
             修改记录.Enabled = False
@@ -156,8 +156,8 @@ Partial Public Class LANNEREN
 
         setYETS()
 
-        ' This runs after the iPZSCFS check and sets 打印凭证.Visible again from dgvPZ.Visible, so the
-        ' hiding done above holds only while dgvPZ is hidden.
+        ' This runs after the iPZSCFS check and sets 打印凭证.Visible again from dgvPZ.Visible, but
+        ' keeps it hidden while iPZSCFS is 1.
         setDaYinSheZhi()
 
         ReadGXNumber()
@@ -221,7 +221,7 @@ Partial Public Class LANNEREN
 
         If dgvPZ.Visible = True Then
 
-            打印凭证.Visible = True
+            打印凭证.Visible = (iPZSCFS <> 1)
             If dgvKuCun.Visible = False Then
                 If dgvGongZi.Visible = False Then
                     打印凭证.Checked = True
