@@ -87,6 +87,7 @@ Partial Public Class LANNEREN
                     ' The suggestions come from the first column of the formula's result, and the
                     ' first value is put into the box.
                     Dim dsSource = JiSuanBangding(.FKShuXing.BangDing)
+                    If dsSource Is Nothing Then Exit Select
                     Dim i As Integer
                     For i = 0 To dsSource.Tables(0).Rows.Count - 1
                         V_Source.Add(dsSource.Tables(0).Rows(i).Item(0).ToString)
@@ -101,6 +102,7 @@ Partial Public Class LANNEREN
                 With DirectCast(obj, FKComboBox)
                     If .FKShuXing.BangDing = "" Then Exit Select
                     Dim dsBD = JiSuanBangding(.FKShuXing.BangDing)
+                    If dsBD Is Nothing Then Exit Select
                     .DataSource = dsBD.Tables(0)
                     .DisplayMember = dsBD.Tables(0).Columns(0).ColumnName
                     ' Text is set after binding because binding selects the first row and would
@@ -214,7 +216,7 @@ Partial Public Class LANNEREN
                              " and 显示='true'" & _
                                " order by 行数").Tables(0).DefaultView
 
-            ' The inventory Tag is split on commas but the wage Tag on spaces. iHeJiHang is the
+            ' The inventory Tag and the wage Tag are both split on commas. iHeJiHang is the
             ' index of the first entry that starts with 行数.
             Dim arr As String() = Split(dgvKuCun.Tag.ToString, ",")
             Dim s As String
@@ -238,7 +240,7 @@ Partial Public Class LANNEREN
                              " and 功能名称='" & Replace(sGongnengName, "'", "''") & "' and 显示='true' " & _
                                " order by 行数").Tables(0).DefaultView
 
-            Dim arr As String() = Split(dgvGongZi.Tag, " ")
+            Dim arr As String() = Split(dgvGongZi.Tag.ToString, ",")
             Dim s As String
             bJieCun = False
             For Each s In arr
@@ -447,6 +449,7 @@ Partial Public Class LANNEREN
                     Try
                         ' The first cell that cannot be added ends the loop, and the total keeps
                         ' only the rows before it.
+                        If IsDBNull(dv(i).Item(iNF)) Then Continue For
                         dbJiaZhi += dv(i).Item(iNF)
                     Catch ex As Exception
                         '如果对于的列不是数值型的话，这步就不能做 所以加上异常处理
@@ -486,6 +489,7 @@ Partial Public Class LANNEREN
             Dim i As Integer
             For i = 0 To dv.Count - 2
                 Try
+                    If IsDBNull(dv(i).Item(iNF)) Then Continue For
                     If dv(i).Item(iNF) = 0 Then
                         dv(i).Item(iNF) = DBNull.Value
                     End If
