@@ -258,6 +258,7 @@ Partial Public Class LANNEREN
         ' the refreshed control, so bindings and formulas must not refer back to themselves in a
         ' cycle.
         For Each crlobj As Control In gbSelect.Controls
+            If String.Compare(crlobj.Name, sobjName, True) = 0 Then Continue For
             Select Case crlobj.GetType.Name
                 Case "FKTextBox"
                     Dim myTBox As FKTextBox = CType(crlobj, FKTextBox)
@@ -344,10 +345,11 @@ Partial Public Class LANNEREN
         Dim fds As DataSet
 
         ' Taken once for each save.
-        tNow = Format(Now(), "yyyy-MM-dd hh:mm:ss")
+        tNow = Format(Now(), "yyyy-MM-dd HH:mm:ss")
         '验证数据
         If JieFangKeMu.FKShuXing.BiTian = True AndAlso JieFangKeMu.Text = "" Then
             MsgBox("借方科目为必填项，不能为空！", MsgBoxStyle.Information, "提示")
+            FKG.myselfG.bCanBackup = True
             Exit Sub
         End If
         '验证当前登录用户是否处于在线状态，是的话则开始操作
@@ -358,6 +360,7 @@ Partial Public Class LANNEREN
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Information, "异常提示")
             mdbOpen.oleConnect.Close()
+            FKG.myselfG.bCanBackup = True
             Exit Sub
         End Try
         '检测是否用户非法登录，是的话则中断处理过程
@@ -393,8 +396,10 @@ Partial Public Class LANNEREN
             Select Case iWorkState
                 Case 0
                     SaveNew()
-                    BHList.Items.Add(BianHao.Text)
-                    BHList.SelectedIndex = BHList.Items.Count - 1
+                    If iWorkState = 1 Then
+                        BHList.Items.Add(sBianHao)
+                        BHList.SelectedIndex = BHList.Items.Count - 1
+                    End If
                 Case 1
                     SaveNew()
                 Case 2
