@@ -4,7 +4,7 @@ Partial Public Class LANNEREN
 
     ''' <summary>
     ''' Writes one KuCun row per mapping line of the current function, taking values from the
-    ''' operation record with A_ID = iJiBenCaoZuoID. Returns False at the first failed insert and
+    ''' operation record with A_ID = iJiBenCaoZuoID. Returns False at the first failed lookup or insert and
     ''' True otherwise, including when there are no mapping lines.
     ''' </summary>
     Private Function SaveKuCun(ByVal iJiBenCaoZuoID As String) As Boolean
@@ -49,7 +49,7 @@ Partial Public Class LANNEREN
                 mdbOpen.oleCommand.Parameters.Clear()
                 ' Each mapping column holds the name of a field in the operation record. Only the
                 ' record's first row is read.
-                mdbOpen.oleCommand.Parameters.AddWithValue("@编号", "" & ods.Tables(0).Rows(0).Item(iDR.Tables(0).Rows(i).Item("编号")))
+                mdbOpen.oleCommand.Parameters.AddWithValue("@编号", If(iDR.Tables(0).Rows(i).Item("编号") = "", "", "" & ods.Tables(0).Rows(0).Item(iDR.Tables(0).Rows(i).Item("编号"))))
                 mdbOpen.oleDataAdapter.Fill(dsj)
                 If dsj.Tables(0).Rows.Count = 0 Then
                     irow = 1
@@ -58,7 +58,8 @@ Partial Public Class LANNEREN
                 irow = dsj.Tables(0).Rows(0).Item(0) + 1
 
             Catch EX As Exception
-
+                mdbOpen.oleCommand.Parameters.Clear()
+                Return False
             End Try
 Label101:
             ' The lookup's parameter must be gone before KuCunWert adds the insert parameters, or
