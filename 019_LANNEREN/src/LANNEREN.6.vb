@@ -55,9 +55,7 @@ Partial Public Class LANNEREN
 
                 Dim dsHangshu As New DataSet
                 Dim Hangshu As Integer
-                ' If the lookup throws, the error is dropped. Hangshu then keeps the value it
-                ' already holds, because a VB local declared in a loop body without an initializer
-                ' keeps its value across iterations.
+                ' If the lookup throws, the whole save stops with False, as the other failures do.
                 Try
                     With mdbOpen
                         ' The next line number is the highest 行数 for this year, month and 编号, plus
@@ -65,7 +63,7 @@ Partial Public Class LANNEREN
                         ' are numbered in sequence. If the highest is 3, the next rows get 4, 5
                         ' and so on. isNull turns an empty match into 0, so the first line is 1.
                         .oleCommand.CommandText = "select isNull(Max(行数),0)  from GongZi where 年份=" _
-                                                  & FKG.myselfG.NianFen & " and 月份=" & FKG.myselfG.YueFen & " and 编号='" & SqlText(dsjibencaozuo.Tables(0).Rows(0).Item(dsGongZi.Tables(0).Rows(i).Item("编号"))) & "'"
+                                                  & FKG.myselfG.NianFen & " and 月份=" & FKG.myselfG.YueFen & " and 编号='" & If(dsGongZi.Tables(0).Rows(i).Item("编号") = "", "", SqlText(dsjibencaozuo.Tables(0).Rows(0).Item(dsGongZi.Tables(0).Rows(i).Item("编号")))) & "'"
                         .oleDataAdapter.Fill(dsHangshu)
                     End With
                     If dsHangshu.Tables(0).Rows.Count = 0 Then
@@ -74,6 +72,7 @@ Partial Public Class LANNEREN
                         Hangshu = dsHangshu.Tables(0).Rows(0).Item(0) + 1
                     End If
                 Catch ex As Exception
+                    Return False
                 End Try
                 sValues += "," & Hangshu
                 With dsGongZi.Tables(0).Rows(i)
