@@ -160,10 +160,12 @@ Private Sub dgYE_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windo
     End If
     f.FillDG(dgYE.Rows(e.RowIndex).Cells(0).Value, iMXNian, jj, iMXYue, Label6.Tag, True, True, Label6.Text, bWCK, bFPK, False)
     f.ShowDialog()
+    f.Dispose()
 End Sub
 
 Private Sub 导出_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导出.Click
     ' The export runs on its own thread. FormClosing blocks closing while it is alive.
+    If th IsNot Nothing AndAlso th.IsAlive Then Return
     th = New Threading.Thread(AddressOf FKPOUT)
     th.Start()
 End Sub
@@ -185,6 +187,7 @@ Private Sub 明细账_Click(ByVal sender As System.Object, ByVal e As System.Eve
     End If
     f.FillDG(dgYE.CurrentRow.Cells(0).Value, iMXNian, jj, iMXYue, Label6.Tag, True, True, Label6.Text, bWCK, bFPK, False)
     f.ShowDialog()
+    f.Dispose()
 End Sub
 Private Sub 日记帐_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 日记帐.Click
     If dgYE.RowCount = 0 OrElse dgYE.CurrentRow.Index = -1 Then Return
@@ -198,6 +201,7 @@ Private Sub 日记帐_Click(ByVal sender As System.Object, ByVal e As System.Eve
     End If
     f.FillDG(dgYE.CurrentRow.Cells(0).Value, iMXNian, jj, iMXYue, Label6.Tag, True, True, Label6.Text, bWCK, bFPK, False)
     f.ShowDialog()
+    f.Dispose()
 
 End Sub
 
