@@ -91,6 +91,7 @@ Public Class MXTJ
         mydlg.ShowDialog()
         Me.myKMDM.Text = mydlg.myKM.sKMDM
         Me.myKMQM.Text = mydlg.myKM.sKMQM
+        mydlg.Dispose()
         bValided = True
     End Sub
 
