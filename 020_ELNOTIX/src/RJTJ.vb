@@ -92,6 +92,7 @@ Public Class RJTJ
         myFKXKM.ShowDialog()
         myKMDM.Text = myFKXKM.myKM.sKMDM
         myKMQM.Text = myFKXKM.myKM.sKMQM
+        myFKXKM.Dispose()
         bValided = True
     End Sub
 
