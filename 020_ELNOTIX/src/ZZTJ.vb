@@ -115,6 +115,7 @@ Public Class ZZTJ
         ' Marks the chooser result as checked so Validating skips it; any key press clears the
         ' mark.
         CType(sender, TextBox).Text = FKF.FKF.getKMDMfromQM(fb.myKM.sKMDM, " ")
+        fb.Dispose()
         '
         bValided = True
     End Sub
