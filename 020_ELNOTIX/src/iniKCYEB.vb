@@ -131,7 +131,10 @@ Public Class iniKCYEB
             odbw.oleConnect.Open()
         Catch ex As Exception
             odbw.oleConnect.Close()
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+            Exit Sub
         End Try
+        Try
         Dim ds As DataSet = New DataSet
         mystring = "select jiezhang from FKZQ where ksrq<='" & FKG.myselfG.dQiYongRiQi & "' and ZZRQ >='" & FKG.myselfG.dQiYongRiQi & "'"
         odbw.oleCommand.CommandText = mystring
@@ -262,7 +265,9 @@ Public Class iniKCYEB
             MsgBox("系统已经开始使用，不能再修改初始余额！", MsgBoxStyle.Information)
             Exit Sub
         End If
+        Finally
         odbw.oleConnect.Close()
+        End Try
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
