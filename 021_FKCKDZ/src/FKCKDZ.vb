@@ -54,7 +54,7 @@ Public Class FKCKDZ
             ' A_JBID is always selected first and hidden below, so every per-column loop starts at
             ' column 1.
             myDv = dbraw.Reader("select A_JBID, " & dgvPZ.Tag & " from 库存表 where 编号 ='" & Bianhao.Replace("'", "''") & "' and 功能名称='" & myD01.Tables(0).Rows(0)("Context").ToString.Replace("'", "''") & "' and 显示='true' order by 行数").Tables(0).DefaultView
-            ' The stock column list is split on commas but the payroll list on spaces. iHang is
+            ' The stock and payroll column lists are both split on commas. iHang is
             ' the position in that split, and +1 is added later to skip A_JBID. A "*" list has no
             ' 行数 item, so no line numbers are written.
             myITM = Split(dgvPZ.Tag.ToString, ",")
@@ -81,10 +81,10 @@ Public Class FKCKDZ
             End If
 
             myDv = dbraw.Reader("select  A_JBID, " & dgvPZ.Tag & " from 工资表 where 编号 ='" & Bianhao.Replace("'", "''") & "'  and 功能名称='" & myD01.Tables(0).Rows(0)("Context").ToString.Replace("'", "''") & "' and 显示='true'  order by 行数").Tables(0).DefaultView
-            myITM = Split(dgvPZ.Tag, " ")
+            myITM = Split(dgvPZ.Tag.ToString, ",")
             bXSHS = False
             For Each myITMJ In myITM
-                If myITMJ.StartsWith("行数") Then
+                If myITMJ.Trim.StartsWith("行数") Then
                     bXSHS = True
                     iHang = Array.IndexOf(myITM, myITMJ)
                     Exit For
@@ -269,10 +269,11 @@ Line0:
                 dv.Item(myRC)(i) = DBNull.Value
             ElseIf sHJGS.Substring(i - 1, 1).ToString = "2" Then
                 f1 = 0
-                ' Count - 2 leaves out the new totals row. The sum stops at the first non-numeric
-                ' or null cell and keeps what it has so far. For example, values 3, 5 and then a
+                ' Count - 2 leaves out the new totals row. The sum skips null cells, stops at the
+                ' first non-numeric cell and keeps what it has so far. For example, values 3, 5 and then a
                 ' null give a total of 8.
                 For j = 0 To dv.Count - 2
+                    If IsDBNull(dv.Item(j)(i)) Then Continue For
                     Try
                         f1 = f1 + dv.Item(j)(i)
                     Catch ex As Exception
@@ -375,10 +376,13 @@ Line0:
                 If myDS1.Tables(0).Rows(0)("KuCunSQL").ToString = "" Then
                     dvKCLK = ""
                     dvKCDot = ""
+                    dvPZLK = ""
+                    dvPZDot = ""
+                    Exit Sub
                 Else
                     ' The grid is always dgvPZ, so stock and payroll widths are copied into the
-                    ' dvPZ fields. The first enabled kind with a non-empty SQL setting wins,
-                    ' matching FillDG's priority.
+                    ' dvPZ fields. Enabled stock always wins; otherwise the first enabled kind with
+                    ' a non-empty SQL setting wins, matching FillDG's priority.
                     dvPZLK = myDS1.Tables(0).Rows(0)("KuCunLK").ToString
                     dvPZDot = myDS1.Tables(0).Rows(0)("KuCunDot").ToString
                     SetLK(dgvPZ)
@@ -392,6 +396,9 @@ Line0:
                 If myDS1.Tables(0).Rows(0)("GongZiSQL").ToString = "" Then
                     dvGZLK = ""
                     dvGZDot = ""
+                    dvPZLK = ""
+                    dvPZDot = ""
+                    Exit Sub
                 Else
                     dvPZLK = myDS1.Tables(0).Rows(0)("GongZiLK").ToString
                     dvPZDot = myDS1.Tables(0).Rows(0)("GongZiDot").ToString
