@@ -57,8 +57,9 @@ Public Class OtherMain
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        Dim f As New delKMDM
-        f.ShowDialog()
+        Using f As New delKMDM
+            f.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
