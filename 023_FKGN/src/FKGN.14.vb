@@ -88,6 +88,7 @@ Partial Public Class FKGN
         Else
             welviren = New FKXKM(sKMTJ, True, False)
         End If
+        Try
         Dim sKMDM As String
         With CType(sender, Freedom.FKTextBox)
             If .Text = "" Then Exit Sub
@@ -171,7 +172,9 @@ Partial Public Class FKGN
 
         End If
 
-
+        Finally
+            welviren.Dispose()
+        End Try
     End Sub
     ''' <summary>
     ''' Returns the text before the first space, e.g. "1001   Cash" gives "1001". If there is no
@@ -203,6 +206,7 @@ Partial Public Class FKGN
         Else
             welviren = New FKXKM(sKMTJ, True, False)
         End If
+        Try
         Dim sKMDM As String
         With CType(sender, Freedom.FKTextBox)
             If .Text = "" Then Exit Sub
@@ -279,6 +283,9 @@ Partial Public Class FKGN
 
         End If
 
+        Finally
+            welviren.Dispose()
+        End Try
     End Sub
 
 #End Region
@@ -326,8 +333,10 @@ Partial Public Class FKGN
                         Try
                             With CType(c, FKComboBox)
                                 ' The warehouse is matched through CangKuID and its index is
-                                ' copied to CangKu. Any failure is swallowed, leaving the
-                                ' warehouse unchanged.
+                                ' copied to CangKu. Any failure is swallowed, leaving no
+                                ' warehouse selected.
+                                CangKu.SelectedIndex = -1
+                                CangKuID.SelectedIndex = -1
                                 CangKuID.Text = dsPz.Tables(0).Rows(0).Item(c.Name)
                                 CangKu.SelectedIndex = CangKuID.SelectedIndex
                             End With
