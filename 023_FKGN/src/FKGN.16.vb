@@ -153,6 +153,8 @@ Partial Public Class FKGN
         Dim sYunSuanFu As String = YunSuanFu(sText)
         If sYunSuanFu = "" Then
             stempText = sText
+        ElseIf sText.Length < sYunSuanFu.Length + 2 OrElse sText.Chars(sYunSuanFu.Length) <> "("c OrElse Not sText.EndsWith(")") Then
+            Return ""
         Else
             ' Assumes exactly one character after the name and one closing character at the end.
             ' For example, "V_Sum(a,b)" has length 10, so this is Substring(6, 3), which gives
