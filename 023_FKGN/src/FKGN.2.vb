@@ -367,9 +367,9 @@ Partial Public Class FKGN
                 If fkc.FKShuXing.BangDing = "" Then
                     Exit Sub
                 End If
-                ' Only Nothing is checked here. A data set with no tables would fail at Tables(0).
+                ' A failed or unknown binding, or one with no tables, clears the list and the text.
                 Dim ds As DataSet = JiSuanBangding(fkc.FKShuXing.BangDing)
-                If IsNothing(ds) = True Then
+                If IsNothing(ds) = True OrElse ds.Tables.Count = 0 Then
                     fkc.DataSource = Nothing
                     fkc.Text = ""
                     Exit Sub
