@@ -203,12 +203,12 @@ Partial Public Class FKGN
             ''判断合计行对应要求取值的列
             bIsXianShiHangShu = False
             Dim sTemp As String
-            ' This tag is split on spaces, while the stock and voucher tags are split on commas.
+            ' This tag is split on commas, like the stock and voucher tags.
             ' iIndex keeps the value from an earlier grid when 行数 is not found here.
-            For Each sTemp In Split(dgvGongZi.Tag, " ")
+            For Each sTemp In Split(dgvGongZi.Tag.ToString, ",")
                 If sTemp.StartsWith("行数") Then
                     bIsXianShiHangShu = True
-                    iIndex = Array.IndexOf(Split(dgvGongZi.Tag, " "), sTemp)
+                    iIndex = Array.IndexOf(Split(dgvGongZi.Tag.ToString, ","), sTemp)
                     Exit For
                 End If
             Next
@@ -308,7 +308,7 @@ Partial Public Class FKGN
             dgvPZ.Columns(0).Visible = False
             SetHJColor(dgvPZ)
             ' Headers are renamed only where a column with that alias exists in the result.
-            If iPZSCFS = 1 Then
+            If iPZSCFS = 111 OrElse iPZSCFS = 1 Then
                 If dgvPZ.Columns.IndexOf(dgvPZ.Columns("n0000")) <> -1 Then
                     dgvPZ.Columns("n0000").HeaderText = "行"
                 End If
@@ -402,13 +402,13 @@ Partial Public Class FKGN
                 dv.Item(rows).Item(i) = DBNull.Value
             ElseIf s.Substring(i - 1, 1).ToString = "2" Then
                 iHeJi = 0
-                ' Summing stops at the first cell that cannot be added, such as DBNull or text.
-                ' The total then covers only the rows above that cell.
+                ' A cell that cannot be added, such as DBNull or text, is skipped.
+                ' The total then covers all the other rows.
                 For j = 0 To dv.Count - 2
                     Try
                         iHeJi += dv.Item(j).Item(i)
                     Catch ex As Exception
-                        Exit For
+                        Continue For
                     End Try
                 Next
                 If iHeJi = 0 Then
