@@ -203,6 +203,7 @@ nextCtl:
         If bStopRefrashGongshi = False Then Exit Sub
 
         For Each ctl As Control In gbSelect.Controls
+            If String.Compare(ctl.Name, sobjName, True) = 0 Then Continue For
             Select Case ctl.GetType.Name
                 Case "FKTextBox"
                     Dim cc As FKTextBox = ctl
@@ -341,10 +342,11 @@ nextCtl:
 
 
         ' One timestamp is shared by every row written in this save.
-        tNow = Format(Now, "yyyy-MM-dd hh:mm:ss") '设置为统一时间
+        tNow = Format(Now, "yyyy-MM-dd HH:mm:ss") '设置为统一时间
 
         If Not VerifyBiTian() Then
             保存.Enabled = True
+            myselfG.bCanBackup = True
             Exit Sub
         End If
         Try
@@ -353,6 +355,7 @@ nextCtl:
             MsgBox(ex.Message, MsgBoxStyle.Information, "异常提示")
             mdbOpen.oleConnect.Close()
             保存.Enabled = True
+            myselfG.bCanBackup = True
             Exit Sub
         End Try
 
@@ -364,14 +367,16 @@ nextCtl:
 
         '检查登录状态
         LoginState()
+        If Me.DialogResult = Windows.Forms.DialogResult.Abort Then
+            myselfG.bCanBackup = True
+            Exit Sub
+        End If
 
         ' 0 and 1 insert a new record, 2 updates iJiBenID, and any other state saves nothing. Only
         ' state 0 adds the number to BHList and selects it.
         Select Case iWorkState
             Case 0 '新建记录模式下
                 SaveNew()
-                BHList.Items.Add(CType(BianHao, TextBox).Text)
-                BHList.SelectedIndex = BHList.Items.Count - 1
             Case 1 '选中模式下 即增加了录用表项然后
                 SaveNew()
             Case 2 '修改模式下
@@ -451,6 +456,10 @@ ok:
                 mdbOpen.oleCommand.ExecuteNonQuery()
 
                 sBianHao = CType(BianHao, TextBox).Text
+                If iWorkState = 0 Then
+                    BHList.Items.Add(sBianHao)
+                    BHList.SelectedIndex = BHList.Items.Count - 1
+                End If
 
                 ' A successful save resets the form for the next record.
                 Call 新增记录_Click(Me, EventArgs.Empty)
