@@ -41,10 +41,10 @@ Partial Public Class FKGN
                 ' one bound to this query.
                 mdbOpen.oleCommand.Parameters.Clear()
                 ' Line numbers count separately for each year, month and 编号. isNull turns an empty
-                ' set into 0, so the first entry gets 1 and a maximum of 7 gives 8. The template's
-                ' 编号 cell must name a column of the record; if that cell is empty, this lookup
-                ' throws and the method returns False.
-                mdbOpen.oleCommand.CommandText = "select isNull(Max(行数),0) from GongZi where 年份=" & FKG.myselfG.NianFen & " and 月份=" & FKG.myselfG.YueFen & " and 编号=" & GongZiParam(dataSetGZ.Tables(0).Rows(0).Item(dsGongZi.Tables(0).Rows(j).Item("编号")).ToString())
+                ' set into 0, so the first entry gets 1 and a maximum of 7 gives 8. A filled
+                ' 编号 cell must name a column of the record; if that cell is empty, lines with an
+                ' empty 编号 are counted, matching the value written below.
+                mdbOpen.oleCommand.CommandText = "select isNull(Max(行数),0) from GongZi where 年份=" & FKG.myselfG.NianFen & " and 月份=" & FKG.myselfG.YueFen & " and 编号=" & If(dsGongZi.Tables(0).Rows(j).Item("编号").ToString() = "", "''", GongZiParam(dataSetGZ.Tables(0).Rows(0).Item(dsGongZi.Tables(0).Rows(j).Item("编号")).ToString()))
 
                 mdbOpen.oleDataAdapter.Fill(dsLines)
                 If dsLines.Tables(0).Rows.Count = 0 Then
