@@ -48,7 +48,7 @@ Partial Public Class FKGN
         ' Expects a GongNengShu row for iGongnengID. With none, Rows(0) throws before the record
         ' is flagged deleted, and A_JBID stays set.
         sGongNeng = mdb.Reader("select ConText from GongNengShu where ID=" & iGongnengID).Tables(0).Rows(0).Item(0)
-        sTime = Format(Now(), "yyyy-MM-dd hh:mm:ss")
+        sTime = Format(Now(), "yyyy-MM-dd HH:mm:ss")
         ' The JiBenCaoZuo row is kept and flagged 删除='true', while the linked KuCun, GongZi and PZ
         ' rows are deleted outright.
         If Not mdb.Write("update JiBenCaoZuo set 删除='true',删除时间='" & sTime & "', 删除人='" & SqlText(myselfG.YongHu) & "',功能名称='" & SqlText(sGongNeng) & "' where A_ID='" & iJiBenCaoZuoid & "'") Then
@@ -160,6 +160,7 @@ Partial Public Class FKGN
             WorkStateChange(iWorkState)
             mdbOpen.oleCommand.CommandText = "update YHZhuangTai set A_JBID='-1'  where YongHuName='" & SqlText(myselfG.YongHu) & "'"
             mdbOpen.oleCommand.ExecuteNonQuery()
+            Return True
         Else
             MsgBox("操作失败,该记录被删除,请重新输入!", MsgBoxStyle.Information, My.Application.Info.Title)
             ' The shared connection is closed before CancelSave, which opens its own MDBReadWrite
