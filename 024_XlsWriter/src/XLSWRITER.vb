@@ -64,7 +64,7 @@ Public Class XLSWRITER
             eSheet.Cells.Replace(sOldString, sNewString, Missing.Value, Missing.Value, Missing.Value, Missing.Value, Missing.Value, Missing.Value)
             eBook.Save()
         Catch ex As Exception
-
+            MsgBox(sFileName & vbCrLf & ex.Message, MsgBoxStyle.Information, "异常提示")
         Finally
             ' Runs even after a failure, so Excel is always quit.
             closeExcel()
