@@ -47,7 +47,7 @@ Public Class FKPZZL
         Dim asas(ds.Tables(0).Rows.Count) As Integer
         Dim Y As Integer = 0
         For I = 1 To txtMaxHao.Text
-            If I = ds.Tables(0).Rows(Y).Item(0) Then
+            If Y < ds.Tables(0).Rows.Count AndAlso I = ds.Tables(0).Rows(Y).Item(0) Then
                 Y = Y + 1
             Else
                 ' Padding to seven characters keeps the prefix-plus-seven length that the queries
