@@ -5,7 +5,7 @@ Imports MDBReadWrite
 Public Class BBSGL
     ''' <summary>
     ''' iNodeID holds the row ID of a cut node waiting to be pasted. 0 means nothing is cut, and a
-    ''' second cut is refused until a paste resets it.
+    ''' second cut is refused until a paste or a reload resets it.
     ''' </summary>
     Private iNodeID As Integer = 0
     Private objNode As TreeNode
@@ -22,12 +22,16 @@ Public Class BBSGL
         Me.DialogResult = DialogResult.OK
     End Sub
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
+        If IsNothing(Fkgns1.SelectedNode) Then Exit Sub
         Dim r As New MDBReadWrite.MDBReadWrite(myselfG.asasW)
         ' The new row goes under the selected node, whose Name is its row ID. It gets Index 9 and
         ' isBaoBiao 0, so it is a folder. The whole tree is then reloaded.
         r.Write("insert into ZDYBB ([ConText],ParentID,[Index],[isBaoBiao] ,[isMingXi],[Biao],[Lie],[MRTiaoJian],[LieSetup],[YHKJTJ],[GeShiFile],[HideLie]) values ('新建节点'," & Fkgns1.SelectedNode.Name & ",9,0,0,'','','','','','','')")
         Fkgns1.Nodes.Clear()
         Fkgns1.TvShows(True)
+        iNodeID = 0
+        objNode = Nothing
+        Fkgns1.SelectedNode = Fkgns1.Nodes(0)
     End Sub
 
     Private Sub Fkgns1_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs) Handles Fkgns1.AfterLabelEdit
@@ -77,6 +81,9 @@ Public Class BBSGL
             End If
             Fkgns1.Nodes.Clear()
             Fkgns1.TvShows(True)
+            iNodeID = 0
+            objNode = Nothing
+            Fkgns1.SelectedNode = Fkgns1.Nodes(0)
         Else
             MsgBox("你选择的节点还有下级节点,无法删除!", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "提示")
         End If
@@ -95,7 +102,7 @@ Public Class BBSGL
     End Sub
 
     Private Sub btnDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDown.Click
-        If iNodeID = 0 Then Exit Sub
+        If iNodeID = 0 OrElse IsNothing(Fkgns1.SelectedNode) Then Exit Sub
         ' The same TreeNode object is attached under the selection. Its ParentID is updated, and
         ' resetting iNodeID lets the next cut happen.
         Fkgns1.SelectedNode.Nodes.Add(objNode)
