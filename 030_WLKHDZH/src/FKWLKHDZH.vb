@@ -113,7 +113,7 @@ Public Class FKWLKHDZH
         If cbWLKH.Text = "" Then Exit Sub
         FillMXZH()
         fillXiangXi()
-        btnSave.Enabled = True
+        btnSave.Enabled = (SCRQ.Text = "" OrElse CDate(dtQSDate.Value) = CDate(SCRQ.Text).AddDays(1))
         btnPrint.Enabled = True
         btnDaoChu.Enabled = True
     End Sub
@@ -528,9 +528,9 @@ Public Class FKWLKHDZH
             ' For a customer with no saved record, Rows(0) throws, and the Catch branch does the
             ' first insert.
             Dim vDate As Date = mdbrw.Reader("select dzhdate from wlkhdzh where wlkhdm='" & Replace(FKF.FKF.getKMDMfromQM(cbWLKH.Text, " "), "'", "''") & "' order by dzhdate desc").Tables(0).Rows(0)(0)
-            ' A record already saved today is updated in place, and vouchers are not stamped
-            ' again.
-            If vDate.Date = Today.Date Then
+            ' A record already saved for the same end date is updated in place, and vouchers are
+            ' not stamped again.
+            If vDate.Date = bcRQ.Value.Date Then
                 mdbrw.Write("UPDATE WLKHDZH SET YEFX='" & Replace(bcYEFX.Text, "'", "''") & "',YEJINE=" & bcYE.Text & ",SHUOMING='" & Replace(bcSM.Text, "'", "''") & "',JZYWBH='" & Replace(bcGXBH.Text, "'", "''") & "',JZWLBH='" & Replace(bcWLBH.Text, "'", "''") & "',DZHTIME='" & dNow & "',备用='' WHERE WLKHDM='" & Replace(FKF.FKF.getKMDMfromQM(cbWLKH.Text, " "), "'", "''") & "' AND DZHDATE = '" & bcRQ.Value.Date & "'")
             Else
                 mdbrw.Write("insert into WLKHDZH (WLKHDM,DZHDATE,YEFX,YEJINE,SHUOMING,JZYWBH,JZWLBH,DZHTIME,备用) VALUES ('" & Replace(FKF.FKF.getKMDMfromQM(cbWLKH.Text, " "), "'", "''") & "','" & bcRQ.Value.Date & "','" & Replace(bcYEFX.Text, "'", "''") & "'," & bcYE.Text & ",'" & Replace(bcSM.Text, "'", "''") & "','" & Replace(bcGXBH.Text, "'", "''") & "','" & Replace(bcWLBH.Text, "'", "''") & "','" & dNow & "','')")
@@ -543,6 +543,7 @@ Public Class FKWLKHDZH
             End If
         Catch ex As Exception
             mdbrw.Write("insert into WLKHDZH (WLKHDM,DZHDATE,YEFX,YEJINE,SHUOMING,JZYWBH,JZWLBH,DZHTIME,备用) VALUES ('" & Replace(FKF.FKF.getKMDMfromQM(cbWLKH.Text, " "), "'", "''") & "','" & bcRQ.Value.Date & "','" & Replace(bcYEFX.Text, "'", "''") & "'," & bcYE.Text & ",'" & Replace(bcSM.Text, "'", "''") & "','" & Replace(bcGXBH.Text, "'", "''") & "','" & Replace(bcWLBH.Text, "'", "''") & "','" & dNow & "','')")
+            mdbrw.Write("update PZ set 对账时间='" & dNow & "' where 科目='" & Replace(FKF.FKF.getKMDMfromQM(cbWLKH.Text, " "), "'", "''") & "' and 日期 < '" & dtQSDate.Value.Date & "' and isNull(对账时间,'')=''")
             For k = 1 To dgvMXZH.Rows.Count - 1
                 mdbrw.Write("update JiBenCaoZuo set dzhtime='" & dNow & "' where Bianhao='" & Replace(Convert.ToString(dgvMXZH.Rows(k).Cells("编号").Value), "'", "''") & "'")
                 mdbrw.Write("update PZ set 对账时间='" & dNow & "' where 编号='" & Replace(Convert.ToString(dgvMXZH.Rows(k).Cells("编号").Value), "'", "''") & "'")
@@ -596,6 +597,7 @@ Public Class FKWLKHDZH
     Private Sub dtJZDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtJZDate.ValueChanged
         ' The saved DZHDATE comes from bcRQ, so it always follows the end date.
         bcRQ.Value = dtJZDate.Value
+        btnSave.Enabled = False
     End Sub
 
     Private Sub dtQSDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtQSDate.ValueChanged
