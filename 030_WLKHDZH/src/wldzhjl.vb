@@ -8,7 +8,7 @@ Public Class WLDZHJL
         ' Kept for the delete and reload.
         sKHDM = sWLKHDM
         Dim MDBR As New MDBReadWrite.MDBReadWrite(myselfG.asasR)
-        MDBR.DataBind(dgvJL, "select Dzhdate as 截至对账日期,YEFX AS 余额方向,YEJINE AS 对账余额,SHUOMING AS 说明,JZYWBH AS 截至购销编号,JZWLBH AS 截至往来编号,DZHTIME AS 执行对账时间,备用 from WLKHDZH WHERE WLKHDM ='" & Replace(sWLKHDM, "'", "''") & "'")
+        MDBR.DataBind(dgvJL, "select Dzhdate as 截至对账日期,YEFX AS 余额方向,YEJINE AS 对账余额,SHUOMING AS 说明,JZYWBH AS 截至购销编号,JZWLBH AS 截至往来编号,DZHTIME AS 执行对账时间,备用 from WLKHDZH WHERE WLKHDM ='" & Replace(sWLKHDM, "'", "''") & "' order by DZHDATE")
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
@@ -32,7 +32,7 @@ Public Class WLDZHJL
             dbs.Write("update PZ set 对账时间='' where DATEDIFF(second,对账时间,'" & dgvJL.Rows(dgvJL.Rows.Count - 1).Cells("执行对账时间").Value & "')=0")
         End If
         ' Reload so the next click sees the new last row.
-        dbs.DataBind(dgvJL, "select Dzhdate as 截至对账日期,YEFX AS 余额方向,YEJINE AS 对账余额,SHUOMING AS 说明,JZYWBH AS 截至购销编号,JZWLBH AS 截至往来编号,DZHTIME AS 执行对账时间,备用 from WLKHDZH WHERE WLKHDM ='" & Replace(sKHDM, "'", "''") & "'")
+        dbs.DataBind(dgvJL, "select Dzhdate as 截至对账日期,YEFX AS 余额方向,YEJINE AS 对账余额,SHUOMING AS 说明,JZYWBH AS 截至购销编号,JZWLBH AS 截至往来编号,DZHTIME AS 执行对账时间,备用 from WLKHDZH WHERE WLKHDM ='" & Replace(sKHDM, "'", "''") & "' order by DZHDATE")
     End Sub
 
 End Class
