@@ -14,10 +14,14 @@ Public Class FKMXBName
         od.DefaultExt = ".xls"
         od.InitialDirectory = My.Application.Info.DirectoryPath + "\Templates"
         If od.ShowDialog = Windows.Forms.DialogResult.OK Then
-            TextBox1.Clear()
-            ' Keeps only the path below Templates, so the file must lie inside that folder;
-            ' "...\Templates\sub\a.xls" becomes "sub\a.xls".
-            TextBox1.Text = od.FileName.Remove(0, od.InitialDirectory.Length + 1)
+            Dim root As String = od.InitialDirectory.Replace("/", "\") + "\"
+            Dim sFile As String = od.FileName.Replace("/", "\")
+            If sFile.StartsWith(root, StringComparison.OrdinalIgnoreCase) Then
+                TextBox1.Clear()
+                ' Keeps only the path below Templates, so the file must lie inside that folder;
+                ' "...\Templates\sub\a.xls" becomes "sub\a.xls".
+                TextBox1.Text = sFile.Remove(0, root.Length)
+            End If
         End If
     End Sub
 
