@@ -78,6 +78,7 @@ Public Class FKZHCX
             cbXiang.Items.Insert(0, "")
 
         End If
+        txtCase.Clear()
 
     End Sub
 
@@ -157,6 +158,7 @@ Public Class FKZHCX
     Private Sub btnAddCase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddCase.Click
         If cbYSF.SelectedIndex < 0 Then Return
         If cbTiaoJian.Text = "" Then Return
+        If cbXiang.SelectedIndex <= 0 Then Return
         Dim bd As String
 
         Select Case getXiangType(cbXiang.SelectedItem.ToString)
@@ -237,7 +239,7 @@ Public Class FKZHCX
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         ChaXun("日期>='" & myMinDate.Value & "' and 日期<='" & myMaxDate.Value & "' ")
-        btnSave.Enabled = True
+        btnSave.Enabled = (lbSelected.Items.Count > 0)
     End Sub
 
     Private Sub ChaXun(ByVal sCase As String)
@@ -334,7 +336,7 @@ Public Class FKZHCX
         For i As Integer = 0 To dgv.Columns.Count - 1
             sR = sR & CInt(dgv.Columns(i).Visible) & "," & dgv.Columns(i).HeaderText & "," & Int((dgv.Columns(i).Width * 100) / (dgv.Width)) & "," & dgv.Columns(i).DefaultCellStyle.Format & ","
         Next
-        sR = sR.Remove(sR.Length - 1, 1)
+        If sR.Length > 0 Then sR = sR.Remove(sR.Length - 1, 1)
         Return sR
     End Function
 
