@@ -29,11 +29,11 @@ Partial Public Class KMDM
                 mymdb.Write("delete from GZYE where KMDM='" & sqlKMDM & "' and Nian =" & FKG.myselfG.NianFen)
                 mymdb.Write("delete from WWYE where KMDM='" & sqlKMDM & "' and Nian =" & FKG.myselfG.NianFen)
                 mymdb.Write("delete from WEiwaiye where KMDM='" & sqlKMDM & "' and Nian =" & FKG.myselfG.NianFen)
-            End If
 
-            MsgBox("科目 " & Me.txtKMDM.Text & " 删除成功", MsgBoxStyle.Information, "提示")
-            Me.dgKM.Rows.Remove(Me.dgKM.CurrentRow)
-            If Me.dgKM.RowCount = 0 Then ClearGB() : iWorkState = 1 : Me.tsS.Text = "当前为新增状态，可以保存新增加的科目。"
+                MsgBox("科目 " & Me.txtKMDM.Text & " 删除成功", MsgBoxStyle.Information, "提示")
+                Me.dgKM.Rows.Remove(Me.dgKM.CurrentRow)
+                If Me.dgKM.RowCount = 0 Then ClearGB() : iWorkState = 1 : Me.tsS.Text = "当前为新增状态，可以保存新增加的科目。"
+            End If
         End If
     End Sub
 
