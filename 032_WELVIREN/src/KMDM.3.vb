@@ -40,9 +40,9 @@ Partial Public Class KMDM
             If myData.Reader("select YongHuJiBie from YongHu where YongHuID=" & FKG.myselfG.YongHuID).Tables(0).Rows(0).Item(0) >= 4 Then
             Else
                 ' The prefix length is the first character of sKMJS, converted to a number. With
-                ' "4", code 100201 is checked as 1002. A code shorter than that length makes
-                ' Substring throw.
-                If Me.sXSCase.Contains(Me.txtKMDM.Text.Substring(0, FKG.myselfG.sKMJS.Substring(0, 1))) Then
+                ' "4", code 100201 is checked as 1002. A code shorter than that length is
+                ' refused.
+                If Me.txtKMDM.Text.Length >= CInt(FKG.myselfG.sKMJS.Substring(0, 1)) AndAlso Me.sXSCase.Contains(Me.txtKMDM.Text.Substring(0, FKG.myselfG.sKMJS.Substring(0, 1))) Then
                 Else
                     MsgBox("你无权增加该科目！", MsgBoxStyle.Information, "提示")
                     Me.SaveKM.Enabled = True
@@ -109,6 +109,7 @@ Partial Public Class KMDM
                 ' literals.
                 Dim sSJKMDMSql As String = Replace(sSJKMDM, "'", "''")
                 Dim sKMDMSql As String = Replace(KMXX(1), "'", "''")
+                Dim bZhuanRu As Boolean = False
                 ' The move is considered only when FKF.isMJKM is true for the parent code;
                 ' otherwise control falls through to the insert.
                 If FKF.FKF.isMJKM(sSJKMDM) Then
@@ -124,36 +125,12 @@ Partial Public Class KMDM
                         Else : GoTo TianJiaLiuShui
                         End If
                     End If
-                    ' Yes moves the parent's data to the new code before the new KMDM row is
-                    ' written, and No returns without adding the sub-account. The updates below
+                    ' Yes moves the parent's data to the new code once the new KMDM row is
+                    ' written, and No returns without adding the sub-account. The updates
                     ' repoint this year's entries, stock, wage and voucher rows in place, so the
                     ' parent keeps none of them.
                     If MsgBox("该科目在当前会计年度已使用，如果增加下级科目将自动将数据转入下级科目！", MsgBoxStyle.YesNo, "提示") = MsgBoxResult.Yes Then
-
-                        myData.Write("update JiBenCaoZuo set JieFangKeMu='" & sKMDMSql & "' where JieFangKeMu='" & sSJKMDMSql & "' and Nian=" & FKG.myselfG.NianFen)
-                        myData.Write("update JiBenCaoZuo set DaiFangKeMu='" & sKMDMSql & "' where DaiFangKeMu='" & sSJKMDMSql & "' and Nian=" & FKG.myselfG.NianFen)
-                        myData.Write("update KuCun set 科目='" & sKMDMSql & "' where 科目='" & sSJKMDMSql & "' and 年份=" & FKG.myselfG.NianFen)
-                        myData.Write("update KuCun set 对应科目='" & sKMDMSql & "' where 对应科目='" & sSJKMDMSql & "' and 年份=" & FKG.myselfG.NianFen)
-                        myData.Write("update GongZi set 科目='" & sKMDMSql & "' where 科目='" & sSJKMDMSql & "' and 年份=" & FKG.myselfG.NianFen)
-                        myData.Write("update GongZi set 对应科目='" & sKMDMSql & "' where 对应科目='" & sSJKMDMSql & "' and 年份=" & FKG.myselfG.NianFen)
-                        myData.Write("update PZ set 科目='" & sKMDMSql & "' where 科目='" & sSJKMDMSql & "' and 年份=" & FKG.myselfG.NianFen)
-                        myData.Write("update PZ set 对应科目='" & sKMDMSql & "' where 对应科目='" & sSJKMDMSql & "' and 年份=" & FKG.myselfG.NianFen)
-                        myData.Write("update KMFZSX set 辅助属性值='" & sKMDMSql & "' where 辅助属性值='" & sSJKMDMSql & "' and Nian=" & FKG.myselfG.NianFen)
-
-
-                        ' Balance rows are copied with INSERT ... SELECT, changing only KMDM, so
-                        ' the parent's own balance rows for the year stay in place. KCYE also
-                        ' keeps CangKuID, and WeiWaiYE keeps CangKuID and WWKHDM instead of wbdm.
-                        myData.Write("insert into KMYE (KMDM,nian,wbdm,ncjfye,ncjfsl,ncdfye,ncdfsl,jfje1,jfsl1,jfje2,jfsl2,jfje3,jfsl3,jfje4,jfsl4,jfje5,jfsl5,jfje6,jfsl6,jfje7,jfsl7,jfje8,jfsl8,jfje9,jfsl9,jfje10,jfsl10,jfje11,jfsl11,jfje12,jfsl12,jfje13,jfsl13,dfje1,dfsl1,dfje2,dfsl2,dfje3,dfsl3,dfje4,dfsl4,dfje5,dfsl5,dfje6,dfsl6,dfje7,dfsl7,dfje8,dfsl8,dfje9,dfsl9,dfje10,dfsl10,dfje11,dfsl11,dfje12,dfsl12,dfje13,dfsl13) " & _
-                                      "select '" & sKMDMSql & "',nian,wbdm,ncjfye,ncjfsl,ncdfye,ncdfsl,jfje1,jfsl1,jfje2,jfsl2,jfje3,jfsl3,jfje4,jfsl4,jfje5,jfsl5,jfje6,jfsl6,jfje7,jfsl7,jfje8,jfsl8,jfje9,jfsl9,jfje10,jfsl10,jfje11,jfsl11,jfje12,jfsl12,jfje13,jfsl13,dfje1,dfsl1,dfje2,dfsl2,dfje3,dfsl3,dfje4,dfsl4,dfje5,dfsl5,dfje6,dfsl6,dfje7,dfsl7,dfje8,dfsl8,dfje9,dfsl9,dfje10,dfsl10,dfje11,dfsl11,dfje12,dfsl12,dfje13,dfsl13 from KMYE where KMDM='" & sSJKMDMSql & "' and Nian=" & FKG.myselfG.NianFen)
-                        myData.Write("insert into KCYE (KMDM,nian,CangKuID,wbdm,ncjfye,ncjfsl,ncdfye,ncdfsl,jfje1,jfsl1,jfje2,jfsl2,jfje3,jfsl3,jfje4,jfsl4,jfje5,jfsl5,jfje6,jfsl6,jfje7,jfsl7,jfje8,jfsl8,jfje9,jfsl9,jfje10,jfsl10,jfje11,jfsl11,jfje12,jfsl12,jfje13,jfsl13,dfje1,dfsl1,dfje2,dfsl2,dfje3,dfsl3,dfje4,dfsl4,dfje5,dfsl5,dfje6,dfsl6,dfje7,dfsl7,dfje8,dfsl8,dfje9,dfsl9,dfje10,dfsl10,dfje11,dfsl11,dfje12,dfsl12,dfje13,dfsl13) " & _
-                               "select '" & sKMDMSql & "',nian,CangKuID,wbdm,ncjfye,ncjfsl,ncdfye,ncdfsl,jfje1,jfsl1,jfje2,jfsl2,jfje3,jfsl3,jfje4,jfsl4,jfje5,jfsl5,jfje6,jfsl6,jfje7,jfsl7,jfje8,jfsl8,jfje9,jfsl9,jfje10,jfsl10,jfje11,jfsl11,jfje12,jfsl12,jfje13,jfsl13,dfje1,dfsl1,dfje2,dfsl2,dfje3,dfsl3,dfje4,dfsl4,dfje5,dfsl5,dfje6,dfsl6,dfje7,dfsl7,dfje8,dfsl8,dfje9,dfsl9,dfje10,dfsl10,dfje11,dfsl11,dfje12,dfsl12,dfje13,dfsl13 from KCYE where KMDM='" & sSJKMDMSql & "' and Nian=" & FKG.myselfG.NianFen)
-                        myData.Write("insert into GZYE (KMDM,nian,wbdm,ncjfye,ncjfsl,ncdfye,ncdfsl,jfje1,jfsl1,jfje2,jfsl2,jfje3,jfsl3,jfje4,jfsl4,jfje5,jfsl5,jfje6,jfsl6,jfje7,jfsl7,jfje8,jfsl8,jfje9,jfsl9,jfje10,jfsl10,jfje11,jfsl11,jfje12,jfsl12,jfje13,jfsl13,dfje1,dfsl1,dfje2,dfsl2,dfje3,dfsl3,dfje4,dfsl4,dfje5,dfsl5,dfje6,dfsl6,dfje7,dfsl7,dfje8,dfsl8,dfje9,dfsl9,dfje10,dfsl10,dfje11,dfsl11,dfje12,dfsl12,dfje13,dfsl13) " & _
-                               "select '" & sKMDMSql & "',nian,wbdm,ncjfye,ncjfsl,ncdfye,ncdfsl,jfje1,jfsl1,jfje2,jfsl2,jfje3,jfsl3,jfje4,jfsl4,jfje5,jfsl5,jfje6,jfsl6,jfje7,jfsl7,jfje8,jfsl8,jfje9,jfsl9,jfje10,jfsl10,jfje11,jfsl11,jfje12,jfsl12,jfje13,jfsl13,dfje1,dfsl1,dfje2,dfsl2,dfje3,dfsl3,dfje4,dfsl4,dfje5,dfsl5,dfje6,dfsl6,dfje7,dfsl7,dfje8,dfsl8,dfje9,dfsl9,dfje10,dfsl10,dfje11,dfsl11,dfje12,dfsl12,dfje13,dfsl13 from GZYE where KMDM='" & sSJKMDMSql & "' and Nian=" & FKG.myselfG.NianFen)
-                        myData.Write("insert into WWYE (KMDM,nian,wbdm,ncjfye,ncjfsl,ncdfye,ncdfsl,jfje1,jfsl1,jfje2,jfsl2,jfje3,jfsl3,jfje4,jfsl4,jfje5,jfsl5,jfje6,jfsl6,jfje7,jfsl7,jfje8,jfsl8,jfje9,jfsl9,jfje10,jfsl10,jfje11,jfsl11,jfje12,jfsl12,jfje13,jfsl13,dfje1,dfsl1,dfje2,dfsl2,dfje3,dfsl3,dfje4,dfsl4,dfje5,dfsl5,dfje6,dfsl6,dfje7,dfsl7,dfje8,dfsl8,dfje9,dfsl9,dfje10,dfsl10,dfje11,dfsl11,dfje12,dfsl12,dfje13,dfsl13) " & _
-                               "select '" & sKMDMSql & "',nian,wbdm,ncjfye,ncjfsl,ncdfye,ncdfsl,jfje1,jfsl1,jfje2,jfsl2,jfje3,jfsl3,jfje4,jfsl4,jfje5,jfsl5,jfje6,jfsl6,jfje7,jfsl7,jfje8,jfsl8,jfje9,jfsl9,jfje10,jfsl10,jfje11,jfsl11,jfje12,jfsl12,jfje13,jfsl13,dfje1,dfsl1,dfje2,dfsl2,dfje3,dfsl3,dfje4,dfsl4,dfje5,dfsl5,dfje6,dfsl6,dfje7,dfsl7,dfje8,dfsl8,dfje9,dfsl9,dfje10,dfsl10,dfje11,dfsl11,dfje12,dfsl12,dfje13,dfsl13 from WWYE where KMDM='" & sSJKMDMSql & "' and Nian=" & FKG.myselfG.NianFen)
-                        myData.Write("insert into WeiWaiYE (KMDM,nian,CangKuID,WWKHDM,ncjfye,ncjfsl,ncdfye,ncdfsl,jfje1,jfsl1,jfje2,jfsl2,jfje3,jfsl3,jfje4,jfsl4,jfje5,jfsl5,jfje6,jfsl6,jfje7,jfsl7,jfje8,jfsl8,jfje9,jfsl9,jfje10,jfsl10,jfje11,jfsl11,jfje12,jfsl12,jfje13,jfsl13,dfje1,dfsl1,dfje2,dfsl2,dfje3,dfsl3,dfje4,dfsl4,dfje5,dfsl5,dfje6,dfsl6,dfje7,dfsl7,dfje8,dfsl8,dfje9,dfsl9,dfje10,dfsl10,dfje11,dfsl11,dfje12,dfsl12,dfje13,dfsl13) " & _
-                               "select '" & sKMDMSql & "',nian,CangKuID,WWKHDM,ncjfye,ncjfsl,ncdfye,ncdfsl,jfje1,jfsl1,jfje2,jfsl2,jfje3,jfsl3,jfje4,jfsl4,jfje5,jfsl5,jfje6,jfsl6,jfje7,jfsl7,jfje8,jfsl8,jfje9,jfsl9,jfje10,jfsl10,jfje11,jfsl11,jfje12,jfsl12,jfje13,jfsl13,dfje1,dfsl1,dfje2,dfsl2,dfje3,dfsl3,dfje4,dfsl4,dfje5,dfsl5,dfje6,dfsl6,dfje7,dfsl7,dfje8,dfsl8,dfje9,dfsl9,dfje10,dfsl10,dfje11,dfsl11,dfje12,dfsl12,dfje13,dfsl13 from WeiWaiYE where KMDM='" & sSJKMDMSql & "' and Nian=" & FKG.myselfG.NianFen)
+                        bZhuanRu = True
                     Else
                         Me.SaveKM.Enabled = True
                         Exit Sub
@@ -178,6 +155,32 @@ TianJiaLiuShui:
                      FKG.myselfG.FKString(KMXX(9), "") & _
                      ")"
                 If myData.Write(sql) Then
+                    If bZhuanRu Then
+                        myData.Write("update JiBenCaoZuo set JieFangKeMu='" & sKMDMSql & "' where JieFangKeMu='" & sSJKMDMSql & "' and Nian=" & FKG.myselfG.NianFen)
+                        myData.Write("update JiBenCaoZuo set DaiFangKeMu='" & sKMDMSql & "' where DaiFangKeMu='" & sSJKMDMSql & "' and Nian=" & FKG.myselfG.NianFen)
+                        myData.Write("update KuCun set 科目='" & sKMDMSql & "' where 科目='" & sSJKMDMSql & "' and 年份=" & FKG.myselfG.NianFen)
+                        myData.Write("update KuCun set 对应科目='" & sKMDMSql & "' where 对应科目='" & sSJKMDMSql & "' and 年份=" & FKG.myselfG.NianFen)
+                        myData.Write("update GongZi set 科目='" & sKMDMSql & "' where 科目='" & sSJKMDMSql & "' and 年份=" & FKG.myselfG.NianFen)
+                        myData.Write("update GongZi set 对应科目='" & sKMDMSql & "' where 对应科目='" & sSJKMDMSql & "' and 年份=" & FKG.myselfG.NianFen)
+                        myData.Write("update PZ set 科目='" & sKMDMSql & "' where 科目='" & sSJKMDMSql & "' and 年份=" & FKG.myselfG.NianFen)
+                        myData.Write("update PZ set 对应科目='" & sKMDMSql & "' where 对应科目='" & sSJKMDMSql & "' and 年份=" & FKG.myselfG.NianFen)
+                        myData.Write("update KMFZSX set 辅助属性值='" & sKMDMSql & "' where 辅助属性值='" & sSJKMDMSql & "' and Nian=" & FKG.myselfG.NianFen)
+
+
+                        ' Balance rows are copied with INSERT ... SELECT, changing only KMDM, so
+                        ' the parent's own balance rows for the year stay in place. KCYE also
+                        ' keeps CangKuID, and WeiWaiYE keeps CangKuID and WWKHDM instead of wbdm.
+                        myData.Write("insert into KMYE (KMDM,nian,wbdm,ncjfye,ncjfsl,ncdfye,ncdfsl,jfje1,jfsl1,jfje2,jfsl2,jfje3,jfsl3,jfje4,jfsl4,jfje5,jfsl5,jfje6,jfsl6,jfje7,jfsl7,jfje8,jfsl8,jfje9,jfsl9,jfje10,jfsl10,jfje11,jfsl11,jfje12,jfsl12,jfje13,jfsl13,dfje1,dfsl1,dfje2,dfsl2,dfje3,dfsl3,dfje4,dfsl4,dfje5,dfsl5,dfje6,dfsl6,dfje7,dfsl7,dfje8,dfsl8,dfje9,dfsl9,dfje10,dfsl10,dfje11,dfsl11,dfje12,dfsl12,dfje13,dfsl13) " & _
+                                      "select '" & sKMDMSql & "',nian,wbdm,ncjfye,ncjfsl,ncdfye,ncdfsl,jfje1,jfsl1,jfje2,jfsl2,jfje3,jfsl3,jfje4,jfsl4,jfje5,jfsl5,jfje6,jfsl6,jfje7,jfsl7,jfje8,jfsl8,jfje9,jfsl9,jfje10,jfsl10,jfje11,jfsl11,jfje12,jfsl12,jfje13,jfsl13,dfje1,dfsl1,dfje2,dfsl2,dfje3,dfsl3,dfje4,dfsl4,dfje5,dfsl5,dfje6,dfsl6,dfje7,dfsl7,dfje8,dfsl8,dfje9,dfsl9,dfje10,dfsl10,dfje11,dfsl11,dfje12,dfsl12,dfje13,dfsl13 from KMYE where KMDM='" & sSJKMDMSql & "' and Nian=" & FKG.myselfG.NianFen)
+                        myData.Write("insert into KCYE (KMDM,nian,CangKuID,wbdm,ncjfye,ncjfsl,ncdfye,ncdfsl,jfje1,jfsl1,jfje2,jfsl2,jfje3,jfsl3,jfje4,jfsl4,jfje5,jfsl5,jfje6,jfsl6,jfje7,jfsl7,jfje8,jfsl8,jfje9,jfsl9,jfje10,jfsl10,jfje11,jfsl11,jfje12,jfsl12,jfje13,jfsl13,dfje1,dfsl1,dfje2,dfsl2,dfje3,dfsl3,dfje4,dfsl4,dfje5,dfsl5,dfje6,dfsl6,dfje7,dfsl7,dfje8,dfsl8,dfje9,dfsl9,dfje10,dfsl10,dfje11,dfsl11,dfje12,dfsl12,dfje13,dfsl13) " & _
+                               "select '" & sKMDMSql & "',nian,CangKuID,wbdm,ncjfye,ncjfsl,ncdfye,ncdfsl,jfje1,jfsl1,jfje2,jfsl2,jfje3,jfsl3,jfje4,jfsl4,jfje5,jfsl5,jfje6,jfsl6,jfje7,jfsl7,jfje8,jfsl8,jfje9,jfsl9,jfje10,jfsl10,jfje11,jfsl11,jfje12,jfsl12,jfje13,jfsl13,dfje1,dfsl1,dfje2,dfsl2,dfje3,dfsl3,dfje4,dfsl4,dfje5,dfsl5,dfje6,dfsl6,dfje7,dfsl7,dfje8,dfsl8,dfje9,dfsl9,dfje10,dfsl10,dfje11,dfsl11,dfje12,dfsl12,dfje13,dfsl13 from KCYE where KMDM='" & sSJKMDMSql & "' and Nian=" & FKG.myselfG.NianFen)
+                        myData.Write("insert into GZYE (KMDM,nian,wbdm,ncjfye,ncjfsl,ncdfye,ncdfsl,jfje1,jfsl1,jfje2,jfsl2,jfje3,jfsl3,jfje4,jfsl4,jfje5,jfsl5,jfje6,jfsl6,jfje7,jfsl7,jfje8,jfsl8,jfje9,jfsl9,jfje10,jfsl10,jfje11,jfsl11,jfje12,jfsl12,jfje13,jfsl13,dfje1,dfsl1,dfje2,dfsl2,dfje3,dfsl3,dfje4,dfsl4,dfje5,dfsl5,dfje6,dfsl6,dfje7,dfsl7,dfje8,dfsl8,dfje9,dfsl9,dfje10,dfsl10,dfje11,dfsl11,dfje12,dfsl12,dfje13,dfsl13) " & _
+                               "select '" & sKMDMSql & "',nian,wbdm,ncjfye,ncjfsl,ncdfye,ncdfsl,jfje1,jfsl1,jfje2,jfsl2,jfje3,jfsl3,jfje4,jfsl4,jfje5,jfsl5,jfje6,jfsl6,jfje7,jfsl7,jfje8,jfsl8,jfje9,jfsl9,jfje10,jfsl10,jfje11,jfsl11,jfje12,jfsl12,jfje13,jfsl13,dfje1,dfsl1,dfje2,dfsl2,dfje3,dfsl3,dfje4,dfsl4,dfje5,dfsl5,dfje6,dfsl6,dfje7,dfsl7,dfje8,dfsl8,dfje9,dfsl9,dfje10,dfsl10,dfje11,dfsl11,dfje12,dfsl12,dfje13,dfsl13 from GZYE where KMDM='" & sSJKMDMSql & "' and Nian=" & FKG.myselfG.NianFen)
+                        myData.Write("insert into WWYE (KMDM,nian,wbdm,ncjfye,ncjfsl,ncdfye,ncdfsl,jfje1,jfsl1,jfje2,jfsl2,jfje3,jfsl3,jfje4,jfsl4,jfje5,jfsl5,jfje6,jfsl6,jfje7,jfsl7,jfje8,jfsl8,jfje9,jfsl9,jfje10,jfsl10,jfje11,jfsl11,jfje12,jfsl12,jfje13,jfsl13,dfje1,dfsl1,dfje2,dfsl2,dfje3,dfsl3,dfje4,dfsl4,dfje5,dfsl5,dfje6,dfsl6,dfje7,dfsl7,dfje8,dfsl8,dfje9,dfsl9,dfje10,dfsl10,dfje11,dfsl11,dfje12,dfsl12,dfje13,dfsl13) " & _
+                               "select '" & sKMDMSql & "',nian,wbdm,ncjfye,ncjfsl,ncdfye,ncdfsl,jfje1,jfsl1,jfje2,jfsl2,jfje3,jfsl3,jfje4,jfsl4,jfje5,jfsl5,jfje6,jfsl6,jfje7,jfsl7,jfje8,jfsl8,jfje9,jfsl9,jfje10,jfsl10,jfje11,jfsl11,jfje12,jfsl12,jfje13,jfsl13,dfje1,dfsl1,dfje2,dfsl2,dfje3,dfsl3,dfje4,dfsl4,dfje5,dfsl5,dfje6,dfsl6,dfje7,dfsl7,dfje8,dfsl8,dfje9,dfsl9,dfje10,dfsl10,dfje11,dfsl11,dfje12,dfsl12,dfje13,dfsl13 from WWYE where KMDM='" & sSJKMDMSql & "' and Nian=" & FKG.myselfG.NianFen)
+                        myData.Write("insert into WeiWaiYE (KMDM,nian,CangKuID,WWKHDM,ncjfye,ncjfsl,ncdfye,ncdfsl,jfje1,jfsl1,jfje2,jfsl2,jfje3,jfsl3,jfje4,jfsl4,jfje5,jfsl5,jfje6,jfsl6,jfje7,jfsl7,jfje8,jfsl8,jfje9,jfsl9,jfje10,jfsl10,jfje11,jfsl11,jfje12,jfsl12,jfje13,jfsl13,dfje1,dfsl1,dfje2,dfsl2,dfje3,dfsl3,dfje4,dfsl4,dfje5,dfsl5,dfje6,dfsl6,dfje7,dfsl7,dfje8,dfsl8,dfje9,dfsl9,dfje10,dfsl10,dfje11,dfsl11,dfje12,dfsl12,dfje13,dfsl13) " & _
+                               "select '" & sKMDMSql & "',nian,CangKuID,WWKHDM,ncjfye,ncjfsl,ncdfye,ncdfsl,jfje1,jfsl1,jfje2,jfsl2,jfje3,jfsl3,jfje4,jfsl4,jfje5,jfsl5,jfje6,jfsl6,jfje7,jfsl7,jfje8,jfsl8,jfje9,jfsl9,jfje10,jfsl10,jfje11,jfsl11,jfje12,jfsl12,jfje13,jfsl13,dfje1,dfsl1,dfje2,dfsl2,dfje3,dfsl3,dfje4,dfsl4,dfje5,dfsl5,dfje6,dfsl6,dfje7,dfsl7,dfje8,dfsl8,dfje9,dfsl9,dfje10,dfsl10,dfje11,dfsl11,dfje12,dfsl12,dfje13,dfsl13 from WeiWaiYE where KMDM='" & sSJKMDMSql & "' and Nian=" & FKG.myselfG.NianFen)
+                    End If
                     ' This runs only after the insert succeeds. The parent is marked SFMJ='false'
                     ' for this year, then its KMFZSX rows are copied to the new code.
                     myData.Write("update KMDM set SFMJ='false' where Nian=" & FKG.myselfG.NianFen & " and KMDM='" & sSJKMDMSql & "'")
