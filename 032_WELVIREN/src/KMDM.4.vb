@@ -447,7 +447,7 @@ Partial Public Class KMDM
                 MsgBox("图片修改成功", MsgBoxStyle.Information, "提示")
             Else
                 If bPic Then
-                    brw.Write("insert into [ProductPic] ([KMDM]," & sFields & ") values ('" & KMDM.Replace("'", "''") & "'," & sValues & ")")
+                    brw.Write("insert into [ProductPic] ([KMDM]," & sFields.TrimStart(","c) & ") values ('" & KMDM.Replace("'", "''") & "'," & sValues.TrimStart(","c) & ")")
                     MsgBox("图片保存成功", MsgBoxStyle.Information, "提示")
                 End If
             End If
