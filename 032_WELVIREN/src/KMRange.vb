@@ -22,17 +22,19 @@ Public Class KMRange
     Private Sub FillKM()
         Dim Reader As New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasR)
         ' Only empty boxes are filled, so codes set before Load are kept. If the year has no
-        ' accounts, Rows(0) throws.
+        ' accounts, the boxes stay empty.
         If Me.txtMinKM.Text = "" Then
-            Me.txtMinKM.Text = Reader.Reader("select top 1 " & _
+            Dim minTable As System.Data.DataTable = Reader.Reader("select top 1 " & _
                                     "KMDM  " & _
-                                    "from KMDM where Nian=" & FKG.myselfG.NianFen & " order by KMDM").Tables(0).Rows(0).Item(0).ToString
+                                    "from KMDM where Nian=" & FKG.myselfG.NianFen & " order by KMDM").Tables(0)
+            If minTable.Rows.Count > 0 Then Me.txtMinKM.Text = minTable.Rows(0).Item(0).ToString
         End If
 
         If Me.txtMaxKM.Text = "" Then
-            Me.txtMaxKM.Text = Reader.Reader("select top 1 " & _
+            Dim maxTable As System.Data.DataTable = Reader.Reader("select top 1 " & _
                                     "KMDM  " & _
-                                    "from KMDM where Nian=" & FKG.myselfG.NianFen & " order by KMDM desc").Tables(0).Rows(0).Item(0).ToString
+                                    "from KMDM where Nian=" & FKG.myselfG.NianFen & " order by KMDM desc").Tables(0)
+            If maxTable.Rows.Count > 0 Then Me.txtMaxKM.Text = maxTable.Rows(0).Item(0).ToString
         End If
 
     End Sub
