@@ -72,8 +72,8 @@ Public Class Login
                 Me.Hide()
                 If oAdmin.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     File.Delete(My.Application.Info.DirectoryPath & "\FirstRun.txt")
-                    Me.Show()
                 End If
+                Me.Show()
             Else
                 Dim oMain As New TelriLioMain
                 oMain.dlgLogin = Me
@@ -335,7 +335,7 @@ L0:
 
             Dim dtnow As String
             myselfG.dLogin = Now
-            dtnow = Format(Now, "yyyy-MM-dd hh:mm:ss")
+            dtnow = Format(Now, "yyyy-MM-dd HH:mm:ss")
             myselfG.dLogin = dtnow
             If dsPass.Tables(0).Rows.Count = 0 Then
                 db.Write("insert into YHZhuangTai (YongHuName,YHMAC,A_JBID,Logintime) values ('" & txtYongHu.Text.Replace("'", "''") & "','" & My.Computer.Name & "','-1', '" & dtnow & "')")
