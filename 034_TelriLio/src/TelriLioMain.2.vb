@@ -237,7 +237,7 @@ Partial Public Class TelriLioMain
         Dim lb1 As Label = sender
 
         ' The label shrinks to 75% as click feedback. Every path must reach l1, where the size is
-        ' divided back, for example 100 to 75 and back to 100. The empty Catch also falls through
+        ' divided back, for example 100 to 75 and back to 100. The Catch also falls through
         ' to l1.
         lb1.Height = lb1.Height * 0.75
         lb1.Width = lb1.Width * 0.75
@@ -245,8 +245,8 @@ Partial Public Class TelriLioMain
         Dim dv As DataView
         dv = CType(lb1.Tag, DataSet).Tables(0).DefaultView
         sTag = lb1.AccessibleDescription
-        ' If no row matches, dv.Item(0) throws, and the handler goes straight to restoring the
-        ' size.
+        ' If no row matches, dv.Item(0) throws, and the handler shows the error and then restores
+        ' the size.
         dv.RowFilter = "BTNNAME='" & sName & "'"
         Dim dlgTORNETIA As TORNETIA.TORNETIA
         Try
@@ -312,6 +312,7 @@ Partial Public Class TelriLioMain
                     End If
             End Select
         Catch ex As Exception
+            MsgBox(ex.ToString)
         End Try
 l1:
         lb1.Height = lb1.Height / 0.75
