@@ -304,7 +304,8 @@ Partial Public Class TelriLioMain
                 If FreedomCore.DialogResult = Windows.Forms.DialogResult.No Then Exit Sub
                 ' Here it gets -1, where 修改功能 passes an existing GongNengShu ID.
                 FreedomCore.myGongneng = -1
-                ' Show is modeless, so LoadTree runs at once, not after the editor closes.
+                ' Show is modeless, so LoadTree runs at once and again after the editor closes.
+                AddHandler FreedomCore.FormClosed, AddressOf FreedomCore_Closed
                 FreedomCore.Show(Me)
                 LoadTree()
         End Select
@@ -337,9 +338,14 @@ Partial Public Class TelriLioMain
                 ' Takes the first GongNengShu row whose Context equals the node text. No row
                 ' throws.
                 myFreedomCore.myGongneng = FKDB.Reader("select ID from GongNengShu where Context='" & Replace(Me.Fkgns1.SelectedNode.Text, "'", "''") & "'").Tables(0).Rows(0).Item(0)
+                AddHandler myFreedomCore.FormClosed, AddressOf FreedomCore_Closed
                 myFreedomCore.Show(Me)
                 LoadTree()
         End Select
+    End Sub
+
+    Private Sub FreedomCore_Closed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+        LoadTree()
     End Sub
 
     Public Sub 导入功能_Click(ByVal sender As Object, ByVal e As EventArgs) Handles 导入功能.Click
