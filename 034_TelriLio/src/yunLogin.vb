@@ -5,15 +5,15 @@ Public Class yunLogin
     Private Const LOCALE_SLONGDATE As Integer = 32 '长日期格式   
     Private Const LOCALE_SSHORTDATE As Integer = 31 '短日期格式     
     Private Const LOCALE_STIME As Integer = 30 '时间格式   
-    Private Declare Function GetSystemDefaultLCID Lib "kernel32" () As Long
-    Private Declare Function SetLocaleInfo Lib "kernel32" Alias "SetLocaleInfoA" (ByVal Locale As Long, ByVal LCType As Long, ByVal lpLCData As String) As Boolean
+    Private Declare Function GetSystemDefaultLCID Lib "kernel32" () As Integer
+    Private Declare Function SetLocaleInfo Lib "kernel32" Alias "SetLocaleInfoA" (ByVal Locale As Integer, ByVal LCType As Integer, ByVal lpLCData As String) As Boolean
 
     Private sToken As String = ""
     Private dsComList As DataSet
 
     Private Sub setCustomCulture()
         '设置中文时间   
-        Dim lDate As Long
+        Dim lDate As Integer
         Try
             lDate = GetSystemDefaultLCID()
             ' 长日期格式  
@@ -65,7 +65,7 @@ Public Class yunLogin
 
         Dim streamer As String = System.IO.File.ReadAllText(Application.StartupPath & "\config.txt")
         Dim FKHome As String = Split(streamer, ",").GetValue(0)
-        wbMain.Navigate(FKHome)
+        Me.BeginInvoke(New Action(Of String)(AddressOf wbMain.Navigate), FKHome)
     End Sub
 
     Private Sub setIP()
@@ -230,9 +230,9 @@ Public Class yunLogin
         Dim ic As New dradara.Service
 
         Dim shortVer As String = My.Application.Info.Version.Build.ToString & My.Application.Info.Version.Revision.ToString
-        dsComList = ic.NewLogin(sToken, Me.in_Phone.Text, "", Me.in_PWS.Text, 1, shortVer)
-
         Try
+            dsComList = ic.NewLogin(sToken, Me.in_Phone.Text, "", Me.in_PWS.Text, 1, shortVer)
+
             '获取企业列表
             If dsComList.Tables(0).Rows.Count > 0 Then
                 Dim changePWS As Short = dsComList.Tables(0).Rows(0).Item("changepws")
