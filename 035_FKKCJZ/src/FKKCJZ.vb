@@ -32,6 +32,7 @@ Public Class FKKCJZ
         Dim dsZQ As DataSet
         Dim sNY As String
         Dim iYF As Integer
+        Dim bJZ As Boolean = False
         Try
             Dim i As Integer = 0
             ' bCanBackup acts as a lock shared with backup: wait up to 150 × 50 ms = 7.5 s for it,
@@ -81,6 +82,7 @@ Public Class FKKCJZ
             '--------------------
             MDBConnect.oleCommand.CommandText = "update FKZQ SET KCJZ='true' WHERE NY='" & FKG.myselfG.NianFen & iYF.ToString().PadLeft(2, "0") & "'"
             MDBConnect.oleCommand.ExecuteNonQuery()
+            bJZ = True
             Dim ds As DataSet = New DataSet
             '--------------更改科目余额表中的库存科目--------------------------
             '-----------首先更改库存表------------------------------------
@@ -184,7 +186,7 @@ Public Class FKKCJZ
             MsgBox(ex.Message, MsgBoxStyle.Information, "异常提示")
             MsgBox("因出现异常,本次结帐未成功,请重新记账!", MsgBoxStyle.Information, "提示")
             '必须进行恢复
-            btnKCFJZ_Click(sender, e)
+            If bJZ Then btnKCFJZ_Click(sender, e)
             FKG.myselfG.bCanBackup = True
             Exit Sub
         Finally
