@@ -16,6 +16,7 @@ Public Class WWXHYE
         SetCase()
 
         Me.Icon = myselfG.FKIcon()
+        bLoad = True
     End Sub
 
     '设置查询条件

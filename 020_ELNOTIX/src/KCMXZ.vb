@@ -18,6 +18,7 @@ Public Class KCMXZ
             setCase()
         End If
         Icon = FKG.myselfG.FKIcon()
+        bLoad = True
     End Sub
     ''' <summary>
     ''' Cancelling the dialog disposes the form during Load. The designer captions already end in a
@@ -147,7 +148,7 @@ Public Class KCMXZ
                  & " case when  SUM(贷方数量)=0 then 0 else SUM(贷方金额)/SUM(贷方数量) end  AS 贷方单价," _
                  & "SUM(贷方金额) as 贷方金额," _
                  & "'' as [借/贷],1.11 as 结余数量,1.11 as 结余单价,1.11 as 结余金额 " _
-                 & "FROM " & sMXB & " where 年份=" + iNian.ToString + " and 科目DM like '" + sKMDMSql + "%' and 月份=" + iNian3.ToString + sCKSql + " group by 月份,日期,编号,摘要"
+                 & "FROM " & sMXB & " where 年份=" + iNian.ToString + " and 科目DM like '" + sKMDMSql + "%' and 月份=" + iNian3.ToString + sCKSql + " group by 月份,日期,编号,摘要 order by 日期,编号"
             Try
                 oleMDBrw.oleCommand.CommandText = sSql
                 oleMDBrw.oleDataAdapter.Fill(rsYUE)
@@ -518,6 +519,10 @@ Public Class KCMXZ
         ' bValided is set while getKMDM writes the box text, so that write does not reload the
         ' grid; KeyDown reloads afterwards.
         If bValided Then Exit Sub
+        If Not IsNothing(th) AndAlso th.IsAlive Then
+            MsgBox("正在向Excel导出数据，请稍候...", MsgBoxStyle.Information, My.Application.Info.Title)
+            Exit Sub
+        End If
         lblKM.Text = tscKMDM.Text
         ' Remove(0, 4) assumes Label7 starts with the four-character prefix that FillDG writes.
         ' Passing True skips the column setup at the end of FillDG.

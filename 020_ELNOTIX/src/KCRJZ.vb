@@ -33,6 +33,7 @@ Public Class KCRJZ
             setCase()
         End If
         Me.Icon = FKIcon()
+        bLoad = True
     End Sub
 
     Private bValided As Boolean = False
@@ -503,6 +504,10 @@ Public Class KCRJZ
         ' bValided is raised while getKMDM rewrites the text, so that write does not trigger a
         ' reload on its own.
         If bValided Then Exit Sub
+        If Not IsNothing(th) AndAlso th.IsAlive Then
+            MsgBox("正在向Excel导出数据，请稍候...", MsgBoxStyle.Information, My.Application.Info.Title)
+            Exit Sub
+        End If
         lblKM.Text = tscKMDM.Text
         ' Remove(0, 4) strips the four characters of the "仓库: " prefix to get the warehouse name
         ' back.
