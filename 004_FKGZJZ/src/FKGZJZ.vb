@@ -106,9 +106,9 @@ Public Class FKGZJZ
                 ' table.
                 ds1 = New DataSet()
                 ' Parent pass: each KMDM row with SFMJ='false' and hslbgz='true' is paired with
-                ' the month's per-account totals where charindex(科目, kmdm)=1, and the matched
+                ' the month's per-account totals where charindex(kmdm, 科目)=1, and the matched
                 ' totals are summed per KMDM.
-                hMDB.oleCommand.CommandText = "select KMDM,sum(借数),sum(借金),sum(贷数),sum(贷金) from (select KMDM, TYE.* from KMDM,(select 科目,sum(借方数量) as 借数,sum(借方金额) as 借金,sum(贷方数量) as 贷数,sum(贷方金额) as 贷金 from GONGZI where 年份=" & myselfG.NianFen & " and 月份=" & iYue & " group by 科目) as TYE where (KMDM.HSLBGZ='true') AND KMDM.NIAN= " & myselfG.NianFen & " AND KMDM.SFMJ='false' AND (charindex(TYE.科目,kmdm.kmdm)=1 )) as ttt group by KMDM"
+                hMDB.oleCommand.CommandText = "select KMDM,sum(借数),sum(借金),sum(贷数),sum(贷金) from (select KMDM, TYE.* from KMDM,(select 科目,sum(借方数量) as 借数,sum(借方金额) as 借金,sum(贷方数量) as 贷数,sum(贷方金额) as 贷金 from GONGZI where 年份=" & myselfG.NianFen & " and 月份=" & iYue & " group by 科目) as TYE where (KMDM.HSLBGZ='true') AND KMDM.NIAN= " & myselfG.NianFen & " AND KMDM.SFMJ='false' AND (charindex(kmdm.kmdm,TYE.科目)=1 )) as ttt group by KMDM"
                 hMDB.oleDataAdapter.Fill(ds1)
 
                 For i = 0 To ds1.Tables(0).Rows.Count - 1
@@ -144,7 +144,7 @@ Public Class FKGZJZ
                 Next
                 ds1.Clear()
                 ds1 = New DataSet()
-                hMDB.oleCommand.CommandText = "select KMDM,sum(借数),sum(借金),sum(贷数),sum(贷金) from (select KMDM, TYE.* from KMDM,(select 科目,sum(借方数量) as 借数,sum(借方金额) as 借金,sum(贷方数量) as 贷数,sum(贷方金额) as 贷金 from GONGZI where 年份=" & myselfG.NianFen & " and 月份=" & iYue & " group by 科目) as TYE where (KMDM.HSLBWW='true') AND KMDM.NIAN= " & myselfG.NianFen & " AND KMDM.SFMJ='false' AND (charindex(TYE.科目,kmdm.kmdm)=1 )) as ttt group by KMDM"
+                hMDB.oleCommand.CommandText = "select KMDM,sum(借数),sum(借金),sum(贷数),sum(贷金) from (select KMDM, TYE.* from KMDM,(select 科目,sum(借方数量) as 借数,sum(借方金额) as 借金,sum(贷方数量) as 贷数,sum(贷方金额) as 贷金 from GONGZI where 年份=" & myselfG.NianFen & " and 月份=" & iYue & " group by 科目) as TYE where (KMDM.HSLBWW='true') AND KMDM.NIAN= " & myselfG.NianFen & " AND KMDM.SFMJ='false' AND (charindex(kmdm.kmdm,TYE.科目)=1 )) as ttt group by KMDM"
                 hMDB.oleDataAdapter.Fill(ds1)
 
                 For i = 0 To ds1.Tables(0).Rows.Count - 1

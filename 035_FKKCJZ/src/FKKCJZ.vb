@@ -116,13 +116,13 @@ Public Class FKKCJZ
             ds.Clear()
             '------------------------------------------------------------------
             ds = New DataSet
-            ' Each movement group is also summed into every accounting-stock code of the year that
-            ' begins with the movement's account, e.g. 1403 feeds 1403 and 140301. Rows written by
+            ' Each movement group is also summed into every non-leaf accounting-stock code of the year
+            ' that the movement's account begins with, e.g. 140301 feeds 1403. Rows written by
             ' the first loop for the same code and warehouse are overwritten here.
             SetCommand(MDBConnect.oleCommand, "select TA.KMDM AS 代码,TA.仓库 as CK,sum(TA.借数) as JS,sum(TA.借金) AS JJ,sum(TA.贷数) AS DS,sum(TA.贷金) AS DJ from (select KMDM, TYE.* from KMDM," & _
 "(select 科目,仓库,sum(借方数量) as 借数,sum(借方金额) as 借金,sum(贷方数量) as 贷数,sum(贷方金额) as 贷金 from kucun where 年份=" & FKG.myselfG.NianFen & _
 " and 月份=" & iYF & " group by 科目,仓库) as TYE where KMDM.HSLBKC='true' AND KMDM.NIAN= " & FKG.myselfG.NianFen & " AND KMDM.SFMJ='false'" & _
-" AND (charindex(TYE.科目,kmdm.kmdm)=1 )) AS TA group by KMDM,仓库")
+" AND (charindex(kmdm.kmdm,TYE.科目)=1 )) AS TA group by KMDM,仓库")
             MDBConnect.oleDataAdapter.Fill(ds)
             For i = 0 To ds.Tables(0).Rows.Count - 1
                 Dim df As New DataSet
