@@ -154,6 +154,7 @@ Partial Public Class FKGN
         j = MsgBox("请确认删除选定记录!", vbYesNo, "提示")
         If j = MsgBoxResult.Yes Then
             Me.LoginState()
+            If Me.DialogResult = Windows.Forms.DialogResult.Abort Then Exit Sub
             iWorkState = 3
             ' iWorkState is set to 3 just before CancelSave and is not passed through
             ' WorkStateChange; the form returns to state 9 after reloading the same document.
