@@ -449,8 +449,8 @@ Partial Public Class LANNEREN
     ''' </summary>
     Private Sub DYGX()
         If DaiFangKeMu.Text = "" Then Exit Sub
+        If Not IsNumeric(BeiYong6.Text) OrElse Not IsNumeric(DanJia.Text) Then Exit Sub
         If BeiYong6.Text = 0 AndAlso DanJia.Text = 0 Then Exit Sub
-        If Not IsNumeric(DanJia.Text) Then Exit Sub
         dHeJi(0) = dHeJi(0) + CType(BeiYong6.Text, Double)
         lblPzHao.Text = "合计数量：" & dHeJi(0)
         BeiYong11.Text = BeiYong11.Text & getKMDMfromQM(DaiFangKeMu.Text, " ") & "  " & BeiYong6.Text & "  " & DanJia.Text & "  " & _
@@ -465,8 +465,8 @@ Partial Public Class LANNEREN
     ''' </summary>
     Private Sub DEGX()
         If Beiyong1.Text = "" Then Exit Sub
+        If Not IsNumeric(BeiYong7.Text) OrElse Not IsNumeric(JinE.Text) Then Exit Sub
         If BeiYong7.Text = 0 AndAlso JinE.Text = 0 Then Exit Sub
-        If Not IsNumeric(JinE.Text) Then Exit Sub
         dHeJi(1) = dHeJi(1) + CType(BeiYong7.Text, Double)
         lblBeiyong11.Text = "合计数量：" & dHeJi(1)
         BeiYong12.Text = BeiYong12.Text & getKMDMfromQM(Beiyong1.Text, " ") & "  " & BeiYong7.Text & "  " & JinE.Text & "  " & _
