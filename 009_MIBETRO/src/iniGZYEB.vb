@@ -85,6 +85,8 @@ Public Class iniGZYEB
             MDW.oleConnect.Open()
         Catch ex As Exception
             MDW.oleConnect.Close()
+            MsgBox(ex.Message, MsgBoxStyle.Information)
+            Exit Sub
         End Try
 
 
