@@ -310,14 +310,14 @@ Public Class FKSHPZ
                 dv.Item(dv.Count() - 1).Item(i) = System.DBNull.Value
             ElseIf sBHJ.Substring(i, 1).ToString = "2" Then
                 iHzhong = 0.0
-                ' The sum covers data rows only, since the new totals row is last. It stops at the
-                ' first value that does not convert to Double, such as DBNull: for 2, 3, DBNull, 4
-                ' the total is 5.
+                ' The sum covers data rows only, since the new totals row is last. It skips each
+                ' value that does not convert to Double, such as DBNull: for 2, 3, DBNull, 4
+                ' the total is 9.
                 For ii = 0 To dv.Count - 2
                     Try
                         iHzhong += CType(dv(ii)(i), Double)
                     Catch ex As Exception
-                        Exit For
+                        Continue For
                     End Try
                 Next ii
                 ' A zero total is shown as a blank cell.
