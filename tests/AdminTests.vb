@@ -182,6 +182,8 @@ Public Class AdminTests
                 dg.Rows(0).Cells(1).Value = "测试公司"
                 Ctl(Of Button)(f, "btnSave").PerformClick()
                 Assert.Equal("测试公司", Val1("select Zhi from ZTSX where ShuXing='" & dg.Rows(0).Cells(0).Value.ToString & "'"))
+                ' the attributes still without a value are kept too
+                Assert.Equal(ztsx.Rows.Count, DbTest.Rows("select * from ZTSX").Rows.Count)
                 Assert.Equal("企业资料修改完成", UI.Messages.Last)
             End Using
         Finally

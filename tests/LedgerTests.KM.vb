@@ -130,6 +130,18 @@ Partial Public Class LedgerTests
     End Sub
 
     <Fact>
+    Public Sub KMMXZ_PostedOnlyLedgerStaysSoWhenTheAccountIsSwitched()
+        Dim f = Open(Of FKKMYEB.MXTJ)(New FKKMYEB.KMMXZ(False), Sub(d)
+                                                                  TiaoJian(1, 3, "112201")(d)
+                                                                  P(Of CheckBox)(d, "myWJZ").Checked = False
+                                                              End Sub)
+        Dim cb = P(Of ToolStripComboBox)(f, "tscKMDM")
+        cb.SelectedItem = cb.Items.Cast(Of String).First(Function(s) s.StartsWith("112202 "))
+        Assert.DoesNotContain(Grid(P(Of DataGridView)(f, "dgMX"), sMX), Function(s) s.StartsWith("摘要=销售"))
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub KMMXZ_ColumnSetupIsKeptForTheNextLedger()
         LieSheZhi(Function() Open(Of FKKMYEB.MXTJ)(New FKKMYEB.KMMXZ(False), TiaoJian(1, 2, "112201")), "dgMX", "凭证号", "iniKMMXlie")
     End Sub

@@ -78,6 +78,7 @@ Public Class PeriodEndTests
         Pz(1, "1001", 300, 0, "admin") : Pz(1, "6001", 0, 300, "admin")
         Pz(2, "1001", 0, 50, "admin") : Pz(2, "6001", 50, 0, "admin")
         Pz(3, "1001", 7, 0, "")
+        Pz(1, "140301", 20, 0, "admin") : Pz(1, "2202", 0, 20, "admin")
         Dim sAfter2 As String = ""
         Modal(New VALNENIX.FKKCJZ, Sub(f)
                                        For i As Integer = 1 To 3
@@ -93,6 +94,8 @@ Public Class PeriodEndTests
         Assert.Equal("100000000000", Flags("JiZhang"))
         Assert.Equal("NCJFYE=1000 JFJE1=300 DFJE1=0 JFJE2=0 DFJE2=0", YE("KMYE", "KMDM='1001' and Nian=" & NIAN, "NCJFYE", "JFJE1", "DFJE1", "JFJE2", "DFJE2"))
         Assert.Equal("DFJE1=300", YE("KMYE", "KMDM='6001' and Nian=" & NIAN, "DFJE1"))
+        ' the sub-account's posting is also summed into its parent
+        Assert.Equal("JFJE1=20", YE("KMYE", "KMDM='1403' and Nian=" & NIAN, "JFJE1"))
         Assert.Equal({"1 admin", "2 "}, DbTest.Rows("select distinct 月份, 记帐 from PZ where 年份=" & NIAN & " and 月份<3 order by 月份").Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)))
         Assert.True(FKG.myselfG.bCanBackup)
     End Sub
@@ -126,21 +129,21 @@ Public Class PeriodEndTests
         Modal(New FKKCJZ.FKKCJZ, Sub(f)
                                      P(Of Button)(f, "btnKCJZ").PerformClick()
                                      sKC = Flags("KCJZ") & " " & YE("KCYE", "KMDM='140301' and CangKuID=7 and Nian=" & NIAN, "JFSL1", "JFJE1", "DFSL1", "DFJE1")
-                                     sWW = YE("WeiWaiYE", "KMDM='140301' and WWKHDM='221101' and Nian=" & NIAN, "DFJE1")
+                                     sWW = YE("WeiWaiYE", "KMDM='140301' and WWKHDM='221101' and Nian=" & NIAN, "DFJE1") & " " & YE("KCYE", "KMDM='1403' and CangKuID=7 and Nian=" & NIAN, "JFJE1")
                                      P(Of Button)(f, "btnKCFJZ").PerformClick()
                                  End Sub)
         Assert.Equal("100000000000 JFSL1=10 JFJE1=100 DFSL1=4 DFJE1=40", sKC)
-        Assert.Equal("DFJE1=500", sWW)
+        Assert.Equal("DFJE1=500 JFJE1=100", sWW)
         Assert.Equal("000000000000 JFSL1=0 JFJE1=0 DFSL1=0 DFJE1=0", Flags("KCJZ") & " " & YE("KCYE", "KMDM='140301' and CangKuID=7 and Nian=" & NIAN, "JFSL1", "JFJE1", "DFSL1", "DFJE1"))
         Assert.Equal("DFJE1=0", YE("WeiWaiYE", "KMDM='140301' and WWKHDM='221101' and Nian=" & NIAN, "DFJE1"))
 
         Dim sGZ As String = ""
         Modal(New FKGZJZ.FKGZJZ, Sub(f)
                                      P(Of Button)(f, "btnKCJZ").PerformClick()
-                                     sGZ = Flags("GZJZ") & " " & YE("GZYE", "KMDM='221101' and Nian=" & NIAN, "DFJE1")
+                                     sGZ = Flags("GZJZ") & " " & YE("GZYE", "KMDM='221101' and Nian=" & NIAN, "DFJE1") & " " & YE("GZYE", "KMDM='2211' and Nian=" & NIAN, "DFJE1")
                                      P(Of Button)(f, "btnKCFJZ").PerformClick()
                                  End Sub)
-        Assert.Equal("100000000000 DFJE1=500", sGZ)
+        Assert.Equal("100000000000 DFJE1=500 DFJE1=500", sGZ)
         Assert.Equal("000000000000 DFJE1=0", Flags("GZJZ") & " " & YE("GZYE", "KMDM='221101' and Nian=" & NIAN, "DFJE1"))
         Assert.Empty(UI.Messages)
         Assert.True(FKG.myselfG.bCanBackup)

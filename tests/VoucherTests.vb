@@ -310,6 +310,10 @@ Public Class VoucherTests
     ''' <summary>手工编号 on May's 记 vouchers: types the new number into one line of each voucher, as
     ''' the user does, checks that it reached the voucher's other line, and renumbers.</summary>
     Private Shared Sub TypeNewNumbersAndRenumber(ByVal f As ZPHXG.Form1)
+        TypeNewNumbersAndRenumber(f, "2", "1")
+    End Sub
+
+    Private Shared Sub TypeNewNumbersAndRenumber(ByVal f As ZPHXG.Form1, ByVal sFirst As String, ByVal sSecond As String)
         P(Of DateTimePicker)(f, "DateTimePicker1").Value = New Date(NIAN, 5, 10)
         P(Of ComboBox)(f, "ComboBox1").Text = "记"
         Click(f, "Button1")
@@ -318,10 +322,10 @@ Public Class VoucherTests
         For Each i As Integer In {0, 3}
             g.CurrentCell = g.Rows(i).Cells("新凭证号")
             g.BeginEdit(True)
-            g.EditingControl.Text = If(i = 0, "2", "1")
+            g.EditingControl.Text = If(i = 0, sFirst, sSecond)
             g.CurrentCell = g.Rows(i).Cells("编号")
         Next
-        Assert.Equal("2 2 1 1", String.Join(" ", g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("新凭证号").Value.ToString)))
+        Assert.Equal(String.Join(" ", {sFirst, sFirst, sSecond, sSecond}), String.Join(" ", g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("新凭证号").Value.ToString)))
         Click(f, "Button2")
     End Sub
 
@@ -341,6 +345,21 @@ Public Class VoucherTests
             FKG.myselfG.setConStr(sOld)
         End Try
         Assert.Equal(PZH(1) & "|" & BH(1) & "|200;" & PZH(2) & "|" & BH(2) & "|100 / 1|" & BH(1) & ";2|" & BH(2), Numbers())
+    End Sub
+
+    <Fact>
+    Public Sub ManualNumberingRefusesOneNumberForTwoVouchers()
+        V(1, 100) : V(2, 200)
+        Dim sBefore As String = Numbers()
+        Dim sOld As String = FKG.myselfG.getConStr()
+        FKG.myselfG.setConStr(DbTest.ConStr)
+        Try
+            Modal(New ZPHXG.Form1, Sub(f) TypeNewNumbersAndRenumber(f, "2", "2"))
+        Finally
+            FKG.myselfG.setConStr(sOld)
+        End Try
+        Assert.Contains("发现了重复的凭证号，需要检查，否则无法修改凭证号！", UI.Messages)
+        Assert.Equal(sBefore, Numbers())
     End Sub
 
     ''' <summary>ZPHXG.exe started alone, with Record.xml's connection: it runs in a process of its own
