@@ -1,7 +1,7 @@
 Imports Xunit
 
 ''' <summary>
-''' Administration (006_VALRADOR): 用户管理 (YongHu) with 菜单权限 (CaiDanQuanXian), 特殊用户设置
+''' Administration (VALRADOR): 用户管理 (YongHu) with 菜单权限 (CaiDanQuanXian), 特殊用户设置
 ''' (ZGInfo), 企业资料设置 (ZTInfo) and 仓库定义 (CangKuInfo), as the main window's menus open them.
 ''' </summary>
 Public Class AdminTests

@@ -3,8 +3,8 @@ Imports System.Reflection
 Imports Xunit
 
 ''' <summary>
-''' Function design (005_Freedom FreedomCore), its display-column and print settings (013_DRALETRA),
-''' and export / import of a function (043_FKImport, 027_FKImportInFun).
+''' Function design (Freedom FreedomCore), its display-column and print settings (DRALETRA),
+''' and export / import of a function (FKImport, FKImportInFun).
 ''' </summary>
 Public Class FreedomTests
     Implements IDisposable

@@ -4,7 +4,7 @@ Imports NPOI.SS.UserModel
 Imports Xunit
 
 ''' <summary>
-''' The chart of accounts (032_WELVIREN): 科目代码设置 (KMDM) adds, edits and deletes accounts, keeps
+''' The chart of accounts (WELVIREN): 科目代码设置 (KMDM) adds, edits and deletes accounts, keeps
 ''' their auxiliary attributes (exported and imported through Excel) and product pictures; the account
 ''' picker FKXKM filters by keyword and picks with the keyboard or a double-click.
 ''' </summary>

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports Xunit
 
 ''' <summary>
-''' 三工序机工工资 (019_LANNEREN) as the menu opens it, in year 2088, May: a document JG… of 10 gears
+''' 三工序机工工资 (LANNEREN) as the menu opens it, in year 2088, May: a document JG… of 10 gears
 ''' 1405001 machined in three processes by workers 2211001/2211002, each process a list of lines
 ''' "worker  quantity  price  amount"; the function posts one wage line per process line (GN_GongZi).
 ''' </summary>

@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports NPOI.SS.UserModel
 Imports Xunit
 
-''' <summary>Printing through Excel templates (010_FKPrn.Print) and 帐套打印 (016_VALRADORPrint):
+''' <summary>Printing through Excel templates (FKPrn.Print) and 帐套打印 (VALRADORPrint):
 ''' ledgers of chosen accounts and months are printed, previewed and exported through the Excel
 ''' stand-in, whose printer and preview write the sheet to files under bin/Print.</summary>
 Public Class LedgerPrintTests

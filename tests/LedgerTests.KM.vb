@@ -1,6 +1,6 @@
 Imports Xunit
 
-''' <summary>The account ledgers (001_FKKMYEB) and the 往来 ledgers (044_FKWLYEB).</summary>
+''' <summary>The account ledgers (FKKMYEB) and the 往来 ledgers (FKWLYEB).</summary>
 Partial Public Class LedgerTests
 
     ''' <summary>Shows a ledger as the menu does; its condition dialog is filled by fill and confirmed.</summary>

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports Xunit
 
 ''' <summary>
-''' The account and trading-partner ledgers (001_FKKMYEB, 044_FKWLYEB) and 往来客户对账 (030_WLKHDZH),
+''' The account and trading-partner ledgers (FKKMYEB, FKWLYEB) and 往来客户对账 (WLKHDZH),
 ''' opened as the menus open them and run through their condition dialogs on vouchers (PZ) and
 ''' opening balances (KMYE) written here.
 ''' </summary>

@@ -3,9 +3,9 @@ Imports Xunit
 
 ''' <summary>
 ''' Period end, run on the server side as the menu opens each form (ShowDialog): 期间记账 posts the
-''' approved vouchers of a month into KMYE and reverses the latest month (015_VALNENIX); 库存结账
-''' (035_FKKCJZ) and 工资结账 (004_FKGZJZ) write a month's stock and wage movements into their balance
-''' tables; 期末结帐 (045_FKQMJZ) closes a period once its closes are done and carries December into
+''' approved vouchers of a month into KMYE and reverses the latest month (VALNENIX); 库存结账
+''' (FKKCJZ) and 工资结账 (FKGZJZ) write a month's stock and wage movements into their balance
+''' tables; 期末结帐 (FKQMJZ) closes a period once its closes are done and carries December into
 ''' the next year's opening balances.
 ''' </summary>
 Public Class PeriodEndTests

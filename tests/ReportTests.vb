@@ -2,8 +2,8 @@ Imports System.Reflection
 Imports Xunit
 
 ''' <summary>
-''' Custom queries and reports: 综合查询 (031_FKZHCX) queries 库存表 and saves the query as a report;
-''' the report window (028_TORNETIA) that the report tree and tiles open runs a saved report and
+''' Custom queries and reports: 综合查询 (FKZHCX) queries 库存表 and saves the query as a report;
+''' the report window (TORNETIA) that the report tree and tiles open runs a saved report and
 ''' groups it with 分类汇总 (FLHZ).
 ''' </summary>
 Public Class ReportTests

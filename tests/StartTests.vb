@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports Xunit
 
 ''' <summary>
-''' The program's start (034_TelriLio): the cloud sign-in yunLogin against the stand-in
+''' The program's start (TelriLio): the cloud sign-in yunLogin against the stand-in
 ''' stubs/dradara (注册, 登录 and the company choice), the database login Login, whose licence check
 ''' refuses and opens the registration wizard SelriZo.Freg, the database settings DBConfig and the
 ''' first run (FirstRun.txt → FKAdmin). Login's jobs behind the licence run on a Login whose Load

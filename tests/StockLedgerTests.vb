@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports Xunit
 
 ''' <summary>
-''' The stock ledgers (020_ELNOTIX) as the menu opens them, through their condition dialogs: 库存余额表
+''' The stock ledgers (ELNOTIX) as the menu opens them, through their condition dialogs: 库存余额表
 ''' KCYE, 库存明细帐 KCMXZ, 库存日记帐 KCRJZ with the document viewer FKCKDZ, and 库存余额装入
 ''' iniKCYEB, and 库存报表 FKGNCX saved as a custom report. Year 2012, 主仓库: 1403001 钢材 (under 1403 原材料) opens with 10 吨 for 1000, receives
 ''' 4 for 400 in February (document sRK) and issues 3 for 300 in March (sCK, reviewed by admin),

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports Xunit
 
 ''' <summary>
-''' The wage ledgers (009_MIBETRO) and the outsourcing ones (007_FKWWYEB) as the menu opens them,
+''' The wage ledgers (MIBETRO) and the outsourcing ones (FKWWYEB) as the menu opens them,
 ''' through their condition dialogs. Year 2013: wages 2211001 工资 (under 2211 应付职工薪酬) open
 ''' with 5000 on the credit side, accrue 3000 in February and pay 2000 in March; the outsourcing
 ''' partner 1123001 甲厂 (under 1123) holds 5 of the model 1403001 钢材 for 500 at the year's start,

@@ -1,7 +1,7 @@
 ' STAND-IN for one member of Visual Basic's run-time: Asc, which on a Chinese system gives a
 ' character's code in the GB2312 code page (a two-byte code read as a signed 16-bit number, so
 ' negative for a Chinese character). Mono's Asc reads the character in UTF-8 and gives 63 ('?').
-' Compiled as source into 032_WELVIREN, whose getpy orders characters by these codes: Visual Basic
+' Compiled as source into WELVIREN, whose getpy orders characters by these codes: Visual Basic
 ' finds this module of the part's own namespace before the imported Microsoft.VisualBasic.
 Friend Module GB2312Asc
     Private ReadOnly GB2312 As Text.Encoding = Text.Encoding.GetEncoding(936)
