@@ -51,7 +51,7 @@ Partial Public Class FKGN
                 ' False.
                 mdbOpen.oleCommand.CommandText = "select isNull(max(行数),0) from KuCun where 年份=" + FKG.myselfG.NianFen.ToString + " and 月份=" + YueFen.ToString + " and 编号=?"
                 mdbOpen.oleCommand.Parameters.Clear()
-                mdbOpen.oleCommand.Parameters.AddWithValue("?", If(dsTemp.Tables(0).Rows(0) IsNot Nothing AndAlso dsKuCun.Tables(0).Rows(i).Item("编号") = "", "", dsTemp.Tables(0).Rows(0).Item(dsKuCun.Tables(0).Rows(i).Item("编号")) & ""))
+                mdbOpen.oleCommand.Parameters.AddWithValue("?", If(dsKuCun.Tables(0).Rows(i).Item("编号") = "", "", dsTemp.Tables(0).Rows(0).Item(dsKuCun.Tables(0).Rows(i).Item("编号")) & ""))
                 mdbOpen.oleDataAdapter.Fill(dsMaxRecNo)
                 mdbOpen.oleCommand.Parameters.Clear()
                 If dsMaxRecNo.Tables(0).Rows.Count = 0 Then
