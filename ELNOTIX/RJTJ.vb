@@ -33,7 +33,7 @@ Public Class RJTJ
             Exit Sub
         End If
         If myKMDM.Text = "" Then
-            MsgBox("请选择一个科目", 64, Nothing)
+            MsgBox("请选择一个科目", MsgBoxStyle.Information, Nothing)
             Exit Sub
         End If
         DialogResult = Windows.Forms.DialogResult.OK

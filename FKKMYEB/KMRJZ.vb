@@ -447,7 +447,7 @@ Public Class KMRJZ
             Exit Sub
         Else
             If th.IsAlive Then
-                MsgBox("正在向Excel导出数据，请稍候...", 64, My.Application.Info.Title)
+                MsgBox("正在向Excel导出数据，请稍候...", MsgBoxStyle.Information, My.Application.Info.Title)
                 e.Cancel = True
             End If
         End If
@@ -483,7 +483,7 @@ Public Class KMRJZ
             Exit Sub
         End If
         If Not IsNothing(th) AndAlso th.IsAlive Then
-            MsgBox("正在向Excel导出数据，请稍候...", 64, My.Application.Info.Title)
+            MsgBox("正在向Excel导出数据，请稍候...", MsgBoxStyle.Information, My.Application.Info.Title)
             Exit Sub
         End If
         lblKM.Text = tscKMDM.Text
