@@ -354,7 +354,9 @@ Public Class VoucherTests
         Dim sOld As String = FKG.myselfG.getConStr()
         FKG.myselfG.setConStr(DbTest.ConStr)
         Try
-            Modal(New ZPHXG.Form1, Sub(f) TypeNewNumbersAndRenumber(f, "2", "2"))
+            Using z As New ZPHXG.Form1
+                Modal(z, Sub(f) TypeNewNumbersAndRenumber(f, "2", "2"))
+            End Using
         Finally
             FKG.myselfG.setConStr(sOld)
         End Try
