@@ -329,21 +329,27 @@ Public Class VoucherTests
         Click(f, "Button2")
     End Sub
 
-    <Fact>
-    Public Sub ManualNumberingGivesEachVoucherItsTypedNumber()
-        V(1, 100) : V(2, 200)
+    ''' <summary>Runs act with the saved connection (Record.xml's, which ZPHXG reads) set to the test
+    ''' database, and puts the old one back.</summary>
+    Private Shared Sub WithSavedConnection(ByVal act As Action)
         Dim sOld As String = FKG.myselfG.getConStr()
         FKG.myselfG.setConStr(DbTest.ConStr)
         Try
-            ' 凭证整理's 手工编号
-            Modal(New FKPZCL.FKPZZL,
-                Sub(z)
-                    Arm(Of ZPHXG.Form1)(AddressOf TypeNewNumbersAndRenumber)
-                    Click(z, "Button3")
-                End Sub)
+            act()
         Finally
             FKG.myselfG.setConStr(sOld)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub ManualNumberingGivesEachVoucherItsTypedNumber()
+        V(1, 100) : V(2, 200)
+        ' 凭证整理's 手工编号
+        WithSavedConnection(Sub() Modal(New FKPZCL.FKPZZL,
+                                        Sub(z)
+                                            Arm(Of ZPHXG.Form1)(AddressOf TypeNewNumbersAndRenumber)
+                                            Click(z, "Button3")
+                                        End Sub))
         Assert.Equal(PZH(1) & "|" & BH(1) & "|200;" & PZH(2) & "|" & BH(2) & "|100 / 1|" & BH(1) & ";2|" & BH(2), Numbers())
     End Sub
 
@@ -351,15 +357,11 @@ Public Class VoucherTests
     Public Sub ManualNumberingRefusesOneNumberForTwoVouchers()
         V(1, 100) : V(2, 200)
         Dim sBefore As String = Numbers()
-        Dim sOld As String = FKG.myselfG.getConStr()
-        FKG.myselfG.setConStr(DbTest.ConStr)
-        Try
-            Using z As New ZPHXG.Form1
-                Modal(z, Sub(f) TypeNewNumbersAndRenumber(f, "2", "2"))
-            End Using
-        Finally
-            FKG.myselfG.setConStr(sOld)
-        End Try
+        WithSavedConnection(Sub()
+                                Using z As New ZPHXG.Form1
+                                    Modal(z, Sub(f) TypeNewNumbersAndRenumber(f, "2", "2"))
+                                End Using
+                            End Sub)
         Assert.Contains("发现了重复的凭证号，需要检查，否则无法修改凭证号！", UI.Messages)
         Assert.Equal(sBefore, Numbers())
     End Sub
@@ -376,13 +378,7 @@ Public Class VoucherTests
             Console.WriteLine("ZPHXG: renumbered")
             Return
         End If
-        Dim sOld As String = FKG.myselfG.getConStr()
-        FKG.myselfG.setConStr(DbTest.ConStr)
-        Try
-            Assert.Contains("ZPHXG: renumbered", UI.RunInOwnProcess("Tests.VoucherTests.ManualNumberingAloneRenumbersWithTheSavedConnection", "VOUCHERTESTS_JOB", "alone"))
-        Finally
-            FKG.myselfG.setConStr(sOld)
-        End Try
+        WithSavedConnection(Sub() Assert.Contains("ZPHXG: renumbered", UI.RunInOwnProcess("Tests.VoucherTests.ManualNumberingAloneRenumbersWithTheSavedConnection", "VOUCHERTESTS_JOB", "alone")))
         Assert.Equal(PZH(1) & "|" & BH(1) & "|200;" & PZH(2) & "|" & BH(2) & "|100 / 1|" & BH(1) & ";2|" & BH(2), Numbers())
     End Sub
 
