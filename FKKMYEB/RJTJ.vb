@@ -81,7 +81,7 @@ Public Class RJTJ
                                             "where YongHuID=" & myselfG.YongHuID).Tables(0).Rows(0)(0) >= 4 Then
             Else
                 ' A code above the limit is cleared, and cancelling keeps focus in the box.
-                If myKMDM.Text > "1121" Then
+                If String.CompareOrdinal(myKMDM.Text, "1121") > 0 Then
                     myKMDM.Clear()
                     e.Cancel = True
                     Exit Sub
