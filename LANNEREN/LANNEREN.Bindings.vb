@@ -447,8 +447,8 @@ Partial Public Class LANNEREN
                 ' The loop stops at Count - 2 so the new totals row is never added to its own sum.
                 For i = 0 To dv.Count - 2
                     Try
-                        ' The first cell that cannot be added ends the loop, and the total keeps
-                        ' only the rows before it.
+                        ' An empty cell is skipped. The first other cell that cannot be added ends
+                        ' the loop, and the total keeps only the rows before it.
                         If IsDBNull(dv(i).Item(iNF)) Then Continue For
                         dbJiaZhi += dv(i).Item(iNF)
                     Catch ex As Exception
