@@ -56,47 +56,56 @@ Partial Public Class LANNEREN
             strValues = strValues & "," & RowPZ
 
             strValues = strValues & ",?"
+            mdbOpen.oleCommand.Parameters.AddWithValue("@凭证号", strPingZhenghao)
 
             With oleDSs.Tables(0).Rows(i)
                 If .Item("编号") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("编号")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@编号", "" & PZDS.Tables(0).Rows(0).Item(.Item("编号")))
                 End If
                 If .Item("日期") = "" Then
                     strValues = strValues & ",'" & tNow & "'"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("日期")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@日期", "" & PZDS.Tables(0).Rows(0).Item(.Item("日期")))
                 End If
                 If .Item("摘要") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("摘要")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@摘要", "" & PZDS.Tables(0).Rows(0).Item(.Item("摘要")))
                 End If
                 If .Item("科目") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & getKMDMfromQM(PZDS.Tables(0).Rows(0).Item(.Item("科目")), " ") & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@科目", "" & getKMDMfromQM(PZDS.Tables(0).Rows(0).Item(.Item("科目")), " "))
                 End If
                 If .Item("对应科目") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & getKMDMfromQM(PZDS.Tables(0).Rows(0).Item(.Item("对应科目")), " ") & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@对应科目", "" & getKMDMfromQM(PZDS.Tables(0).Rows(0).Item(.Item("对应科目")), " "))
                 End If
                 If .Item("借方数量") = "" Then
                     strValues = strValues & ",0"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("借方数量")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@借方数量", "" & PZDS.Tables(0).Rows(0).Item(.Item("借方数量")))
                 End If
                 If .Item("借方单位") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("借方单位")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@借方单位", "" & PZDS.Tables(0).Rows(0).Item(.Item("借方单位")))
                 End If
                 If .Item("借方单价") = "" Then
                     strValues = strValues & ",0"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("借方单价")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@借方单价", "" & PZDS.Tables(0).Rows(0).Item(.Item("借方单价")))
                 End If
                 If .Item("借方金额") = "" Then
                     strValues = strValues & ",0"
@@ -107,17 +116,20 @@ Partial Public Class LANNEREN
                 If .Item("贷方数量") = "" Then
                     strValues = strValues & ",0"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("贷方数量")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@贷方数量", "" & PZDS.Tables(0).Rows(0).Item(.Item("贷方数量")))
                 End If
                 If .Item("贷方单位") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("贷方单位")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@贷方单位", "" & PZDS.Tables(0).Rows(0).Item(.Item("贷方单位")))
                 End If
                 If .Item("贷方单价") = "" Then
                     strValues = strValues & ",0"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("贷方单价")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@贷方单价", "" & PZDS.Tables(0).Rows(0).Item(.Item("贷方单价")))
                 End If
                 If .Item("贷方金额") = "" Then
                     strValues = strValues & ",0"
@@ -125,118 +137,140 @@ Partial Public Class LANNEREN
                     strValues = strValues & ",'" & Math.Round(CDbl(PZDS.Tables(0).Rows(0).Item(.Item("贷方金额"))), 2) & "'"
                     dbJinE = dbJinE + Math.Round(CDbl(PZDS.Tables(0).Rows(0).Item(.Item("贷方金额"))), 2)
                 End If
-                If CInt(dbJinE) = 0 Then Continue For
+                If dbJinE = 0 Then Continue For
 
                 If .Item("仓库") = "" Then
                     strValues = strValues & ",0"
                 Else
-                    strValues = strValues & "," & PZDS.Tables(0).Rows(0).Item(.Item("仓库"))
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@仓库", "" & PZDS.Tables(0).Rows(0).Item(.Item("仓库")))
                 End If
                 If .Item("经手人") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("经手人")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@经手人", "" & PZDS.Tables(0).Rows(0).Item(.Item("经手人")))
                 End If
 
                 If .Item("备用1") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("备用1")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@备用1", "" & PZDS.Tables(0).Rows(0).Item(.Item("备用1")))
                 End If
                 If .Item("备用2") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("备用2")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@备用2", "" & PZDS.Tables(0).Rows(0).Item(.Item("备用2")))
                 End If
                 If .Item("备用3") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("备用3")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@备用3", "" & PZDS.Tables(0).Rows(0).Item(.Item("备用3")))
                 End If
                 If .Item("备用4") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("备用4")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@备用4", "" & PZDS.Tables(0).Rows(0).Item(.Item("备用4")))
                 End If
                 If .Item("备用5") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("备用5")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@备用5", "" & PZDS.Tables(0).Rows(0).Item(.Item("备用5")))
                 End If
                 If .Item("备用6") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("备用6")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@备用6", "" & PZDS.Tables(0).Rows(0).Item(.Item("备用6")))
                 End If
                 If .Item("备用7") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("备用7")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@备用7", "" & PZDS.Tables(0).Rows(0).Item(.Item("备用7")))
                 End If
                 If .Item("备用8") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("备用8")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@备用8", "" & PZDS.Tables(0).Rows(0).Item(.Item("备用8")))
                 End If
                 If .Item("备用9") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("备用9")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@备用9", "" & PZDS.Tables(0).Rows(0).Item(.Item("备用9")))
                 End If
                 If .Item("备用10") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("备用10")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@备用10", "" & PZDS.Tables(0).Rows(0).Item(.Item("备用10")))
                 End If
                 If .Item("备用11") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("备用11")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@备用11", "" & PZDS.Tables(0).Rows(0).Item(.Item("备用11")))
                 End If
                 If .Item("备用12") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("备用12")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@备用12", "" & PZDS.Tables(0).Rows(0).Item(.Item("备用12")))
                 End If
                 If .Item("备用13") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("备用13")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@备用13", "" & PZDS.Tables(0).Rows(0).Item(.Item("备用13")))
                 End If
                 If .Item("备用14") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("备用14")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@备用14", "" & PZDS.Tables(0).Rows(0).Item(.Item("备用14")))
                 End If
                 If .Item("备用15") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("备用15")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@备用15", "" & PZDS.Tables(0).Rows(0).Item(.Item("备用15")))
                 End If
                 If .Item("备用16") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("备用16")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@备用16", "" & PZDS.Tables(0).Rows(0).Item(.Item("备用16")))
                 End If
                 If .Item("备用17") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("备用17")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@备用17", "" & PZDS.Tables(0).Rows(0).Item(.Item("备用17")))
                 End If
                 If .Item("备用18") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("备用18")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@备用18", "" & PZDS.Tables(0).Rows(0).Item(.Item("备用18")))
                 End If
                 If .Item("备用19") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("备用19")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@备用19", "" & PZDS.Tables(0).Rows(0).Item(.Item("备用19")))
                 End If
                 If .Item("备用20") = "" Then
                     strValues = strValues & ",''"
                 Else
-                    strValues = strValues & ",'" & PZDS.Tables(0).Rows(0).Item(.Item("备用20")) & "'"
+                    strValues = strValues & ",?"
+                    mdbOpen.oleCommand.Parameters.AddWithValue("@备用20", "" & PZDS.Tables(0).Rows(0).Item(.Item("备用20")))
                 End If
 
                 strValues = strValues & ",'" & FKG.myselfG.YongHu & "'"
@@ -249,8 +283,6 @@ Partial Public Class LANNEREN
                 strValues = strValues & ",?"
             End With
             mdbOpen.oleCommand.CommandText = "insert into PZ (" & strInsert & ") values (" & strValues & ")"
-            mdbOpen.oleCommand.Parameters.Clear()
-            mdbOpen.oleCommand.Parameters.AddWithValue("@凭证号", strPingZhenghao)
             mdbOpen.oleCommand.Parameters.AddWithValue("@A_JBID", iJiBenCaoZuoID)
             Try
                 mdbOpen.oleCommand.ExecuteNonQuery()

@@ -96,6 +96,24 @@ Public Class LANNERENTests
     End Sub
 
     <Fact>
+    Public Sub VoucherLineKeepsAQuotedSummaryAndACentAmount()
+        DbTest.Exec("insert into GN_PZ (GNSID,Hang,显示,编号,日期,摘要,科目,对应科目,借方金额) values " &
+                    "(?,0,'True','BianHao','RiQi','ZhaiYao','JieFangKeMu','DaiFangKeMu','JinE')", iGN)
+        Dim f As LANNEREN.LANNEREN = Open()
+        Enter(f, "Zhaiyao", "齿轮'加工", "JieFangKeMu", "1405001", "ShuLiang", "10")
+        Enter(f, "DaiFangKeMu", "2211001", "BeiYong6", "10", "DanJia", "2")
+        Click(f, "第一工序")
+        Enter(f, "Beiyong1", "2211002", "BeiYong7", "10", "JinE", "0.3")
+        Click(f, "第二工序")
+        Enter(f, "BeiYong8", "2211001", "BeiYong2", "10", "BeiYong10", "1.5")
+        Click(f, "第三工序")
+        Click(f, "保存")
+        Assert.Equal({"齿轮'加工|1405001|0.3"}, DbTest.Rows("select 摘要,科目,借方金额 from PZ where 年份=" & NIAN).Rows.Cast(Of DataRow) _
+                     .Select(Function(r) String.Join("|", r(0), r(1), CDec(r(2)).ToString("0.##"))).ToArray())
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub ProcessTotalsMustMatchTheQuantityAndARightPressTakesBackALine()
         Dim f As LANNEREN.LANNEREN = Open()
         Enter(f, "JieFangKeMu", "1405001", "ShuLiang", "10")
