@@ -4,8 +4,9 @@ Partial Public Class FreedomCore
 
     '属性控件的调整
     Private Sub txtSXH_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSXH.LostFocus
-        ' Width and Height are converted implicitly from text, so non-numeric text throws. A new
-        ' width only takes effect when the height box loses focus.
+        ' Width and Height are converted implicitly from text; an empty or non-numeric box leaves
+        ' the size as it was. A new width only takes effect when the height box loses focus.
+        If Not IsNumeric(txtSXW.Text) OrElse Not IsNumeric(txtSXH.Text) Then Exit Sub
         Dim mySize As New Size
         mySize.Width = txtSXW.Text
         mySize.Height = txtSXH.Text
@@ -134,9 +135,9 @@ Partial Public Class FreedomCore
             ' Single quotes are doubled so O'Neil is stored as O''Neil. Val keeps only leading
             ' digits, so "12abc" gives 12 and "abc" gives 0.
             mdbCaozuo.Write("insert into GongNengShu (nian,context,ParentID,[Index],Tishi,isGongNeng,PZSCFS,DJZhangShu) values (" & FKG.myselfG.NianFen & ",'" & gongnengmingcheng.Replace("'", "''") & "',1,9,'" & txtTiShi.Text.Replace("'", "''") & "','true'," & cbPZSCFS.SelectedIndex & "," & Val(txtZhangShu.Text) & ")")
-            ' The new ID is read back by name, taking the first matching row. This relies on
-            ' Context being unique in GongNengShu. If no row matches, Rows(0) throws.
-            vzn = mdbCaozuo.Reader("select ID from GongNengShu where Context='" & gongnengmingcheng.Replace("'", "''") & "'").Tables(0).Rows(0).Item(0)
+            ' The new ID is read back by name, taking the highest matching ID: the row just
+            ' inserted, even where an older function has the same name.
+            vzn = mdbCaozuo.Reader("select max(ID) from GongNengShu where Context='" & gongnengmingcheng.Replace("'", "''") & "'").Tables(0).Rows(0).Item(0)
             Me.iGongnengID = vzn
         Else
             ' This branch writes txtName.Text as typed. The insert branch writes the name with its

@@ -116,6 +116,27 @@ Public Class FreedomTests
         Assert.Equal(0, Rows("select * from GN_KuCun where GNSID=" & iID).Rows.Count)
     End Sub
 
+    <Fact>
+    Public Sub SaveAsOfANewDesignUnderANameInUseKeepsItsOwnFieldsAndABlankSizeChangesNothing()
+        Dim sName As String = "另存" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        DesignAndSave(sName)
+        Dim f = OpenDesigner(-1)
+        P(Of ComboBox)(f, "cbSXID").SelectedItem = "Beiyong1"
+        Dim c = f.Controls.Find("Beiyong1", True)(0)
+        Dim sz As Size = c.Size
+        P(Of TextBox)(f, "txtSXW").Text = ""
+        Leave(P(Of TextBox)(f, "txtSXH"))
+        Assert.Equal(sz, c.Size)
+        P(Of TextBox)(f, "txtName").Text = sName
+        Click(f, "另存为")
+        f.Close()
+        Dim ids As DataTable = Rows("select ID from GongNengShu where Context='" & sName & "'")
+        Assert.Equal(2, ids.Rows.Count)
+        For Each r As DataRow In ids.Rows
+            Assert.Equal(89, Rows("select * from GongNeng where GNSID=" & r(0)).Rows.Count)
+        Next
+    End Sub
+
     ''' <summary>Types field names into a template grid's line from its 日期 column on, as the user
     ''' does: each cell is edited and then left for the next.</summary>
     Private Shared Sub TypeLine(ByVal dgv As DataGridView, ByVal iRow As Integer, ByVal ParamArray fields() As String)
