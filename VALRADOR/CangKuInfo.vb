@@ -49,13 +49,14 @@ Public Class CangKuInfo
                     Dim yname As String = SqlText(CStr(dgQY.CurrentRow.Cells(0).Value))
                     Dim tname As String = SqlText(txtName.Text)
                     a.Write("update CangkuInfo set name='" & tname & "' , Shuoming='" & SqlText(txtShuoming.Text) & "' where name='" & yname & "'")
-                    ' REPLACE swaps every occurrence of the old name as a substring, so renaming
-                    ' "A1" to "B1" also turns "A10" into "B10" in these columns.
-                    a.Write("update GongNeng  set zhi= REPLACE(zhi,'" & yname & "','" & tname & "') where KJID='cangku'")
-                    a.Write("update KuCun set 备用15=REPLACE(备用15,'" & yname & "','" & tname & "')")
-                    a.Write("update gongzi set 备用6=REPLACE(备用6,'" & yname & "','" & tname & "'),备用8=REPLACE(备用8,'" & yname & "','" & tname & "')")
-                    a.Write("update JiBenCaoZuo set beiyong13=REPLACE(beiyong13,'" & yname & "','" & tname & "'),beiyong15=REPLACE(beiyong15,'" & yname & "','" & tname & "')")
-                    a.Write("update KMFZSX set 辅助属性值=REPLACE(辅助属性值,'" & yname & "','" & tname & "')")
+                    ' A field that holds a warehouse name changes only where it is the old name
+                    ' itself, so renaming "A1" to "B1" leaves "A10" alone. The names and hints of
+                    ' reports and functions below are text, where REPLACE swaps every occurrence.
+                    a.Write("update GongNeng  set zhi='" & tname & "' where KJID='cangku' and zhi='" & yname & "'")
+                    a.Write("update KuCun set 备用15='" & tname & "' where 备用15='" & yname & "'")
+                    a.Write("update gongzi set 备用6=case when 备用6='" & yname & "' then '" & tname & "' else 备用6 end,备用8=case when 备用8='" & yname & "' then '" & tname & "' else 备用8 end")
+                    a.Write("update JiBenCaoZuo set beiyong13=case when beiyong13='" & yname & "' then '" & tname & "' else beiyong13 end,beiyong15=case when beiyong15='" & yname & "' then '" & tname & "' else beiyong15 end")
+                    a.Write("update KMFZSX set 辅助属性值='" & tname & "' where 辅助属性值='" & yname & "'")
                     a.Write("update ZDYBB set ConText =REPLACE(conText,'" & yname & "','" & tname & "'),TiShi=REPLACE(TiShi,'" & yname & "','" & tname & "')")
                     a.Write("update zdyyunbb set ConText =REPLACE(conText,'" & yname & "','" & tname & "'),TiShi=REPLACE(TiShi,'" & yname & "','" & tname & "')")
                     a.Write("update GongNengShu set TiShi=REPLACE(tishi,'" & yname & "','" & tname & "')")

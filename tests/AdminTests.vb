@@ -198,7 +198,7 @@ Public Class AdminTests
     <Fact>
     Public Sub WarehouseIsAddedRenamedEverywhereAndDeletedOnlyWhenUnused()
         DbTest.Exec("delete from CangKuInfo where Name like '测试仓%'")
-        DbTest.Exec("delete from KuCun where 编号='CKTEST'")
+        DbTest.Exec("delete from KuCun where 编号 like 'CKTEST%'")
         DbTest.Exec("delete from JiBenCaoZuo where BianHao='CKTEST'")
         Using f As New VALRADOR.CangKuInfo
             f.Show()
@@ -206,7 +206,7 @@ Public Class AdminTests
             Ctl(Of TextBox)(f, "txtName").Text = "测试仓A"
             Ctl(Of Button)(f, "btnSave").PerformClick()
             Dim id As Integer = Val1("select ID from CangKuInfo where Name='测试仓A'")
-            DbTest.Exec("insert into KuCun (编号,备用15) values ('CKTEST','测试仓A')")
+            DbTest.Exec("insert into KuCun (编号,备用15) values ('CKTEST','测试仓A'),('CKTEST2','测试仓A1')")
             DbTest.Exec("insert into JiBenCaoZuo (BianHao,cangku,删除) values ('CKTEST',?,false)", CStr(id))
 
             Dim dg As DataGridView = Ctl(Of DataGridView)(f, "dgQY")
@@ -217,6 +217,7 @@ Public Class AdminTests
             Ctl(Of Button)(f, "btnSave").PerformClick()
             Assert.Equal("测试仓B", Val1("select Name from CangKuInfo where ID=" & id))
             Assert.Equal("测试仓B", Val1("select 备用15 from KuCun where 编号='CKTEST'"))
+            Assert.Equal("测试仓A1", Val1("select 备用15 from KuCun where 编号='CKTEST2'"))
 
             Pick(dg, 0, "测试仓B")
             Ctl(Of Button)(f, "btnDelete").PerformClick()
@@ -226,7 +227,7 @@ Public Class AdminTests
             Ctl(Of Button)(f, "btnDelete").PerformClick()
             Assert.Null(Val1("select ID from CangKuInfo where ID=" & id))
         End Using
-        DbTest.Exec("delete from KuCun where 编号='CKTEST'")
+        DbTest.Exec("delete from KuCun where 编号 like 'CKTEST%'")
         DbTest.Exec("delete from JiBenCaoZuo where BianHao='CKTEST'")
     End Sub
 
