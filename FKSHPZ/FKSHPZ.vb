@@ -569,6 +569,9 @@ Public Class FKSHPZ
                 System.GC.Collect()
             Case 3
                 Dim sp As New SelectPage()
+                ' The batch has its own voucher number and data, so the voucher shown keeps
+                ' sPZH and dsPrint for 审核, 销审 and the single print buttons.
+                Dim sPZH As String, dsPrint As DataSet
                 sp.iMinHao = 1
                 sp.iMaxHao = pzhList.Items.Count
                 Dim asR As New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasR)
@@ -578,9 +581,6 @@ Public Class FKSHPZ
                         Dim i As Integer
                         Dim p As FKPrn.Print
                         For i = 0 To pzhList.Items.Count - 1
-                            ' Batch printing overwrites sPZH and dsPrint. Afterwards they refer to
-                            ' the last printed voucher, which 审核, 销审 and the single print buttons
-                            ' then use.
                             sPZH = pzhList.Items(i)
                             p = New FKPrn.Print(sPZH, iGongnengID, iDanZhengType, "")
                             dsPrint = asR.Reader("select  年份,月份,日期,凭证号,摘要,科目,科目全名 as 借方科目,对应科目,对应科目全名 as 贷方科目,SUM(借方金额) AS 金额,SUM(借方数量) as 借方数量,SUM(贷方数量) AS 贷方数量,SUM(贷方金额) AS 贷方金额 FROM 凭证表 WHERE  凭证号 ='" _
@@ -646,24 +646,25 @@ Public Class FKSHPZ
     End Sub
 
     Private Sub 审核_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 审核.Click
-        ' A non-empty approver label means this voucher is already approved, so nothing is
-        ' written.
-        If tssSHR.Text <> "" Then Exit Sub
+        ' A non-empty approver label means this voucher is already approved, and "-1" that the
+        ' period has no voucher, so nothing is written.
+        If tssSHR.Text <> "" OrElse sPZH = "-1" Then Exit Sub
         Dim aspW As New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasW)
         ' sPZH must contain a space. The prefix is the text before the first space and the number
         ' is the remainder with spaces removed, so "A     12" gives PingZhengZi 'A' and
         ' PingZhengHao 12. Only rows not yet approved and not marked '对账' get the current user.
-        aspW.Write("update JiBenCaoZuo set 审核='" & SqlStr(FKG.myselfG.YongHu) & "' where Nian=" & iNian & " and Yue=" & iYue & " and 删除='false' and PingZhengZi='" & SqlStr(sPZH.Substring(0, sPZH.IndexOf(" ")).ToString) & "' and PingZhengHao=" & sPZH.Replace(sPZH.Substring(0, sPZH.IndexOf(" ")), "").Replace(" ", "") & " and 审核<>'对账'  and (审核='' or 审核 is null)")
+        aspW.Write("update JiBenCaoZuo set 审核='" & SqlStr(FKG.myselfG.YongHu) & "' where Nian=" & iNian & " and Yue=" & iYue & " and 删除='false' and PingZhengZi='" & SqlStr(sPZH.Substring(0, sPZH.IndexOf(" ")).ToString) & "' and PingZhengHao=" & sPZH.Replace(sPZH.Substring(0, sPZH.IndexOf(" ")), "").Replace(" ", "") & " and isnull(审核,'')<>'对账'  and (审核='' or 审核 is null)")
 
         ' PZ, kucun and gongzi are stamped under the same conditions. kucun and gongzi rows are
         ' matched through this voucher's 编号 values in PZ.
-        aspW.Write("update PZ set 审核='" & SqlStr(FKG.myselfG.YongHu) & "' where 年份=" & iNian & " and 月份=" & iYue & "  and 凭证号='" & SqlStr(sPZH) & "'  and 审核<>'对账' and (审核='' or 审核 is null)")
-        aspW.Write("update kucun set 审核='" & SqlStr(FKG.myselfG.YongHu) & "' where 年份=" & iNian & " and 月份=" & iYue & "  and 编号 in (select distinct 编号 from PZ where 凭证号='" & SqlStr(sPZH) & "')  and 审核<>'对账' and (审核='' or 审核 is null)")
-        aspW.Write("update gongzi set 审核='" & SqlStr(FKG.myselfG.YongHu) & "' where 年份=" & iNian & " and 月份=" & iYue & "  and 编号 in (select distinct 编号 from PZ where 凭证号='" & SqlStr(sPZH) & "')  and 审核<>'对账' and (审核='' or 审核 is null)")
+        aspW.Write("update PZ set 审核='" & SqlStr(FKG.myselfG.YongHu) & "' where 年份=" & iNian & " and 月份=" & iYue & "  and 凭证号='" & SqlStr(sPZH) & "'  and isnull(审核,'')<>'对账' and (审核='' or 审核 is null)")
+        aspW.Write("update kucun set 审核='" & SqlStr(FKG.myselfG.YongHu) & "' where 年份=" & iNian & " and 月份=" & iYue & "  and 编号 in (select distinct 编号 from PZ where 凭证号='" & SqlStr(sPZH) & "')  and isnull(审核,'')<>'对账' and (审核='' or 审核 is null)")
+        aspW.Write("update gongzi set 审核='" & SqlStr(FKG.myselfG.YongHu) & "' where 年份=" & iNian & " and 月份=" & iYue & "  and 编号 in (select distinct 编号 from PZ where 凭证号='" & SqlStr(sPZH) & "')  and isnull(审核,'')<>'对账' and (审核='' or 审核 is null)")
 
         setStatus(FKG.myselfG.YongHu)
     End Sub
     Private Sub 销审_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 销审.Click
+        If sPZH = "-1" Then Exit Sub
         Dim ds As DataSet
         Dim aspW As New MDBReadWrite.MDBReadWrite(FKG.myselfG.asasW)
         ds = aspW.Reader("select 记帐 from PZ WHERE 年份=" & iNian & " and 月份=" & iYue & "  and 凭证号='" & SqlStr(sPZH) & "'")

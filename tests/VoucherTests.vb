@@ -184,6 +184,30 @@ Public Class VoucherTests
                     End Sub)
                 Click(f, "连打")
                 Assert.Equal({PZH(2), PZH(3)}, Printed(before, 2))
+                ' the batch leaves the voucher shown to 审核
+                Click(f, "审核")
+            End Sub)
+        Assert.Equal("admin", Approver("PZ", "凭证号='" & PZH(1) & "'"))
+        Assert.Equal("", Approver("PZ", "凭证号<>'" & PZH(1) & "'"))
+    End Sub
+
+    <Fact>
+    Public Sub ApprovalStampsAVoucherWithoutApproverAndAPeriodWithoutVouchersHasNothingToApprove()
+        V(1, 100)
+        DbTest.Exec("update PZ set 审核=null where 年份=" & NIAN)
+        DbTest.Exec("update JiBenCaoZuo set 审核=null where Nian=" & NIAN)
+        Approve(AddressOf ByFunction, Sub(f) Click(f, "审核"))
+        Assert.Equal("admin", Approver("PZ", "1=1"))
+        Assert.Equal("admin", Approver("JiBenCaoZuo", "1=1"))
+        NewGN("空审核单", 0)
+        Approve(Sub(d)
+                    P(Of RadioButton)(d, "rbGongneng").Checked = True
+                    P(Of ComboBox)(d, "cgGongNengName").SelectedItem = "空审核单"
+                End Sub,
+            Sub(f)
+                Click(f, "审核")
+                Click(f, "销审")
+                Assert.Equal("凭证号： 无 未审核", Shown(f))
             End Sub)
     End Sub
 
