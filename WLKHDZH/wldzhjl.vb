@@ -22,14 +22,14 @@ Public Class WLDZHJL
         Dim dbs As New MDBReadWrite.MDBReadWrite(myselfG.asasW)
         If dgvJL.RowCount = 1 Then
             dbs.Write("delete from WLKHDZH where  WLKHDM ='" & Replace(sKHDM, "'", "''") & "' and dzhtime='" & dgvJL.Rows(dgvJL.Rows.Count - 1).Cells("执行对账时间").Value & "'")
-            ' Marks are matched to the record by its run time to the second, not by partner code,
-            ' so every mark stamped in that same second is cleared.
-            dbs.Write("update JiBenCaoZuo set dzhtime='' where  DATEDIFF(second,dzhtime,'" & dgvJL.Rows(dgvJL.Rows.Count - 1).Cells("执行对账时间").Value & "')=0")
-            dbs.Write("update PZ set 对账时间='' where DATEDIFF(second,对账时间,'" & dgvJL.Rows(dgvJL.Rows.Count - 1).Cells("执行对账时间").Value & "')=0")
+            ' Marks are matched to the record by its run time to the second, on the records that
+            ' have a line on this partner, which the reconciliation stamped.
+            dbs.Write("update JiBenCaoZuo set dzhtime='' where  DATEDIFF(second,dzhtime,'" & dgvJL.Rows(dgvJL.Rows.Count - 1).Cells("执行对账时间").Value & "')=0 and BianHao in (select 编号 from PZ where 科目='" & Replace(sKHDM, "'", "''") & "')")
+            dbs.Write("update PZ set 对账时间='' where DATEDIFF(second,对账时间,'" & dgvJL.Rows(dgvJL.Rows.Count - 1).Cells("执行对账时间").Value & "')=0 and 编号 in (select 编号 from PZ where 科目='" & Replace(sKHDM, "'", "''") & "')")
         Else
             dbs.Write("delete from WLKHDZH where  WLKHDM ='" & Replace(sKHDM, "'", "''") & "' and dzhtime='" & dgvJL.Rows(dgvJL.Rows.Count - 1).Cells("执行对账时间").Value & "'")
-            dbs.Write("update JiBenCaoZuo set dzhtime='' where  DATEDIFF(second,dzhtime,'" & dgvJL.Rows(dgvJL.Rows.Count - 1).Cells("执行对账时间").Value & "')=0")
-            dbs.Write("update PZ set 对账时间='' where DATEDIFF(second,对账时间,'" & dgvJL.Rows(dgvJL.Rows.Count - 1).Cells("执行对账时间").Value & "')=0")
+            dbs.Write("update JiBenCaoZuo set dzhtime='' where  DATEDIFF(second,dzhtime,'" & dgvJL.Rows(dgvJL.Rows.Count - 1).Cells("执行对账时间").Value & "')=0 and BianHao in (select 编号 from PZ where 科目='" & Replace(sKHDM, "'", "''") & "')")
+            dbs.Write("update PZ set 对账时间='' where DATEDIFF(second,对账时间,'" & dgvJL.Rows(dgvJL.Rows.Count - 1).Cells("执行对账时间").Value & "')=0 and 编号 in (select 编号 from PZ where 科目='" & Replace(sKHDM, "'", "''") & "')")
         End If
         ' Reload so the next click sees the new last row.
         dbs.DataBind(dgvJL, "select Dzhdate as 截至对账日期,YEFX AS 余额方向,YEJINE AS 对账余额,SHUOMING AS 说明,JZYWBH AS 截至购销编号,JZWLBH AS 截至往来编号,DZHTIME AS 执行对账时间,备用 from WLKHDZH WHERE WLKHDM ='" & Replace(sKHDM, "'", "''") & "' order by DZHDATE")

@@ -170,6 +170,8 @@ Partial Public Class LedgerTests
         P(Of Button)(f, "btnSave").PerformClick()
         f.Close()
         Pz(2, 20, "4", "退货", "112201", "6001", 0, 50, True)
+        ' 客户乙's voucher reconciled in the same second stays reconciled
+        DbTest.Exec("update PZ set 对账时间=(select DZHTIME from WLKHDZH where WLKHDM='112201') where 编号='WL-3'")
 
         UI.OnShow(Of WLKHDZH.WLDZHJL)(Sub(j)
                                            Assert.Equal(1, P(Of DataGridView)(j, "dgvJL").Rows.Count)
@@ -183,7 +185,7 @@ Partial Public Class LedgerTests
         Assert.StartsWith("警告！该客户在上次所保存的对账日期当日或之前有增加业务", UI.Messages.Last)
         Assert.False(P(Of Button)(f, "btnOK").Enabled)
         Assert.Equal(0, DbTest.Rows("select * from WLKHDZH where WLKHDM='112201'").Rows.Count)
-        Assert.Equal(0, DbTest.Rows("select * from PZ where 年份=" & NIAN & " and 对账时间<>''").Rows.Count)
+        Assert.Equal({"WL-3", "WL-3"}, DbTest.Rows("select 编号 from PZ where 年份=" & NIAN & " and 对账时间<>''").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
         f.Close()
     End Sub
 
