@@ -314,7 +314,8 @@ Public Class FKXKM
 
     Private Sub btnFindNext_Click(ByVal sender As Object, _
             ByVal e As System.EventArgs) Handles btnFindNext.Click
-        If txtKey.Text = "" Then Return
+        ' A key that filters out every row leaves no current row, and nothing to search.
+        If txtKey.Text = "" OrElse dgKM.CurrentRow Is Nothing Then Return
         ' The search resumes below the current row; only Yes restarts it from the top.
         If SetCurrentRow(txtKey.Text, dgKM.CurrentRow.Index + 1) = False Then
             If MessageBox.Show("已搜索到最后，是否重新从头开始搜素？", My.Application.Info.Title, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then

@@ -182,6 +182,7 @@ Public Class KMDMTests
             Assert.Equal("银行存款_建设银行", P(Of TextBox)(f, "txtKMQM").Text)
             txtKey.Text = "没有"
             Assert.True(P(Of Label)(f, "lblTS").Visible)
+            P(Of Button)(f, "btnFindNext").PerformClick()
             Assert.Null(f.myKM.sKMDM)
             txtKey.Text = "工商"
             P(Of Button)(f, "btnOK").PerformClick()
