@@ -101,7 +101,7 @@ Partial Public Class KMDM
             ' rebuilds the full path by putting "\ProductPic\" in front of this same form.
             btnUploadPic1.Tag = sKMDM & "_" & txtKMMC.Text & "\" & sFile
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "提示")
         End Try
     End Sub
 
@@ -118,7 +118,7 @@ Partial Public Class KMDM
             IO.File.Copy(btnSelectpic2.Tag.ToString, sAddress & "\" & sFile, True)
             btnUploadPic2.Tag = sKMDM & "_" & txtKMMC.Text & "\" & sFile
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "提示")
         End Try
     End Sub
 
@@ -135,7 +135,7 @@ Partial Public Class KMDM
             IO.File.Copy(btnSelectpic3.Tag.ToString, sAddress & "\" & sFile, True)
             btnUploadPic3.Tag = sKMDM & "_" & txtKMMC.Text & "\" & sFile
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "提示")
         End Try
     End Sub
 
@@ -152,7 +152,7 @@ Partial Public Class KMDM
             IO.File.Copy(btnSelectpic4.Tag.ToString, sAddress & "\" & sFile, True)
             btnUploadPic4.Tag = sKMDM & "_" & txtKMMC.Text & "\" & sFile
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "提示")
         End Try
     End Sub
 
@@ -169,7 +169,7 @@ Partial Public Class KMDM
             IO.File.Copy(btnSelectpic5.Tag.ToString, sAddress & "\" & sFile, True)
             btnUploadPic5.Tag = sKMDM & "_" & txtKMMC.Text & "\" & sFile
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "提示")
         End Try
     End Sub
 
